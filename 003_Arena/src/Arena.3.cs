@@ -445,12 +445,14 @@ namespace Arena
 		smPublishWithCurrentData
 	}
 	
+	#if ARENA_DUPLICATE // duplicate: the fuller smRefreshType (5 members) is in Interop.ARENALib_original.cs
 	[Guid("BFF2C921-68A5-40AC-8BEA-C45C50A5FC27")]
 	public enum smRefreshType
 	{
 		smRefreshStandard,
 		smRefreshSlow
 	}
+	#endif
 	
 	[Guid("500B6AF1-5424-4465-B22B-B3B594E6047F")]
 	public enum smRemoteConnectionTypeState
@@ -914,6 +916,7 @@ namespace Arena
 		smSelectionRemove
 	}
 	
+	#if ARENA_DUPLICATE // duplicate: the fuller smShapeType (27 members) is in Interop.ARENALib_original.cs
 	[Guid("CC1A0CFB-4A31-4DCC-8D8E-8307BAA25255")]
 	public enum smShapeType
 	{
@@ -921,6 +924,7 @@ namespace Arena
 		smShapeAssist,
 		smShapeAdvancedProcess
 	}
+	#endif
 	
 	[Guid("D7465154-48C5-11D0-BE95-0020AF6CF400")]
 	public enum smTransporterOldPositionType
@@ -1048,6 +1052,7 @@ namespace Arena
 	{
 	}
 	
+	#if ARENA_DUPLICATE // duplicates: fuller copies of IOperand in Interop.Arena.2.cs, IPanel and IResourcePicture in ArenaDefinitions.cs, IShape in Arena.cs
 	/// <summary>
 	/// DefaultMember "Name" makes late-bound access to the bare object read its Name.
 	/// </summary>
@@ -1101,6 +1106,7 @@ namespace Arena
 		[DispId(0x6002001a)]
 		void Resize([In] smHandleType handle, [In] int offsetX, [In] int offsetY);
 	}
+	#endif
 	
 	/// <summary>
 	/// The default member "text" means a bare late-bound reference reads the speed text.
@@ -1110,6 +1116,7 @@ namespace Arena
 	{
 	}
 	
+	#if ARENA_DUPLICATE // duplicates: fuller copies of ITransporterPictureStates, ITransporterPictures, IStatusLevels in Interop.Arena.3.cs, INamedView in Interop.Arena.2.cs
 	/// <summary>
 	/// This interface's GUID sits next to its class GUID, which differs only in the first group.
 	/// </summary>
@@ -1172,6 +1179,7 @@ namespace Arena
 		[DispId(-4)]
 		IEnumerator GetEnumerator();
 	}
+	#endif
 	
 	[ComImport, Guid("F44AA176-18AA-11D0-BE81-0020AF0F614B"), CoClass(typeof(StatusImagesClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStatusImages
@@ -1187,6 +1195,7 @@ namespace Arena
 		IEnumerator GetEnumerator();
 	}
 	
+	#if ARENA_DUPLICATE // duplicate: the fuller IStatusPlots is in Interop.Arena.3.cs
 	[ComImport, Guid("F44AA187-18AA-11D0-BE81-0020AF0F614B"), CoClass(typeof(StatusPlotsClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStatusPlots
 	{
@@ -1201,6 +1210,7 @@ namespace Arena
 		[DispId(-4)]
 		IEnumerator GetEnumerator();
 	}
+	#endif
 	
 	[ComImport, Guid("F44AA191-18AA-11D0-BE81-0020AF0F614B"), CoClass(typeof(StatusStationsClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStatusStations
@@ -1228,6 +1238,7 @@ namespace Arena
 		IEnumerator GetEnumerator();
 	}
 	
+	#if ARENA_DUPLICATE // duplicates: the fuller IStorageAreas and ISubmodels are in Interop.Arena.3.cs
 	[ComImport, Guid("3A5D094B-1713-11D0-BE7F-0020AF0F614B"), CoClass(typeof(StorageAreasClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStorageAreas
 	{
@@ -1257,6 +1268,7 @@ namespace Arena
 		[DispId(-4)]
 		IEnumerator GetEnumerator();
 	}
+	#endif
 	
 	[ComImport, Guid("6FAB60B3-CB6E-11D0-8A24-08003622C901"), CoClass(typeof(TransporterUnitAnimationsClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface ITransporterUnitAnimations

@@ -2184,7 +2184,7 @@ namespace Arena
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            // this.Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
             GC.SuppressFinalize(this);
         }
     }

@@ -27,7 +27,7 @@ namespace Arena{
     }
     public void Dispose()
     {
-      this.Finalize();
+      // this.Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
       System.GC.SuppressFinalize(this);
     }
   }

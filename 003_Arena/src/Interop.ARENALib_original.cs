@@ -339,6 +339,7 @@ namespace Arena
         smStatePlaybackStepComplete = 20,
         smStatePlaybackRunComplete = 0x15
     }
+    #if ARENA_DUPLICATE // duplicate: the fuller smVerticalAlignType (4 members) is in Arena.3.cs
     [Guid("348C0403-A7C4-4006-B6B8-AC7B072003C2")]
     public enum smVerticalAlignType
     {
@@ -349,6 +350,7 @@ namespace Arena
         smVerticalAlignTop = 0,
         smVerticalAlignBottom = 2
     }
+    #endif
     [Guid("1A458151-0419-43FD-94B2-BEC75D80F029")]
     public enum smTPETimeDisplayType
     {

@@ -309,7 +309,7 @@ namespace Arena
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -446,7 +446,7 @@ namespace Arena
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -580,7 +580,7 @@ namespace Arena
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -769,7 +769,7 @@ namespace Arena
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -851,7 +851,7 @@ namespace Arena
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); (CS0245) no destructor here: it only reached object.Finalize, a no-op
 			GC.SuppressFinalize(this);
 		}
 	}

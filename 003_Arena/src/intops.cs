@@ -89,7 +89,7 @@ namespace Arena   {
 			[System.Runtime.InteropServices.In]int filesElementNumber, 
 			[System.Runtime.InteropServices.In][System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]string fileName, 
 			[System.Runtime.InteropServices.In]int numberOfItems, 
-			[System.Runtime.InteropServices.Out] out System.Array readBuffer);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref System.Array readBuffer);
 		/// <summary>
 		/// writeBuffer is marked In but passed by ref. Like the other file events, the call carries
 		/// both the files element number and the file name.
@@ -131,7 +131,7 @@ namespace Arena   {
 		void UserFunction(
 			int entityID, 
 			int functionID, 
-			[System.Runtime.InteropServices.Out]out double pRetVal);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref double pRetVal);
 		/// <summary>
 		/// UserRule works like UserFunction: the result goes back through pRetVal and is keyed by
 		/// the entity and rule identifiers the host passes in.
@@ -142,7 +142,7 @@ namespace Arena   {
 		void UserRule(
 			int entityID, 
 			int ruleID, 
-			[System.Runtime.InteropServices.Out]out double pRetVal);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref double pRetVal);
 		/// <summary>
 		/// The RealTime* events all report status through an out int retval and not a return value,
 		/// because every member is PreserveSig and void.
@@ -153,13 +153,13 @@ namespace Arena   {
 		void RealTimeInitialize(
 			[System.Runtime.InteropServices.In][System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]string processName, 
 			[System.Runtime.InteropServices.In][System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]string remoteProcessName, 
-			[System.Runtime.InteropServices.Out]out int retval);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref int retval);
 		[System.Runtime.InteropServices.DispId(51)]
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[System.Runtime.InteropServices.PreserveSig]
 		void RealTimeSend(
 			[System.Runtime.InteropServices.In][System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]string message, 
-			[System.Runtime.InteropServices.Out]out int retval);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref int retval);
 		/// <summary>
 		/// The message is an out BStr here. The handler allocates the string and the marshaler
 		/// turns it into a BSTR for the host.
@@ -168,13 +168,13 @@ namespace Arena   {
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[System.Runtime.InteropServices.PreserveSig]
 		void RealTimeReceive(
-			[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]out string message, 
-			[System.Runtime.InteropServices.Out]out int retval);
+			[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]ref string message, 
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref int retval);
 		[System.Runtime.InteropServices.DispId(53)]
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[System.Runtime.InteropServices.PreserveSig]
 		void RealTimeTerminate(
-			[System.Runtime.InteropServices.Out]out int retval);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref int retval);
 		/// <summary>
 		/// SimanError is declared out of DispId order, between 53 and 54; COM dispatch goes by the
 		/// DispId value and not by declaration order, so moving or renumbering these attributes
@@ -199,7 +199,7 @@ namespace Arena   {
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[System.Runtime.InteropServices.PreserveSig]
 		void RealTimeGetMaxTimeAdvance(
-			[System.Runtime.InteropServices.Out]out int time);
+			[System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out]ref int time);
         
 	}
 	/// <summary>
