@@ -7,7 +7,7 @@ Module CheckModel2
         ' An empty or all-blank text is reported as a missing quantity or left-hand side.
         array = Trim(array) ' to erase leading and trailing spaces and tabs
         If array = "" Then
-            errStr = nameErrorStr(nameErrors.quantityOrLHSmissing)
+            errStr = nameErrorStr(nameErrorKinds.quantityOrLHSmissing)
             Return False
         End If
         Dim nextIndex As Integer 'the index of the next comma after question mark: on input it muct be  the 1st or 2nd argument. 

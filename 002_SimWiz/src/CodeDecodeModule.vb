@@ -47,7 +47,7 @@ Module CodeDecodeModule
             St = "post-" + St
         End If
         Dictionary(K).realName = St
-        Dictionary(K).codeName = T.ArenaFirstLine() + " = " + T.secondLine
+        Dictionary(K).codeName = T.ArenaFirstLine + " = " + T.secondLine
         Dictionary(K).remark = T.remName
     End Sub
 

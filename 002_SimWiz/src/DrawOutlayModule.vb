@@ -17,8 +17,8 @@ Module DrawOutlayModule
 
 #Region "Variables"
 
-    Dim drawFont As Font ' The font used to print identifiers and time
-    Dim timeFont As Font ' The font used to print identifiers and time
+    Dim drawFont As New Font("Arial", 8.0!) ' The font used to print identifiers and time
+    Dim timeFont As New Font("Arial", 8.0!) ' The font used to print identifiers and time
 
 
     Dim moveStart As Point
@@ -284,7 +284,7 @@ End Sub
 
     Private Sub drawDelay(ByVal g As Graphics, ByVal indexDelay As Integer)
         Dim currentDelay As DelayClass, DName As String, Gn As Brush
-        Dim ln As Double
+        Dim ln As Single
         Dim myPen As System.Drawing.Pen
 
         myPen = New Pen(System.Drawing.Color.Red, 2)

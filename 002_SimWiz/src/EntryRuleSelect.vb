@@ -213,7 +213,7 @@ Public Class EntryRuleSelect
             Dim seqText As String = ""
             ' A stored sequence is reused only for an unchanged single-sequence rule. Otherwise
             ' the default lists the exits in order, for example "1,2,3" for three exits.
-            If isOldRule And (Entities(0).Sequence <> "") And theRule.isSingleSequence() Then
+            If isOldRule And (Entities(0).Sequence <> "") And theRule.isSingleSequence Then
                 seqText = Entities(0).Sequence
             Else : For J = 0 To presentDelay.allExits - 1
                     If J = presentDelay.allExits - 1 Then : seqText &= J + 1

@@ -94,9 +94,6 @@ Public Class ExcelReaderClass
             Next
         Next
         XL.Quit()
-        While getOK = False
-            Application.DoEvents()
-        End While
 
         XL = Nothing : Rang = Nothing : WS = Nothing
     End Sub

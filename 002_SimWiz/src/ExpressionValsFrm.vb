@@ -70,7 +70,7 @@ Public Class ExpressionValsFrm
         a.colIndexKind = colIndexKind
 
         'change the "kind" list to make it a variable, since variables are saved as expression
-        index = nameIndexByName(expresnName)
+        index = nameIndexByName(expresnName, False)
         If index >= 0 Then AllNames(0, index) = "variable"
 
         index = 0

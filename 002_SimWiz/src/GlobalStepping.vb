@@ -127,7 +127,7 @@ Module GlobalStepping
         ReDim Delays(0)
         Delays(0) = New DelayClass("Process1", 0.0, 20.0)
         Delays(0).setReason(DelayClass.DelayCause.process)
-        NameInventory.isNewNameOK("Process1", NameInventory.varKinds.delayBlock, "", False, False)
+        NameInventory.isNewNameOK("Process1", NameInventory.varKinds.delay, "", False, False)
         Ndelays = 1
         Connections = Nothing ' reset all symbols information
         Nconnections = 0
@@ -366,10 +366,10 @@ Module GlobalStepping
         ' The model on disk at wasModel is overwritten as part of the refresh, using file number
         ' 1.
         FileOpen(1, wasModel, OpenMode.Output)
-        WriteAll(1)
+        WriteAll(1, False)
         FileClose(1)
         FileOpen(1, wasModel, OpenMode.Input)
-        readAModel(1)
+        readAModel(1, False)
         FileClose(1) 'signal m in program that end of file
         theForm.lblShortHelp.Text = "Ready"
         Application.DoEvents()

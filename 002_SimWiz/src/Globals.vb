@@ -239,7 +239,7 @@ Module Globals
         ' each count set to match.
         ReDim Entities(0)
         Entities(0) = New EntityClass("Entity1")
-        isNewNameOK("Entity1", varKinds.vartEntity, "", False, False)
+        isNewNameOK("Entity1", varKinds.entity, "", False, False)
         Entities(0).entityColor = Color.Blue
         Nentities = 1
         ReDim Resources(0)
@@ -250,7 +250,7 @@ Module Globals
         ReDim Delays(0)
         Delays(0) = New DelayClass("Process1", 0, 20)
         Delays(0).setReason(DelayClass.DelayCause.process)
-        isNewNameOK("Process1", varKinds.vartDelay, "", False, False)
+        isNewNameOK("Process1", varKinds.delay, "", False, False)
         Ndelays = 1
         RegisterFrm.checkRegstration()
         Dim P As New System.Drawing.Point(2, 2)

@@ -6,7 +6,7 @@ Module HTMLwrite
         Dim contents As String
     End Structure
 
-    Public Enum taskKind
+    Public Enum placeKind
         entity
         delay
         resource
@@ -18,7 +18,7 @@ Module HTMLwrite
 
     Public Structure obj2
         Dim ERDobj As Object
-        Dim at As taskKind
+        Dim at As placeKind
         Dim Tobj As TaskClass
     End Structure
 
@@ -117,11 +117,11 @@ Module HTMLwrite
         ReDim Stage(UBound(ret, 2))
         For i = 0 To UBound(Stage)
             If is4Entity Then
-                Stage(i) = GlobalStepping.StepKind.entities
+                Stage(i) = GlobalStepping.StepKind.EntitiesData
             ElseIf is4Resource Then
-                Stage(i) = GlobalStepping.StepKind.resources
+                Stage(i) = GlobalStepping.StepKind.ResourceData
             Else
-                Stage(i) = GlobalStepping.StepKind.attributes
+                Stage(i) = GlobalStepping.StepKind.IdentifySymbols
             End If
         Next
         Return ret
@@ -166,7 +166,7 @@ Module HTMLwrite
             Next
             ReDim Stage(UBound(ret, 2))
             For ii = 0 To UBound(Stage)
-                Stage(ii) = GlobalStepping.StepKind.attributes
+                Stage(ii) = GlobalStepping.StepKind.IdentifySymbols
             Next
             Return ret
         End If
@@ -252,13 +252,13 @@ Module HTMLwrite
         ' Only the first user determines the path text, the rewound flag, the purpose and the step
         ' kind. The Used by row lists every user.
         Select Case O(0).at
-            Case taskKind.delay
+            Case placeKind.delay
                 D = O(0).ERDobj
                 rr(1, 0) = D.ExDuration.Expression
-            Case taskKind.entity
+            Case placeKind.entity
                 E = O(0).ERDobj
                 rr(1, 0) = E.ExInterArrival.Expression
-            Case taskKind.post, taskKind.pre
+            Case placeKind.post, placeKind.pre
                 rr(1, 0) = O(0).Tobj.secondLine
         End Select
 
@@ -266,13 +266,13 @@ Module HTMLwrite
         ' A Read task always reports the file as rewound. Other kinds report it only through their
         ' rewind flag.
         Select Case O(0).at
-            Case taskKind.delay
+            Case placeKind.delay
                 D = O(0).ERDobj
                 rewound = D.rewind
-            Case taskKind.entity
+            Case placeKind.entity
                 E = O(0).ERDobj
                 rewound = E.rewind
-            Case taskKind.pre, taskKind.post
+            Case placeKind.pre, placeKind.post
                 If O(0).Tobj.getKind = TaskClass.taskKind.Read Then
                     rewound = True
                 Else
@@ -306,17 +306,17 @@ Module HTMLwrite
 
         ' Purpose stays empty for a pre or post task that is neither Read nor Write.
         Select Case O(0).at
-            Case taskKind.delay
+            Case placeKind.delay
                 rr(1, k) = HTMLtext(44) & HTMLtext(47)
-            Case taskKind.entity
+            Case placeKind.entity
                 rr(1, k) = HTMLtext(44) & HTMLtext(48)
-            Case taskKind.post
+            Case placeKind.post
                 If O(0).Tobj.getKind() = TaskClass.taskKind.Read Then
                     rr(1, k) = HTMLtext(44) & HTMLtext(49) & O(0).Tobj.firstLine
                 ElseIf O(0).Tobj.getKind() = TaskClass.taskKind.Write Then
                     rr(1, k) = HTMLtext(45) & HTMLtext(49) & O(0).Tobj.firstLine
                 End If
-            Case taskKind.pre
+            Case placeKind.pre
                 If O(0).Tobj.getKind() = TaskClass.taskKind.Read Then
                     rr(1, k) = HTMLtext(44) & HTMLtext(50) & O(0).Tobj.firstLine
                 ElseIf O(0).Tobj.getKind() = TaskClass.taskKind.Write Then
@@ -328,12 +328,12 @@ Module HTMLwrite
         For k = 0 To UBound(Stage)
             ' For other place kinds the Stage entries keep their default of 0.
             Select Case O(0).at
-                Case taskKind.delay
-                    Stage(k) = GlobalStepping.StepKind.delays
-                Case taskKind.entity
-                    Stage(k) = GlobalStepping.StepKind.entities
-                Case taskKind.post, taskKind.pre
-                    Stage(k) = GlobalStepping.StepKind.nonGraph
+                Case placeKind.delay
+                    Stage(k) = GlobalStepping.StepKind.ResourceDef
+                Case placeKind.entity
+                    Stage(k) = GlobalStepping.StepKind.EntitiesData
+                Case placeKind.post, placeKind.pre
+                    Stage(k) = GlobalStepping.StepKind.AddionalTasks
             End Select
         Next
         Return rr
@@ -347,13 +347,13 @@ Module HTMLwrite
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(3)
             ret(1, ii) = E.remName
-            Stage(ii) = GlobalStepping.StepKind.areas
+            Stage(ii) = GlobalStepping.StepKind.EntityDef
         End If
         If E.firstDelay IsNot Nothing Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(33)
             ret(1, ii) = E.firstDelay.getName
-            Stage(ii) = GlobalStepping.StepKind.entities
+            Stage(ii) = GlobalStepping.StepKind.EntitiesData
         End If
         ' A schedule takes precedence. Otherwise, an arrival that is not generated internally is
         ' prefixed with the Read from text.
@@ -361,17 +361,17 @@ Module HTMLwrite
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(34)
             ret(1, ii) = HTMLtext(36)
-            Stage(ii) = GlobalStepping.StepKind.entities
+            Stage(ii) = GlobalStepping.StepKind.EntitiesData
         ElseIf (Not E.innerGener) And (Not E.ExInterArrival Is Nothing) Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(34)
             ret(1, ii) = HTMLtext(35) & E.ExInterArrival.Expression
-            Stage(ii) = GlobalStepping.StepKind.entities
+            Stage(ii) = GlobalStepping.StepKind.EntitiesData
         ElseIf Not E.ExInterArrival Is Nothing Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(34)
             ret(1, ii) = E.ExInterArrival.Expression
-            Stage(ii) = GlobalStepping.StepKind.entities
+            Stage(ii) = GlobalStepping.StepKind.EntitiesData
         End If
 
         Dim S() As String
@@ -385,7 +385,7 @@ Module HTMLwrite
                 ii = nextRow(ret, Stage)
                 ret(0, ii) = Trim(S(0))
                 ret(1, ii) = E.ExEntPerArr.Expression
-                Stage(ii) = GlobalStepping.StepKind.entities
+                Stage(ii) = GlobalStepping.StepKind.EntitiesData
             End If
         End If
         If Not E.ExMaxArr Is Nothing Then
@@ -393,7 +393,7 @@ Module HTMLwrite
                 ii = nextRow(ret, Stage)
                 ret(0, ii) = Trim(S(1))
                 ret(1, ii) = E.ExMaxArr.Expression
-                Stage(ii) = GlobalStepping.StepKind.entities
+                Stage(ii) = GlobalStepping.StepKind.EntitiesData
             End If
         End If
         If Not E.ExFirstArr Is Nothing Then                     'Written only if not 0
@@ -401,14 +401,14 @@ Module HTMLwrite
                 ii = nextRow(ret, Stage)
                 ret(0, ii) = Trim(S(2))
                 ret(1, ii) = E.ExFirstArr.Expression
-                Stage(ii) = GlobalStepping.StepKind.entities
+                Stage(ii) = GlobalStepping.StepKind.EntitiesData
             End If
         End If
         If E.holdCost > 0 Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = Trim(S(3))
             ret(1, ii) = Trim(E.holdCost)
-            Stage(ii) = GlobalStepping.StepKind.entities
+            Stage(ii) = GlobalStepping.StepKind.EntitiesData
         End If
         ' The colour row is always added, so infoE never returns Nothing and every listed entity
         ' gets a details link. The value is the ARGB integer, for example -65536 for opaque red.
@@ -425,19 +425,19 @@ Module HTMLwrite
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(3)
             ret(1, ii) = R.remName
-            Stage(ii) = GlobalStepping.StepKind.delays
+            Stage(ii) = GlobalStepping.StepKind.ResourceDef
         End If
         ' The capacity row is always written, so InfoR never returns Nothing.
         If R.Scedule Is Nothing Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(16)
             ret(1, ii) = Trim(R.fixedCapacity)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         Else
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(16)
             ret(1, ii) = HTMLtext(26)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
 
         If R.delalyUsing IsNot Nothing Then
@@ -448,7 +448,7 @@ Module HTMLwrite
                 ret(1, ii) = ret(1, ii) & R.delalyUsing(j).getName()
                 If j < UBound(R.delalyUsing) Then ret(1, ii) = ret(1, ii) & ", "
             Next
-            Stage(ii) = GlobalStepping.StepKind.delays
+            Stage(ii) = GlobalStepping.StepKind.ResourceDef
         End If
 
         ' The cost labels come from a "|"-separated headline, and at least four parts are needed.
@@ -458,26 +458,26 @@ Module HTMLwrite
             ii = nextRow(ret, Stage)
             ret(0, ii) = Trim(S(0))
             ret(1, ii) = Trim(R.costPerUse)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
         If R.costPerBusyHour > 0 Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = Trim(S(1))
             ret(1, ii) = Trim(R.costPerBusyHour)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
         If R.costOverHperTU > 0 Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = Trim(S(2))
             ret(1, ii) = Trim(R.costOverHperTU)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
         j = 3
         If R.costPerUnitR > 0 Then
             ii = nextRow(ret, Stage)
             ret(0, ii) = Trim(S(3))
             ret(1, ii) = Trim(R.costPerUnitR)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
         If R.canFail Then
             ii = nextRow(ret, Stage)
@@ -485,15 +485,15 @@ Module HTMLwrite
             ' An age-dependent failure takes precedence over a time-dependent one. Otherwise
             ' failures depend on the number of uses.
             If R.failAgeDependent Then ret(1, ii) = HTMLtext(30) Else If R.failTimeDependent Then ret(1, ii) = HTMLtext(29) Else ret(1, ii) = HTMLtext(28)
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
             ' When canFail is set, both ExFailUpTime and ExFailDownTime are dereferenced and must
             ' be set.
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(31) : ret(1, ii) = R.ExFailUpTime.Expression
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
             ii = nextRow(ret, Stage)
             ret(0, ii) = HTMLtext(32) : ret(1, ii) = R.ExFailDownTime.Expression
-            Stage(ii) = GlobalStepping.StepKind.resources
+            Stage(ii) = GlobalStepping.StepKind.ResourceData
         End If
 
         Return ret
@@ -519,14 +519,14 @@ Module HTMLwrite
             ret(0, i).name = Entities(i).Name
             ReDim ret(0, i).place(0)
             ret(0, i).place(0).ERDobj = Entities(i)
-            ret(0, i).place(0).at = taskKind.entity
+            ret(0, i).place(0).at = placeKind.entity
         Next i
         ' Resources(0) is never listed. Resource i goes into slot i - 1.
         For i = 1 To Nresources - 1
             If i - 1 > UBound(ret, 2) Then ReDim Preserve ret(3, i - 1)
             ret(1, i - 1).name = Resources(i).Name
             ReDim ret(1, i - 1).place(0)
-            ret(1, i - 1).place(0).at = taskKind.resource
+            ret(1, i - 1).place(0).at = placeKind.resource
             ret(1, i - 1).place(0).ERDobj = Resources(i)
         Next i
 
@@ -548,7 +548,7 @@ Module HTMLwrite
                     ret(2, ERDslot).name = AllNames(1, i) & SymblTypeStr(0)
                     A = Attributes(Find.AttribIndexByName(AllNames(1, i)))
                     ReDim ret(2, ERDslot).place(0)
-                    ret(2, ERDslot).place(0).at = taskKind.attrib
+                    ret(2, ERDslot).place(0).at = placeKind.attrib
                     ret(2, ERDslot).place(0).ERDobj = A.Ex
                 End If
             ElseIf str = "attribute" Then
@@ -568,7 +568,7 @@ Module HTMLwrite
                 A = Attributes(Find.AttribIndexByName(AllNames(1, i)))
                 ret(2, ERDslot).name = AllNames(1, i) & SymblTypeStr(3)
                 ReDim ret(2, ERDslot).place(0)
-                ret(2, ERDslot).place(0).at = taskKind.sched
+                ret(2, ERDslot).place(0).at = placeKind.sched
                 ret(2, ERDslot).place(0).ERDobj = A.Scedule
 
             ElseIf str = "stochastic" Then
@@ -585,7 +585,7 @@ Module HTMLwrite
                 If ERDslot > UBound(ret, 2) Then ReDim Preserve ret(3, ERDslot)
                 ret(2, ERDslot).name = SymblTypeStr(5) & Entities(i).Name
                 ReDim ret(2, ERDslot).place(0)
-                ret(2, ERDslot).place(0).at = taskKind.sched
+                ret(2, ERDslot).place(0).at = placeKind.sched
                 ret(2, ERDslot).place(0).ERDobj = Entities(i).Scedule
             End If
         Next i
@@ -595,7 +595,7 @@ Module HTMLwrite
                 If ERDslot > UBound(ret, 2) Then ReDim Preserve ret(3, ERDslot)
                 ret(2, ERDslot).name = SymblTypeStr(5) & Resources(i).Name
                 ReDim ret(2, ERDslot).place(0)
-                ret(2, ERDslot).place(0).at = taskKind.sched
+                ret(2, ERDslot).place(0).at = placeKind.sched
                 ret(2, ERDslot).place(0).ERDobj = Resources(i).Scedule
             End If
         Next i

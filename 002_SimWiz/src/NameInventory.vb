@@ -231,7 +231,8 @@ Friend Module NameInventory
     Public nameErrorStr() As String = {" is the same as an earlier defined name", " is the same as an earlier defined ", _
         "Name should not be a zero length string", " starts with a digit", " contains the forbidden token [", _
         " is the same as a function name", "Expression cannot be empty", "Error in ", _
-        "Error found in symbol name", " is either not a legal file name or the file is open. (If file is open, please, close it.)"}
+        "Error found in symbol name", " is either not a legal file name or the file is open. (If file is open, please, close it.)", _
+        "Quantity or left-hand side is missing"}
 
     Enum nameErrorKinds
         sameAsEarlier
@@ -244,6 +245,7 @@ Friend Module NameInventory
         ErrorHead
         ErrorHeadSymbol
         notLegalFileN
+        quantityOrLHSmissing
     End Enum
 
     Public FuncKindVerbose() As String = {"writeFunc", "random", "simulative", "argMnMx"}

@@ -74,7 +74,7 @@ Module PrintSimResults
 
                 With Attributes(J)
 
-                    If .isTimeAveraged() And .Vtrace IsNot Nothing Then
+                    If .isTimeAveraged And .Vtrace IsNot Nothing Then
                         If .Vtrace.VarTime IsNot Nothing Then
 
                             .Vtrace.Reduce()
@@ -395,7 +395,7 @@ Module PrintSimResults
 
         For J = 0 To Nattributes - 1
 
-            If Attributes(J).isTimeAveraged() Then
+            If Attributes(J).isTimeAveraged Then
                 If anti Then
                     Attributes(J).OurComStochastic.addObservation(Attributes(J).OurStochastic.mean(0))
                     Attributes(J).OurComMax.addObservation(Attributes(J).OurStochastic.maxi(0))
@@ -504,7 +504,7 @@ Module PrintSimResults
 
         For J = 0 To Nattributes - 1
 
-            If Attributes(J).isTimeAveraged() Then
+            If Attributes(J).isTimeAveraged Then
                 Attributes(J).OurStochastic.calculateAntiMeans(K, False)
             End If
 
@@ -596,7 +596,7 @@ Module PrintSimResults
 
         For J = 0 To Nattributes - 1
 
-            If Attributes(J).isTimeAveraged() Then
+            If Attributes(J).isTimeAveraged Then
 
                 ReportText &= StringPlus.MyFormat(Attributes(J).name, ColWidthTime, StringPlus.Justify.Left) & _
                         "  " & SummaryTxt(13) & "  " & Attributes(J).OurComMax.LineOfAveSlimits(2, 1.0) & vbNewLine

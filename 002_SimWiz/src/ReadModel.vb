@@ -681,7 +681,7 @@ DoRead:
         brakeToSubsWithBrackets(S, subs)
         If UBound(subs) = Nentities - 1 Then Return S
         For outCount = 0 To Nentities - 1
-            EintoE = translateToIndexinE(outCount, Ey)
+            EintoE = EntryRuleSelect.translateToIndexinE(outCount, Ey)
             If EintoE = -1 Then
                 j = UBound(subs)
                 ReDim Preserve subs(0 To j + 1)
@@ -1254,7 +1254,7 @@ DoRead:
             EntName = PickSubText(textMatched, i, outPrinTxt(4), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(20), pointer, True)
             EntName = Trim(EntName)
             If EntName = "" Then Exit Sub
-            If isNewNameOK(EntName, varKinds.random, "", False, False) = False Then Exit Sub
+            If isNewNameOK(EntName, varKinds.inFile, "", False, False) = False Then Exit Sub
             E.ExInterArrival.Expression = EntName
             E.innerGener = False
         Else
@@ -1296,11 +1296,11 @@ DoRead:
         k = InStr(S, outPrinTxt(4))
         If k > 0 Then
             entryName = PickSubText(S, pointer, outPrinTxt(7), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(19), pointer2, True)
-            If Not isNewNameOK(entryName, varKinds.random, "", False, False) Then Exit Sub
+            If Not isNewNameOK(entryName, varKinds.inFile, "", False, False) Then Exit Sub
             ' With the rewind marker present, the text before it must also pass as a random name.
             If rewindPos > 0 Then
                 rewindName = Mid(S, 1, rewindPos - 1)
-                If Not isNewNameOK(rewindName, varKinds.random, "", False, False) Then Exit Sub
+                If Not isNewNameOK(rewindName, varKinds.inFile, "", False, False) Then Exit Sub
                 dl.rewind = True
             Else
                 rewindName = S

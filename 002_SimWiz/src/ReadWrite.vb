@@ -14,6 +14,11 @@ Friend Module ReadWrite
     ''' </summary>
     Private A As String
     ''' <summary>
+    ''' Starts an item line; the reader takes a line starting with one blank as an item, with two
+    ''' as a sub-line.
+    ''' </summary>
+    Const space1 As String = " "
+    ''' <summary>
     ''' Writes S one output line per vbCrLf-separated part. Each part is broken by brakeToLines at
     ''' one of " +-/)*," with limit IntenetMaxLineLen. Every piece but the last ends with "_" to
     ''' mark the continuation.

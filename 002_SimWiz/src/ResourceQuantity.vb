@@ -23,8 +23,8 @@ Public Class ResourceQuantity
             D.durationFromFile = False
         Else
             ' If the file name is rejected, nothing is written to D and the dialog stays open.
-            If Not NameInventory.isNewNameOK(txtFile.Text, NameInventory.varKinds.fileHandle, "", False, False) Then
-                MsgBox(MsgBoxTexts.shortMsg(MsgBoxTexts.sRefMsg.newNameNotOK), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.intErr))
+            If Not NameInventory.isNewNameOK(txtFile.Text, NameInventory.varKinds.inFile, "", False, False) Then
+                MsgBox(MsgBoxTexts.shortMsg(17), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
                 Exit Sub
             End If
             ' In file mode the file name goes into the same Expression field; durationFromFile

@@ -127,7 +127,7 @@ Friend Module Find
             End If
         Next
         If reportError Then
-            MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.taskNameNotDimensioned, fromLine, MsgBoxTexts.MsgBoxHeadTypes.readErr)
+            MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.InErrNoDelayWname, fromLine, MsgBoxTexts.MsgBoxHeadTypes.readErr)
         End If
         Return Nothing
     End Function
@@ -172,7 +172,7 @@ Friend Module Find
             End If
         Next
         If errorComesFrom <> "" Then
-            MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.entityNotDimensioned, errorComesFrom, MsgBoxTexts.MsgBoxHeadTypes.readErr)
+            MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.noLegal, errorComesFrom, MsgBoxTexts.MsgBoxHeadTypes.readErr)
         End If
         Return Nothing
     End Function
@@ -221,7 +221,7 @@ Friend Module Find
             End If
         Else
             If errorComesFrom <> "" Then
-                MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.resNotDimensioned, errorComesFrom, MsgBoxTexts.MsgBoxHeadTypes.readErr)
+                MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.InErrNoResource, errorComesFrom, MsgBoxTexts.MsgBoxHeadTypes.readErr)
             End If
             Return Nothing
         End If
@@ -437,7 +437,7 @@ Friend Module Find
                     ReDim Preserve arrToRedim(count)
                 End If
                 arrToRedim(count).ERDobj = Entities(i)
-                arrToRedim(count).at = HTMLwrite.taskKind.entity
+                arrToRedim(count).at = HTMLwrite.placeKind.entity
             End If
         Next
         For i = 0 To Ndelays - 1
@@ -450,7 +450,7 @@ Friend Module Find
                     ReDim Preserve arrToRedim(count)
                 End If
                 arrToRedim(count).ERDobj = Delays(i)
-                arrToRedim(count).at = HTMLwrite.taskKind.delay
+                arrToRedim(count).at = HTMLwrite.placeKind.delay
             End If
             If Not Delays(i).PreTasks Is Nothing Then
                 For j = 0 To UBound(Delays(i).PreTasks)
@@ -462,7 +462,7 @@ Friend Module Find
                             count = UBound(arrToRedim) + 1
                             ReDim Preserve arrToRedim(count)
                         End If
-                        arrToRedim(count).at = HTMLwrite.taskKind.pre
+                        arrToRedim(count).at = HTMLwrite.placeKind.pre
                         arrToRedim(count).ERDobj = Delays(i)
                         arrToRedim(count).Tobj = Delays(i).PreTasks(j)
                     End If
@@ -478,7 +478,7 @@ Friend Module Find
                             count = UBound(arrToRedim) + 1
                             ReDim Preserve arrToRedim(count)
                         End If
-                        arrToRedim(count).at = HTMLwrite.taskKind.post
+                        arrToRedim(count).at = HTMLwrite.placeKind.post
                         arrToRedim(count).ERDobj = Delays(i)
                         arrToRedim(count).Tobj = Delays(i).PostTasks(j)
                     End If
@@ -531,7 +531,8 @@ Friend Module FileNameRoutines
     Function ExtractFileTitle(ByVal pathName As String) As String
         ' Takes what follows the last backslash: "C:\x\data.txt" gives "data.txt". A name without
         ' a backslash comes back whole.
-        Dim tempArr() As String = Split(pathName, "\")
+        ' Mono gives paths with "/": they are split the same way, and MONO_IOMAP reads the "\" back.
+        Dim tempArr() As String = Split(pathName.Replace(IO.Path.DirectorySeparatorChar, "\"c), "\")
         Dim temp As String = tempArr(UBound(tempArr))
         Return temp
     End Function
@@ -555,7 +556,7 @@ Friend Module FileNameRoutines
 
     Function getPath(ByVal pathName As String, _
             Optional ByVal needsEndSlash As Boolean = True) As String
-        Dim tempArr() As String = Split(pathName, "\")
+        Dim tempArr() As String = Split(pathName.Replace(IO.Path.DirectorySeparatorChar, "\"c), "\")
         Dim ub As Integer = UBound(tempArr)
         ' Drops the last segment: "C:\x\data.txt" gives "C:\x\", or "C:\x" without the end slash.
         ReDim Preserve tempArr(ub - 1)

@@ -167,6 +167,10 @@ Module Utility
         Dim i As Integer
         Dim mess As String = ""
         mess = Environment.CommandLine
+        ' Mono quotes only the arguments with blanks: a program started with one file is given the
+        ' line Windows gives it, the program and the file each quoted.
+        Dim args() As String = Environment.GetCommandLineArgs()
+        If UBound(args) = 1 Then mess = """" & Join(args, """ """) & """"
         For i = 1 To 3
             Dim j As Integer = InStr(mess, """")
             If j > 0 And j < Len(mess) Then
