@@ -1,0 +1,50 @@
+Imports System.IO
+Imports SimWiz
+
+Public Class ExcelTests
+    ''' <summary>
+    ''' A Read task on nums.xls (2.5, 7, 4.25 in A1:A3) feeds a Write task, one value an entity:
+    ''' in order, then again from the top.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadTaskFeedsTheColumnOfAnXlsInOrderAndAgainFromTheTop()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "xl" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim xls As String = Path.Combine(dir, "nums.xls"), outFile As String = Path.Combine(dir, "out.txt")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "nums.xls"), xls)
+        Dim model As String = Path.Combine(dir, "m.swm")
+        File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
+            "Expressions", " Amount = 0", "",
+            "Entity Entries to Delays", " Customer arrives at Service", "",
+            "Data of Entities", " Customer: interarrival time is 1", "",
+            "Data of Delays", " Service: duration is 0.5", "",
+            "Miscellaneous Operations",
+            " Service: at entry read value of Amount from file " & xls,
+            " Service: at exit write value of (Amount) on file " & outFile, "",
+            "Simulate model up to:", " 7.8 time units 1 times and warm-up 0", ""}))
+        Dim clicks As Integer = 0, ticks As Integer = 0, reader As ExcelReaderClass = Nothing
+        WithMainWindow(Sub(f)
+                           LoadModel(model, False)
+                           ' ToDoFrm is modeless: the timer clicks its button. Guard: after 60 s
+                           ' it releases the reader's waits, and the test fails.
+                           Dim tmr As New Timer With {.Interval = 200}
+                           AddHandler tmr.Tick, Sub()
+                                                    ticks += 1
+                                                    For Each t In Application.OpenForms.OfType(Of ToDoFrm).Where(Function(x) x.Visible).ToList()
+                                                        reader = t.caller : clicks += 1 : t.Button1.PerformClick()
+                                                    Next
+                                                    If ticks > 300 AndAlso reader IsNot Nothing Then reader.getOK = True
+                                                End Sub
+                           tmr.Start()
+                           ' Run > Simulate; the results are not saved.
+                           Answering(Sub() f.MenuItem20.PerformClick(), Sub(d) If Not Click(d, "Cancel") Then d.Close())
+                           tmr.Dispose()
+                       End Sub)
+        Assert.True(ticks <= 300, "hung")
+        Assert.Equal(1, clicks)
+        Dim values = File.ReadAllLines(outFile).Select(Function(l) CDbl(l.Split(","c)(1)))
+        Assert.Equal({2.5, 7, 4.25, 2.5, 7, 4.25, 2.5, 7}, values)
+    End Sub
+End Class
