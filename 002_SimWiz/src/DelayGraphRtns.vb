@@ -522,6 +522,7 @@ Module DelayGraphRtns
             If PertProj.NodeValue(ty + 1) > 0 Then
                 Delays(ty).ArenaX = PertProj.NodeValue(ty + 1)
             End If
+            Delays(ty).entityEntraceCounter = 0
         Next
         For ty = 0 To UBound(Ghost)
             Ghost(ty).ArenaX = PertProj.NodeValue(ty + 1 + Ndelays)
@@ -534,8 +535,8 @@ Module DelayGraphRtns
                 k = ty
                 Do
                     ' Stacks the Create chains entering one delay. With entityEntries 2, the first
-                    ' chain moves down 0 and the second 250. The counter is not reset here, so it
-                    ' must start at zero for the first chain to sit at offset 0.
+                    ' chain moves down 0 and the second 250. The counter is reset above, so a
+                    ' later build in the same session places them the same way.
                     Ghost(k).ArenaY = Ghost(k).ArenaY + (500 * Ghost(ty).relativeDelay.entityEntraceCounter) / Ghost(ty).relativeDelay.entityEntries
                     k = findConnWithFrom(0, k)
                     If k < 0 Then Exit Do

@@ -491,6 +491,7 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
+        checkModelGraph(Nothing) ' the checks read the entry and exit counts it sets
         Dim incompatible As String = checkForArena()
         If incompatible <> "" Then
             Dim fNum As Integer = FreeFile()
