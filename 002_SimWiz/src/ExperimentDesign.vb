@@ -191,7 +191,7 @@ Module ExperimentDesign
             End If
             FileClose(1)
             ' Opens the report with the program the shell associates with its extension.
-            Process.Start(modelFile)
+            openWrittenFile(modelFile)
         End If
     End Sub
     Public Sub makeReplications()

@@ -245,7 +245,7 @@ Module PrintSimResults
             Print(5, ReportText)
             FileClose(5)
             ' Opens the saved file with whatever program Windows associates with its extension.
-            Process.Start(sfd.FileName)
+            openWrittenFile(sfd.FileName)
             Return True
 
         Else

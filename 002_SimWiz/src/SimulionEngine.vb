@@ -347,7 +347,7 @@ sorry:
         If ss IsNot Nothing Then PrintLine(4, ss)
         FileClose(4)
         OnePartMsg(OnePartTypes.doneEtrace)
-        Process.Start(thisModel + "Trace.txt")
+        openWrittenFile(thisModel + "Trace.txt")
     End Sub
     Private Function restoreCe(ByVal cE As Int32) As Int32
         restoreCe = cE 'the same

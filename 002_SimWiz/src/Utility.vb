@@ -186,4 +186,16 @@ Module Utility
         End If
         Return mess
     End Function
+    ''' <summary>
+    ''' Opens a file the program wrote with the program the system gives its kind. Mono's
+    ''' Process.Start finds xdg-open for a file but never runs it ("Access denied"), so on Linux
+    ''' xdg-open is started itself.
+    ''' </summary>
+    Public Sub openWrittenFile(ByVal fileName As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & fileName.Replace("\", "/") & """")
+        Else
+            Process.Start(fileName)
+        End If
+    End Sub
 End Module

@@ -261,7 +261,7 @@ Module modANOVA
             'closing file
             FileClose(1)
             ' Opens the closed report with the application associated with its extension.
-            Process.Start(filename)
+            openWrittenFile(filename)
         End If  'is positive that wants to save
 
     End Sub

@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports SimWiz
+
+''' <summary>Run, Experiment and Options menus on small models written to a temp folder.</summary>
+Public Class RunTests
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SimWizRun")
+
+    ''' <summary>Writes a one-server model: Customer waits in Line, then Clerk serves it in Service.</summary>
+    Private Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service") As String
+        Directory.CreateDirectory(Dir)
+        Dim file = Path.Combine(Dir, name & ".swm")
+        System.IO.File.WriteAllText(file, String.Join(vbCrLf, {
+            "Basic Objects of Simulation", "===", "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Line waits for resource to become free", " Service waits for process (=activity) to end", "",
+            "Resources for Processes", " Clerk", "", "Routing Entities Through Delays", "===",
+            "Entity Entries to Delays", " Customer arrives at Line", "", "Possible Moves between Connected Delays", move, "",
+            "Interaction between Objects", "===", "Resources for Process Delays", " Service needs 1 units of Clerk", "",
+            "Data of Entities", "===", " Customer: interarrival time is " & arrival, "",
+            "Data of Delays", "===", " Service: duration is " & service, "",
+            "Data of Resources", "===", " Clerk: number of available units is 1", "",
+            "Simulate model up to:", "===", " 10000 time units 1 times and warm-up 0", ""}))
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Opens the model and runs act with its dialogs answered: a file dialog saves to saveTo, a
+    ''' message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
+    ''' ends at once in its own process. Returns the dialogs' texts.
+    ''' </summary>
+    Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing) As List(Of String)
+        Dim display = Environment.GetEnvironmentVariable("DISPLAY")
+        Environment.SetEnvironmentVariable("DISPLAY", Nothing)
+        Try
+            LoadModel(file, False)
+            Return Answering(act, Sub(d)
+                                      Dim box = FindBox(d)
+                                      If box IsNot Nothing Then box.Text = saveTo : Click(d, "Save") Else If Not Click(d, "OK") Then Click(d, "Yes")
+                                  End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("DISPLAY", display)
+        End Try
+    End Function
+
+    Private Shared Function FindBox(ByVal c As Control) As Control
+        For Each k As Control In c.Controls
+            ' The file-name box holds the default name; the type box shows its filter "(*.txt)".
+            If TypeOf k Is ComboBox AndAlso k.Text.EndsWith(".txt") AndAlso Not k.Text.Contains("*") Then Return k
+            Dim inner = FindBox(k)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Number(ByVal report As String, ByVal pattern As String) As Double
+        Return Double.Parse(Regex.Match(report, pattern).Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Run > Simulate: arrivals every 4 on average, service UNIF(1, 3) of mean 2 on one clerk:
+    ''' about 2500 entries and exits in 10000 time units and a utilisation near 2/4.
+    ''' </summary>
+    <Fact>
+    Public Sub SimulateWritesAResultsReportThatFitsTheModel()
+        Dim results = Path.Combine(Dir, "OneResults.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(results)
+                           Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick(), results)
+                           Dim report = System.IO.File.ReadAllText(results)
+                           Dim entries = Number(report, "Customer +(\d+) ")
+                           Assert.InRange(entries, 2250, 2750)
+                           Assert.InRange(entries - Number(report, "Customer +\d+ +(\d+)"), 0, 2)
+                           Assert.InRange(Number(report, "Clerk +([\d.]+)"), 42, 58)
+                           Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
+                       End Sub)
+    End Sub
+
+    ''' <summary>NORM and EXPO times (through invF): arrivals every 5, service NORM(3, 0.5), 60% busy.</summary>
+    <Fact>
+    Public Sub SimulatesNormalAndExponentialTimes()
+        Dim results = Path.Combine(Dir, "NormResults.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(results)
+                           Run(f, Model("Norm", "EXPO(5)", "NORM(3, 0.5)"), Sub() f.MenuItem20.PerformClick(), results)
+                           Dim report = System.IO.File.ReadAllText(results)
+                           Assert.InRange(Number(report, "Customer +(\d+) "), 1800, 2200)
+                           Assert.InRange(Number(report, "Clerk +([\d.]+)"), 52, 68)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A run stops before simulating and opens the page of the error: a delay no entity reaches
+    ''' (isModelOK's graph check), an expression with a name nothing defines.
+    ''' </summary>
+    <Fact>
+    Public Sub RunErrorsStopTheRunAndOpenTheirPage()
+        WithMainWindow(Sub(f)
+                           Dim seen = Run(f, Model("NoFlow", "EXPO(4)", "UNIF(1, 3)", ""), Sub() f.MenuItem20.PerformClick())
+                           Assert.Contains("delays with no incoming arrows", seen(0))
+                           Assert.Equal(StepKind.DelayChart, CType(stageIndex, StepKind))
+                           Assert.False(System.IO.File.Exists(Path.Combine(Dir, "NoFlowResults.txt")))
+                           seen = Run(f, Model("Unknown", "EXPO(mu)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick())
+                           Assert.StartsWith("Symbol mu is not yet defined", seen(0))
+                           Assert.Equal(StepKind.IdentifySymbols, CType(stageIndex, StepKind))
+                           Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
+                       End Sub)
+    End Sub
+End Class
