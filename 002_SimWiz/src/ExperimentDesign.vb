@@ -735,7 +735,8 @@ Module ExperimentDesign
             Next
         Next
         k = N + 1
-        If NumberG > nmiddle Then
+        ' Without a middle control these rows would only repeat corners, and Xpoints has no room.
+        If NumberG > nmiddle And nmiddle > 0 Then
             ' Adds two rows with every middle control at its midpoint and all the other controls
             ' at Lo, then at Hi.
             For ortoI = 0 To 1

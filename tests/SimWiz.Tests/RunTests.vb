@@ -7,7 +7,7 @@ Public Class RunTests
     Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SimWizRun")
 
     ''' <summary>Writes a one-server model: Customer waits in Line, then Clerk serves it in Service.</summary>
-    Private Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service") As String
+    Private Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service", Optional ByVal runLength As Integer = 10000) As String
         Directory.CreateDirectory(Dir)
         Dim file = Path.Combine(Dir, name & ".swm")
         System.IO.File.WriteAllText(file, String.Join(vbCrLf, {
@@ -19,7 +19,7 @@ Public Class RunTests
             "Data of Entities", "===", " Customer: interarrival time is " & arrival, "",
             "Data of Delays", "===", " Service: duration is " & service, "",
             "Data of Resources", "===", " Clerk: number of available units is 1", "",
-            "Simulate model up to:", "===", " 10000 time units 1 times and warm-up 0", ""}))
+            "Simulate model up to:", "===", " " & runLength & " time units 1 times and warm-up 0", ""}))
         Return file
     End Function
 
@@ -28,14 +28,21 @@ Public Class RunTests
     ''' message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
     ''' ends at once in its own process. Returns the dialogs' texts.
     ''' </summary>
-    Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing) As List(Of String)
+    Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
         Dim display = Environment.GetEnvironmentVariable("DISPLAY")
         Environment.SetEnvironmentVariable("DISPLAY", Nothing)
+        Dim files As New Queue(Of String)(If(saveTo, "").Split("|"c))
         Try
             LoadModel(file, False)
             Return Answering(act, Sub(d)
+                                      If forms IsNot Nothing AndAlso forms(d) Then Return
                                       Dim box = FindBox(d)
-                                      If box IsNot Nothing Then box.Text = saveTo : Click(d, "Save") Else If Not Click(d, "OK") Then Click(d, "Yes")
+                                      If box Is Nothing Then
+                                          If Not Click(d, "OK") Then Click(d, "Yes")
+                                      Else
+                                          box.Text = files.Dequeue()
+                                          If Not Click(d, "Save") Then Click(d, "Open")
+                                      End If
                                   End Sub)
         Finally
             Environment.SetEnvironmentVariable("DISPLAY", display)
@@ -44,8 +51,8 @@ Public Class RunTests
 
     Private Shared Function FindBox(ByVal c As Control) As Control
         For Each k As Control In c.Controls
-            ' The file-name box holds the default name; the type box shows its filter "(*.txt)".
-            If TypeOf k Is ComboBox AndAlso k.Text.EndsWith(".txt") AndAlso Not k.Text.Contains("*") Then Return k
+            ' The file-name box is the one that can be typed in.
+            If TypeOf k Is ComboBox AndAlso CType(k, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return k
             Dim inner = FindBox(k)
             If inner IsNot Nothing Then Return inner
         Next
@@ -105,4 +112,46 @@ Public Class RunTests
                            Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Experiment: the customers' waiting time as response, the clerks (1 or 2) as control; the
+    ''' design runs its replications and writes OneDesign.txt with the ANOVA and regression.
+    ''' </summary>
+    <Fact>
+    Public Sub ExperimentWritesTheDesignFile()
+        Dim design = Path.Combine(Dir, "OneDesign.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(design)
+                           Dim seen = Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)", runLength:=2000), Sub()
+                                                                                       f.MenuItem23.PerformClick()
+                                                                                       f.MenuItem24.PerformClick()
+                                                                                       f.MenuItem25.PerformClick()
+                                                                                   End Sub, design, AddressOf Experiment)
+                           Dim text = System.IO.File.ReadAllText(design)
+                           Assert.Contains("Linear Regression", text)
+                           Assert.True(Number(text, "Clerk +(-?[\d.]+) ") < 0, "more clerks, less waiting")
+                       End Sub)
+    End Sub
+
+    ''' <summary>Answers the response, controls and levels forms of the Experiment menu.</summary>
+    Private Shared Function Experiment(ByVal d As Form) As Boolean
+        If TypeOf d Is ResponseFrm Then
+            Dim r = CType(d, ResponseFrm)
+            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
+            r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf("Waiting Time")
+            Click(d, "Apply")
+        ElseIf TypeOf d Is ControlsFrm Then
+            Dim c = CType(d, ControlsFrm)
+            c.ListBox1.SelectedIndex = c.ListBox1.Items.IndexOf("Clerk")
+            ' Apply opens the levels form, whose modal loop must not run inside the answering timer.
+            d.BeginInvoke(Sub() Click(d, "Apply"))
+        ElseIf TypeOf d Is ControlLevelsFrm Then
+            Dim l = CType(d, ControlLevelsFrm)
+            l.txtLo0.Text = "1" : l.txtHi0.Text = "2" : l.chbx0.Checked = True
+            Click(d, "Apply")
+        Else
+            Return False
+        End If
+        Return True
+    End Function
 End Class
