@@ -153,6 +153,9 @@ Module modANOVA
         For designI = 0 To UBound(modelnames)
 
 
+            'take next model (first, as it sets Nreplications)
+            LoadModel(modelnames(designI).fname, False)
+
             ' At least two replications are kept, and every result array is sized from this shared
             ' count rather than from repls.
             If Nreplications < 2 Then Nreplications = 2
@@ -160,9 +163,6 @@ Module modANOVA
             Dim design1 As Integer = designI
             ReDim modelnames(design1).result(Nreplications - 1)
             replicI = 0
-
-            'take next model
-            LoadModel(modelnames(designI).fname, False)
 
             'put specific input
             ResponseRoot = modelnames(designI).respRoot

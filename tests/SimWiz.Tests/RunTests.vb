@@ -154,4 +154,31 @@ Public Class RunTests
         End If
         Return True
     End Function
+
+    ''' <summary>
+    ''' Experiment > Compare models: One (service of mean 2) and Fast (mean 1), the customers'
+    ''' waiting time as response; the comparison writes FastANOVA.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub CompareModelsWritesTheANOVAFile()
+        Dim anova = Path.Combine(Dir, "FastANOVA.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(anova)
+                           Dim one = Model("One", "EXPO(4)", "UNIF(1, 3)", runLength:=2000)
+                           Dim fast = Model("Fast", "EXPO(4)", "UNIF(0.5, 1.5)", runLength:=2000)
+                           Run(f, one, Sub() f.MenuItem26.PerformClick(), one & "|" & fast & "|" & anova,
+                                          Function(d)
+                                              If Not TypeOf d Is CompareModelFrm Then Return Experiment(d)
+                                              d.BeginInvoke(Sub()
+                                                                Click(d, "Add Model") : Click(d, "Add Model") : Click(d, "Compare")
+                                                            End Sub)
+                                              Return True
+                                          End Function)
+                           Dim text = System.IO.File.ReadAllText(anova)
+                           Assert.Contains("Models                    1", text)
+                           ' Each model runs two replications (streams) even if it asks for one.
+                           Assert.True(Number(text, "Fast +[\d.]+ +([\d.]+)") > 0)
+                           Assert.True(Number(text, "One +([\d.]+)") > Number(text, "Fast +([\d.]+)"), "slower service, longer wait")
+                       End Sub)
+    End Sub
 End Class
