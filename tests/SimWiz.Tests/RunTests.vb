@@ -96,13 +96,16 @@ Public Class RunTests
     End Sub
 
     ''' <summary>
-    ''' A run stops before simulating and opens the page of the error: a delay no entity reaches
-    ''' (isModelOK's graph check), an expression with a name nothing defines.
+    ''' Run > Check model finds no error in the one-server model. A run stops before simulating
+    ''' and opens the page of the error: a delay no entity reaches (isModelOK's graph check), an
+    ''' expression with a name nothing defines.
     ''' </summary>
     <Fact>
     Public Sub RunErrorsStopTheRunAndOpenTheirPage()
         WithMainWindow(Sub(f)
-                           Dim seen = Run(f, Model("NoFlow", "EXPO(4)", "UNIF(1, 3)", ""), Sub() f.MenuItem20.PerformClick())
+                           Dim seen = Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() f.MenuItem19.PerformClick())
+                           Assert.Equal({OnePart(OnePartTypes.DoneNoErr)}, seen)
+                           seen = Run(f, Model("NoFlow", "EXPO(4)", "UNIF(1, 3)", ""), Sub() f.MenuItem20.PerformClick())
                            Assert.Contains("delays with no incoming arrows", seen(0))
                            Assert.Equal(StepKind.DelayChart, CType(stageIndex, StepKind))
                            Assert.False(System.IO.File.Exists(Path.Combine(Dir, "NoFlowResults.txt")))
