@@ -441,7 +441,7 @@ Module ExperimentDesign
         ' before it; if none differs, limitBest keeps its previous value.
         For i = 2 To maxI
             j = Order(i)
-            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, zeroNU) > _
+            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, zeroNU) < _
                         pValue Then
                 limitBest = i - 1
                 Exit For

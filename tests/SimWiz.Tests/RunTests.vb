@@ -133,6 +133,7 @@ Public Class RunTests
                            Dim text = System.IO.File.ReadAllText(design)
                            Assert.Contains("Linear Regression", text)
                            Assert.True(Number(text, "Clerk +(-?[\d.]+) ") < 0, "more clerks, less waiting")
+                           Assert.Equal(2, Number(text, "tried in this experiment:\s+Clerk\s+(\d+)"))
                        End Sub)
     End Sub
 
