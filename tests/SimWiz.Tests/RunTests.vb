@@ -112,6 +112,8 @@ Public Class RunTests
                            seen = Run(f, Model("Unknown", "EXPO(mu)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick())
                            Assert.StartsWith("Symbol mu is not yet defined", seen(0))
                            Assert.Equal(StepKind.IdentifySymbols, CType(stageIndex, StepKind))
+                           ' The page is kept in a module for the next window of this process.
+                           stageIndex = StepKind.Introduction
                            Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
                        End Sub)
     End Sub
