@@ -325,6 +325,8 @@ Public Class Form1
     End Sub
 
     Private Sub btnStep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStep.Click
+        ' A frozen run waits in simulate until it leaves the suspended state.
+        If animation = animationGrade.suspended Then animation = animationGrade.simple
         aniUserStopOn = True
         aniFlip = Not aniFlip
     End Sub
