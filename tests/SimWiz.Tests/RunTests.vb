@@ -24,8 +24,8 @@ Public Class RunTests
     End Function
 
     ''' <summary>
-    ''' Opens the model and runs act with its dialogs answered: a file dialog saves to saveTo, a
-    ''' message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
+    ''' Opens the model and runs act with its dialogs answered: forms first, else each file dialog
+    ''' takes the next of saveTo's files (split at "|"), a message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
     ''' ends at once in its own process. Returns the dialogs' texts.
     ''' </summary>
     Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
