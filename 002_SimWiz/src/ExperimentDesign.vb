@@ -191,7 +191,7 @@ Module ExperimentDesign
             End If
             FileClose(1)
             ' Opens the report with the program the shell associates with its extension.
-            Process.Start(modelFile)
+            openWrittenFile(modelFile)
         End If
     End Sub
     Public Sub makeReplications()
@@ -441,7 +441,7 @@ Module ExperimentDesign
         ' before it; if none differs, limitBest keeps its previous value.
         For i = 2 To maxI
             j = Order(i)
-            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, zeroNU) > _
+            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, zeroNU) < _
                         pValue Then
                 limitBest = i - 1
                 Exit For
@@ -735,7 +735,8 @@ Module ExperimentDesign
             Next
         Next
         k = N + 1
-        If NumberG > nmiddle Then
+        ' Without a middle control these rows would only repeat corners, and Xpoints has no room.
+        If NumberG > nmiddle And nmiddle > 0 Then
             ' Adds two rows with every middle control at its midpoint and all the other controls
             ' at Lo, then at Hi.
             For ortoI = 0 To 1

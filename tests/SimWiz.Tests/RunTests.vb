@@ -1,0 +1,190 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports SimWiz
+
+''' <summary>Run, Experiment and Options menus on small models written to a temp folder.</summary>
+Public Class RunTests
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SimWizRun")
+
+    ''' <summary>Writes a one-server model: Customer waits in Line, then Clerk serves it in Service.</summary>
+    Private Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service", Optional ByVal runLength As Integer = 10000) As String
+        Directory.CreateDirectory(Dir)
+        Dim file = Path.Combine(Dir, name & ".swm")
+        System.IO.File.WriteAllText(file, String.Join(vbCrLf, {
+            "Basic Objects of Simulation", "===", "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Line waits for resource to become free", " Service waits for process (=activity) to end", "",
+            "Resources for Processes", " Clerk", "", "Routing Entities Through Delays", "===",
+            "Entity Entries to Delays", " Customer arrives at Line", "", "Possible Moves between Connected Delays", move, "",
+            "Interaction between Objects", "===", "Resources for Process Delays", " Service needs 1 units of Clerk", "",
+            "Data of Entities", "===", " Customer: interarrival time is " & arrival, "",
+            "Data of Delays", "===", " Service: duration is " & service, "",
+            "Data of Resources", "===", " Clerk: number of available units is 1", "",
+            "Simulate model up to:", "===", " " & runLength & " time units 1 times and warm-up 0", ""}))
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Opens the model and runs act with its dialogs answered: forms first, else each file dialog
+    ''' takes the next of saveTo's files (split at "|"), a message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
+    ''' ends at once in its own process. Returns the dialogs' texts.
+    ''' </summary>
+    Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
+        Dim display = Environment.GetEnvironmentVariable("DISPLAY")
+        Environment.SetEnvironmentVariable("DISPLAY", Nothing)
+        Dim files As New Queue(Of String)(If(saveTo, "").Split("|"c))
+        Try
+            LoadModel(file, False)
+            Return Answering(act, Sub(d)
+                                      If forms IsNot Nothing AndAlso forms(d) Then Return
+                                      Dim box = FindBox(d)
+                                      If box Is Nothing Then
+                                          If Not Click(d, "OK") Then Click(d, "Yes")
+                                      Else
+                                          box.Text = files.Dequeue()
+                                          If Not Click(d, "Save") Then Click(d, "Open")
+                                      End If
+                                  End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("DISPLAY", display)
+        End Try
+    End Function
+
+    Private Shared Function FindBox(ByVal c As Control) As Control
+        For Each k As Control In c.Controls
+            ' The file-name box is the one that can be typed in.
+            If TypeOf k Is ComboBox AndAlso CType(k, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Return k
+            Dim inner = FindBox(k)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Number(ByVal report As String, ByVal pattern As String) As Double
+        Return Double.Parse(Regex.Match(report, pattern).Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Run > Simulate: arrivals every 4 on average, service UNIF(1, 3) of mean 2 on one clerk:
+    ''' about 2500 entries and exits in 10000 time units and a utilisation near 2/4.
+    ''' </summary>
+    <Fact>
+    Public Sub SimulateWritesAResultsReportThatFitsTheModel()
+        Dim results = Path.Combine(Dir, "OneResults.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(results)
+                           Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick(), results)
+                           Dim report = System.IO.File.ReadAllText(results)
+                           Dim entries = Number(report, "Customer +(\d+) ")
+                           Assert.InRange(entries, 2250, 2750)
+                           Assert.InRange(entries - Number(report, "Customer +\d+ +(\d+)"), 0, 2)
+                           Assert.InRange(Number(report, "Clerk +([\d.]+)"), 42, 58)
+                           Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
+                       End Sub)
+    End Sub
+
+    ''' <summary>NORM and EXPO times (through invF): arrivals every 5, service NORM(3, 0.5), 60% busy.</summary>
+    <Fact>
+    Public Sub SimulatesNormalAndExponentialTimes()
+        Dim results = Path.Combine(Dir, "NormResults.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(results)
+                           Run(f, Model("Norm", "EXPO(5)", "NORM(3, 0.5)"), Sub() f.MenuItem20.PerformClick(), results)
+                           Dim report = System.IO.File.ReadAllText(results)
+                           Assert.InRange(Number(report, "Customer +(\d+) "), 1800, 2200)
+                           Assert.InRange(Number(report, "Clerk +([\d.]+)"), 52, 68)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Run > Check model finds no error in the one-server model. A run stops before simulating
+    ''' and opens the page of the error: a delay no entity reaches (isModelOK's graph check), an
+    ''' expression with a name nothing defines.
+    ''' </summary>
+    <Fact>
+    Public Sub RunErrorsStopTheRunAndOpenTheirPage()
+        WithMainWindow(Sub(f)
+                           Dim seen = Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() f.MenuItem19.PerformClick())
+                           Assert.Equal({OnePart(OnePartTypes.DoneNoErr)}, seen)
+                           seen = Run(f, Model("NoFlow", "EXPO(4)", "UNIF(1, 3)", ""), Sub() f.MenuItem20.PerformClick())
+                           Assert.Contains("delays with no incoming arrows", seen(0))
+                           Assert.Equal(StepKind.DelayChart, CType(stageIndex, StepKind))
+                           Assert.False(System.IO.File.Exists(Path.Combine(Dir, "NoFlowResults.txt")))
+                           seen = Run(f, Model("Unknown", "EXPO(mu)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick())
+                           Assert.StartsWith("Symbol mu is not yet defined", seen(0))
+                           Assert.Equal(StepKind.IdentifySymbols, CType(stageIndex, StepKind))
+                           ' The page is kept in a module for the next window of this process.
+                           stageIndex = StepKind.Introduction
+                           Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Experiment: the customers' waiting time as response, the clerks (1 or 2) as control; the
+    ''' design runs its replications and writes OneDesign.txt with the ANOVA and regression.
+    ''' </summary>
+    <Fact>
+    Public Sub ExperimentWritesTheDesignFile()
+        Dim design = Path.Combine(Dir, "OneDesign.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(design)
+                           Dim seen = Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)", runLength:=2000), Sub()
+                                                                                       f.MenuItem23.PerformClick()
+                                                                                       f.MenuItem24.PerformClick()
+                                                                                       f.MenuItem25.PerformClick()
+                                                                                   End Sub, design, AddressOf Experiment)
+                           Dim text = System.IO.File.ReadAllText(design)
+                           Assert.Contains("Linear Regression", text)
+                           Assert.True(Number(text, "Clerk +(-?[\d.]+) ") < 0, "more clerks, less waiting")
+                           Assert.Equal(2, Number(text, "tried in this experiment:\s+Clerk\s+(\d+)"))
+                       End Sub)
+    End Sub
+
+    ''' <summary>Answers the response, controls and levels forms of the Experiment menu.</summary>
+    Private Shared Function Experiment(ByVal d As Form) As Boolean
+        If TypeOf d Is ResponseFrm Then
+            Dim r = CType(d, ResponseFrm)
+            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
+            r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf("Waiting Time")
+            Click(d, "Apply")
+        ElseIf TypeOf d Is ControlsFrm Then
+            Dim c = CType(d, ControlsFrm)
+            c.ListBox1.SelectedIndex = c.ListBox1.Items.IndexOf("Clerk")
+            ' Apply opens the levels form, whose modal loop must not run inside the answering timer.
+            d.BeginInvoke(Sub() Click(d, "Apply"))
+        ElseIf TypeOf d Is ControlLevelsFrm Then
+            Dim l = CType(d, ControlLevelsFrm)
+            l.txtLo0.Text = "1" : l.txtHi0.Text = "2" : l.chbx0.Checked = True
+            Click(d, "Apply")
+        Else
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Experiment > Compare models: One (service of mean 2) and Fast (mean 1), the customers'
+    ''' waiting time as response; the comparison writes FastANOVA.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub CompareModelsWritesTheANOVAFile()
+        Dim anova = Path.Combine(Dir, "FastANOVA.txt")
+        WithMainWindow(Sub(f)
+                           System.IO.File.Delete(anova)
+                           Dim one = Model("One", "EXPO(4)", "UNIF(1, 3)", runLength:=2000)
+                           Dim fast = Model("Fast", "EXPO(4)", "UNIF(0.5, 1.5)", runLength:=2000)
+                           Run(f, one, Sub() f.MenuItem26.PerformClick(), one & "|" & fast & "|" & anova,
+                                          Function(d)
+                                              If Not TypeOf d Is CompareModelFrm Then Return Experiment(d)
+                                              d.BeginInvoke(Sub()
+                                                                Click(d, "Add Model") : Click(d, "Add Model") : Click(d, "Compare")
+                                                            End Sub)
+                                              Return True
+                                          End Function)
+                           Dim text = System.IO.File.ReadAllText(anova)
+                           Assert.Contains("Models                    1", text)
+                           ' Each model runs two replications (streams) even if it asks for one.
+                           Assert.True(Number(text, "Fast +[\d.]+ +([\d.]+)") > 0)
+                           Assert.True(Number(text, "One +([\d.]+)") > Number(text, "Fast +([\d.]+)"), "slower service, longer wait")
+                       End Sub)
+    End Sub
+End Class
