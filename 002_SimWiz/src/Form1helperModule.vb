@@ -69,7 +69,8 @@ Module Form1helperModule
         ' layout is drawn.
         Gr.FillRectangle(New SolidBrush(Color.White), 0, 0, SC.Width, SC.Height)
         DrawOutlay(Gr)
-        MyBitmap.Save(fname, System.Drawing.Imaging.ImageFormat.Gif)
+        ' GDI+ takes the name as it is, so the folders get the separator of the system.
+        MyBitmap.Save(fname.Replace("\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Gif)
         Return SC
     End Function
 
@@ -132,6 +133,8 @@ Module Form1helperModule
                 gifFile = PathName + thisModel + ".gif"
                 Dim sc As Size = saveModelOutlay(gifFile)
                 WriteHTML(1, sc)
+                ' The report is closed before it is opened, so the browser gets it whole.
+                FileClose(1)
                 Process.Start(fName)
             Else
                 WriteAll(1, isEncoded)

@@ -73,8 +73,9 @@ Module GlobalStepping
     ''' contents and run settings.
     ''' </summary>
     Public Sub reInitaiate(ByVal allOptions As Boolean)
+        ' Read errors belong to the model read last, so they go with the model contents.
+        ErrRepFileOnSaveFile = ""  'default takes last part of last saved name
         If allOptions Then
-            ErrRepFileOnSaveFile = ""  'default takes last part of last saved name
             AniFramesDirectory = ""
             eventTraceStr = ""
             ReportText = ""

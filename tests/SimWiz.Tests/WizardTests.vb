@@ -1,0 +1,209 @@
+Imports System.IO
+Imports System.Reflection
+Imports SimWiz
+
+''' <summary>The wizard pages, the list buttons and the File menu of the main window (issue 5).</summary>
+Public Class WizardTests
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "wizard" & Guid.NewGuid().ToString("N"))).FullName
+
+    ''' <summary>Answers a file dialog with the path, any other dialog with OK, Apply or Close; keeps what each shows.</summary>
+    Private Function Answer(ByVal act As Action, Optional ByVal fileName As String = "") As List(Of String)
+        Dim shown As New List(Of String)
+        Answering(act, Sub(d)
+                           Dim s = DialogText(d)
+                           For Each c In Controls(d)
+                               If TypeOf c Is TextBox Or TypeOf c Is Label Then s &= "|" & c.Text
+                               If TypeOf c Is ComboBox And fileName <> "" Then c.Text = fileName
+                           Next
+                           shown.Add(s)
+                           If Not (Click(d, "Save") OrElse Click(d, "Open") OrElse Click(d, "OK") OrElse Click(d, "Apply") OrElse Click(d, "Close")) Then d.Close()
+                       End Sub)
+        Return shown
+    End Function
+
+    Private Shared Iterator Function Controls(ByVal c As Control) As IEnumerable(Of Control)
+        For Each x As Control In c.Controls
+            Yield x
+            For Each y In Controls(x) : Yield y : Next
+        Next
+    End Function
+
+    Private Sub Add(ByVal f As Form1, ParamArray names() As String)
+        For Each n In names
+            f.TextBox1.Text = n
+            Answer(Sub() f.AddBtn.PerformClick())
+        Next
+    End Sub
+
+    Private Sub Pick(ByVal f As Form1, ByVal left As Integer, ByVal right As Integer)
+        f.ListBox1.SelectedIndex = left
+        If right >= 0 Then f.ListBox2.SelectedIndex = right
+    End Sub
+
+    ''' <summary>Drags with the mouse in the outline window from one delay box to another.</summary>
+    Private Sub Drag(ByVal a As DelayClass, ByVal b As DelayClass)
+        Dim mouse = Sub(m As String, d As DelayClass) GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(DisplayF, {New MouseEventArgs(MouseButtons.Left, 1, CInt(d.getX + d.getW * d.WidthFactor - 2), CInt(d.getY + d.getH - 2), 0)})
+        DisplayF.Refresh()
+        mouse("OnMouseDown", a)
+        mouse("OnMouseUp", b)
+    End Sub
+
+    ''' <summary>2 entities, a queue Line before Process1 (which needs 1 Clerk) and a dummy after it, built page by page.</summary>
+    Private Function Build(ByVal f As Form1) As List(Of String)
+        Dim shown As New List(Of String)
+        Answer(Sub() f.nextBtn.PerformClick())
+        Add(f, "Customer")
+        Answer(Sub() f.nextBtn.PerformClick())
+        Add(f, "Line", "Done")
+        Answer(Sub() f.nextBtn.PerformClick())
+        connectR.Checked = True
+        Drag(Delays(1), Delays(0))
+        Drag(Delays(0), Delays(2))
+        Answer(Sub() f.nextBtn.PerformClick())
+        Pick(f, DelayClass.DelayCause.resource, 1) : Answer(Sub() f.AddBtn.PerformClick())
+        Pick(f, DelayClass.DelayCause.dummy, 2) : Answer(Sub() f.AddBtn.PerformClick())
+        Answer(Sub() f.nextBtn.PerformClick())
+        Add(f, "Clerk")
+        Pick(f, 1, 0) : shown.AddRange(Answer(Sub() f.ButtonApply.PerformClick()))
+        Answer(Sub() f.nextBtn.PerformClick())
+        Pick(f, 0, 0) : shown.AddRange(Answer(Sub() f.ButtonApply.PerformClick()))
+        Answer(Sub() f.nextBtn.PerformClick())
+        For e = 0 To 1
+            Pick(f, e, 1) : shown.AddRange(Answer(Sub() f.ButtonApply.PerformClick()))
+        Next
+        Answer(Sub() f.nextBtn.PerformClick())
+        Pick(f, 0, -1) : shown.AddRange(Answer(Sub() f.ButtonApply.PerformClick()))
+        Return shown
+    End Function
+
+    Private Function Save(ByVal f As Form1, ByVal name As String) As String
+        Dim p = Path.Combine(dir, name)
+        Answer(Sub() f.MenuItem6.PerformClick(), p)
+        Return File.ReadAllText(p)
+    End Function
+
+    ''' <summary>Opens a copy of an example model, or of its text with the change given, through File > Open.</summary>
+    Private Function Open(ByVal f As Form1, ByVal name As String, Optional ByVal change As Func(Of String, String) = Nothing) As List(Of String)
+        Dim p = Path.Combine(dir, name & ".swm")
+        Dim text = File.ReadAllText(Path.Combine(ExeFolder, "Examples", "Super00.swm"))
+        File.WriteAllText(p, If(change Is Nothing, text, change(text)))
+        Return Answer(Sub() f.MenuItem5.PerformClick(), p)
+    End Function
+
+    ''' <summary>The main window with a new model (File > New) and no outline window of an earlier test, as the program starts; left so.</summary>
+    Private Sub WithNewModel(ByVal body As Action(Of Form1))
+        WithMainWindow(Sub(f)
+                           DisplayF = Nothing
+                           modelChanged = False
+                           f.MenuItem4.PerformClick()
+                           Try
+                               body(f)
+                           Finally
+                               modelChanged = False
+                               f.MenuItem4.PerformClick()
+                               disappearList(True)
+                           End Try
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ModelBuiltThroughThePagesIsSavedAndOpenedAgain()
+        WithNewModel(Sub(f)
+                           Dim shown = Build(f)
+                           Assert.Contains("|Clerk|1|In Process1, for", shown(0))
+                           Assert.Contains("Resource's Data|", shown(1))
+                           Assert.Contains("|1|Capacity:", shown(1))
+                           Assert.StartsWith("Entity Parameters|", shown(3))
+                           Assert.StartsWith("More Details for Line|", shown(4))
+                           Dim saved = Save(f, "Bank.swm")
+                           For Each line In {" Customer", " Line waits for resource to become free", " Done waits for nothing - waits 0 time",
+                                             " Clerk", " from Line to Process1", " from Process1 to Done", " Process1 needs 1 units of Clerk"}
+                               Assert.Contains(line & vbCrLf, saved)
+                           Next
+                           Answer(Sub() f.MenuItem4.PerformClick())
+                           Assert.Equal(1, Nentities)
+                           Answer(Sub() f.MenuItem5.PerformClick(), Path.Combine(dir, "Bank.swm"))
+                           Assert.Equal(saved, Save(f, "Again.swm"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HtmlReportHoldsTheModelsNames()
+        WithNewModel(Sub(f)
+                           Open(f, "Report")
+                           ' Mono 6.8 cannot open a document with Process.Start (Access denied) once the report is written.
+                           Assert.Throws(Of ComponentModel.Win32Exception)(Sub() Save(f, "Report.htm"))
+                           Dim html = File.ReadAllText(Path.Combine(dir, "Report.htm"))
+                           For Each name In {"Customer", "Line", "Checkout", "Cashier"}
+                               Assert.Contains(name, html)
+                           Next
+                           Assert.True(File.Exists(Path.Combine(dir, "Report.gif")), String.Join(",", Directory.GetFiles(dir)))
+                       End Sub)
+    End Sub
+
+    ''' <summary>Read errors of a bad file are reported once; the next file opened shows none of them.</summary>
+    <Fact>
+    Public Sub ReadErrorsAreShownForTheirFileOnly()
+        WithNewModel(Sub(f)
+                           Dim shown = Open(f, "Bad", Function(t) t.Replace(" from Line to Checkout", " from Nowhere to Checkout"))
+                           Assert.Contains(shown, Function(s) s.StartsWith("Error while Reading the Model"))
+                           Assert.DoesNotContain(Open(f, "Good"), Function(s) s.StartsWith("Error while Reading the Model"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheLastEntityCannotBeDeletedAndADeletedDelayLeavesNoConnection()
+        WithNewModel(Sub(f)
+                           Open(f, "Delete")
+                           Answer(Sub() f.nextBtn.PerformClick())
+                           Pick(f, 0, -1)
+                           Assert.Equal({ReqCannotProcess(cannitReqs.lastRemains)}, Answer(Sub() f.DeleteBtn.PerformClick()))
+                           Assert.Equal(1, Nentities)
+                           Answer(Sub() f.nextBtn.PerformClick())
+                           Pick(f, 0, -1)
+                           Answer(Sub() f.DeleteBtn.PerformClick())
+                           Assert.Equal({"Checkout"}, f.ListBox1.Items.Cast(Of String))
+                           Assert.Equal(0, Nconnections)
+                           Assert.DoesNotContain("Line", Save(f, "Deleted.swm"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RenamedAndRemarkedDelayKeepsItsConnections()
+        WithNewModel(Sub(f)
+                           Open(f, "Rename")
+                           Answer(Sub() f.nextBtn.PerformClick())
+                           Answer(Sub() f.nextBtn.PerformClick())
+                           Pick(f, 0, -1)
+                           Answer(Sub() f.EditBtn.PerformClick())
+                           Assert.Equal("Line", f.TextBox1.Text)
+                           f.TextBox1.Text = "Queue"
+                           Answer(Sub() f.ReplaceBtn.PerformClick())
+                           Pick(f, 0, -1)
+                           Answering(Sub() f.cancelBtn.PerformClick(), Sub(d)
+                                                                           d.Controls.OfType(Of TextBox).First().Text = "one line only"
+                                                                           Click(d, "OK")
+                                                                       End Sub)
+                           Dim saved = Save(f, "Renamed.swm")
+                           Assert.Contains(" Customer arrives at Queue" & vbCrLf, saved)
+                           Assert.Contains(" from Queue to Checkout" & vbCrLf, saved)
+                           Assert.Contains("one line only", saved)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Cancel in the save reminder of File > Exit or of closing the window keeps the program open.</summary>
+    <Fact>
+    Public Sub ExitAndCloseAreCancelledInTheSaveReminder()
+        WithNewModel(Sub(f)
+                           modelChanged = True
+                           Answering(Sub() f.MenuItem9.PerformClick(), "Cancel")
+                           Answering(Sub() f.Close(), "Cancel")
+                           Assert.True(f.Visible)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveEncodedIsRefusedInTheFreeEdition()
+        WithNewModel(Sub(f) Assert.Equal({extraMsgTxt(5)}, Answer(Sub() f.MenuItem7.PerformClick())))
+    End Sub
+End Class
