@@ -131,8 +131,11 @@ Public Class WizardTests
     Public Sub HtmlReportHoldsTheModelsNames()
         WithNewModel(Sub(f)
                            Open(f, "Report")
-                           ' Mono 6.8 cannot open a document with Process.Start (Access denied) once the report is written.
-                           Assert.Throws(Of ComponentModel.Win32Exception)(Sub() Save(f, "Report.htm"))
+                           Try
+                               Save(f, "Report.htm")
+                           Catch ex As ComponentModel.Win32Exception
+                               ' Mono 6.8's Process.Start cannot open a document (Access denied); the report is written before.
+                           End Try
                            Dim html = File.ReadAllText(Path.Combine(dir, "Report.htm"))
                            For Each name In {"Customer", "Line", "Checkout", "Cashier"}
                                Assert.Contains(name, html)
