@@ -135,7 +135,7 @@ Module Form1helperModule
                 WriteHTML(1, sc)
                 ' The report is closed before it is opened, so the browser gets it whole.
                 FileClose(1)
-                Process.Start(fName)
+                openWrittenFile(fName)
             Else
                 WriteAll(1, isEncoded)
             End If
