@@ -1,0 +1,84 @@
+Imports System.IO
+Imports SimWiz
+
+''' <summary>The rules added with the missing classes and forms: layout paths, queue order, licence.</summary>
+Public Class RuleTests
+    ''' <summary>1-2-3 and 1-3 give 3 its longer path; the cycle 3-4-5-4 ends; 6 is never reached.</summary>
+    <Fact>
+    Public Sub PertTakesTheLongestPathAndEndsOnACycle()
+        Dim P As New PERTClass(6)
+        P.A(1, 2) = 900 : P.A(2, 3) = 900 : P.A(1, 3) = 500
+        P.A(3, 4) = 900 : P.A(4, 5) = 900 : P.A(5, 4) = 900
+        P.NodeValue(1) = 20
+        P.calculatePert(Nothing, 1)
+        Assert.Equal({0, 20, 920, 1820}, P.NodeValue.Take(4).ToArray())
+        Assert.True(P.NodeValue(4) >= 2720 And P.NodeValue(5) >= 3620)
+        Assert.Equal(0, P.NodeValue(6))
+    End Sub
+
+    ''' <summary>
+    ''' Two lines feed Checkout; its entry rule "by decreasing preference" is applied on its page:
+    ''' a repeated or out-of-range order is refused with its message, a permutation is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub QueueOrderMustBeAPermutationOfTheQueues()
+        Dim model = Path.Combine(Path.GetTempPath(), "TwoLines.swm")
+        File.WriteAllText(model, "Entity Types that Pass Through the System" & vbCrLf & " Customer" & vbCrLf & vbCrLf &
+            "Delays where Entities Wait" & vbCrLf & " Line1 waits for resource to become free" & vbCrLf &
+            " Line2 waits for resource to become free" & vbCrLf & " Checkout waits for process (=activity) to end" & vbCrLf & vbCrLf &
+            "Entity Entries to Delays" & vbCrLf & " Customer arrives at Line1" & vbCrLf & vbCrLf &
+            "Possible Moves between Connected Delays" & vbCrLf & " from Line1 to Checkout" & vbCrLf & " from Line2 to Checkout" & vbCrLf)
+        WithMainWindow(Sub(f)
+                           LoadModel(model, False)
+                           goToStageNo(StepKind.DelayEntryRule)
+                           f.ListBox1.SelectedIndex = 0
+                           f.ListBox2.SelectedIndex = 2
+                           Dim seen = Answering(Sub() f.ButtonApply.PerformClick(),
+                               Sub(d As Form)
+                                   Dim q = TryCast(d, queueOrderForm)
+                                   If q Is Nothing Then Click(d, "OK") : Return
+                                   q.BeginInvoke(Sub()
+                                                     For Each order As String In {"1, 1", "1, 3", "2, 1"}
+                                                         q.TextBox1.Text = order
+                                                         q.Button1.PerformClick()
+                                                     Next
+                                                 End Sub)
+                               End Sub)
+                           Assert.Equal({"The index 1 appears twice in 1, 1", "Not all elements in 1, 3 are in the range 1 to 2"}, seen.Skip(1))
+                           Assert.Equal("2, 1", Delays(2).queueSelection.ExRuleText.Expression)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Help > Register with a made-up name and key is refused and stores nothing; a made-up
+    ''' stored registration read at the start leaves the free edition too.
+    ''' </summary>
+    <Fact>
+    Public Sub AMadeUpKeyLeavesTheFreeEdition()
+        Dim reg = Path.Combine(ExeFolder, "SWreg.txt")
+        WithMainWindow(Sub(f)
+                           Dim seen = Answering(Sub() f.MenuItem38.PerformClick(),
+                               Sub(d As Form)
+                                   Dim r = TryCast(d, RegisterFrm)
+                                   If r Is Nothing Then Click(d, "OK") : Return
+                                   r.BeginInvoke(Sub()
+                                                     r.txtName.Text = "Jo Made Up"
+                                                     r.txtKey.Text = "ABCDEFGHJKLMNPQRSTUVWFYZ23456789"
+                                                     r.btnYes.PerformClick()
+                                                     r.btnNo.PerformClick()
+                                                 End Sub)
+                               End Sub)
+                           Assert.Equal("The registration key does not match the name.", seen(1))
+                           Assert.False(File.Exists(reg))
+                           Assert.Equal("0", VersionLetter)
+                           File.WriteAllLines(reg, {"Jo Made Up", "ABCDEFGHJKLMNPQRSTUVWFYZ23456789", ""})
+                           Try
+                               RegisterFrm.checkRegstration()
+                               Assert.Equal("0", VersionLetter)
+                               Assert.False(isMultipScreen)
+                           Finally
+                               File.Delete(reg)
+                           End Try
+                       End Sub)
+    End Sub
+End Class
