@@ -10,6 +10,8 @@ Public Module MainWindow
 
     Public Sub WithMainWindow(ByVal body As Action(Of Form1))
         OnSta(Sub()
+                  ' A new program starts on the first page; the test process keeps the last one.
+                  stageIndex = 0
                   Using f As New Form1()
                       f.Show()
                       Application.DoEvents()
