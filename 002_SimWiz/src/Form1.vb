@@ -456,16 +456,23 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs the built-in simulation with the menus and the wizard buttons locked.
+    ''' Runs the built-in simulation once, as a new run.
     ''' </summary>
     Private Sub runSimulation()
         nThisRun = 1
         AllReplics = Nreplications
         ' As before the runs of an experiment, so that each run may set up the entity pool again.
         isInitialized = False
+        runLocked(Sub() OurSimualtionOK())
+    End Sub
+
+    ''' <summary>
+    ''' Runs with the menus and the wizard buttons locked and the counter shown in the last line.
+    ''' </summary>
+    Private Sub runLocked(ByVal run As Action)
         allMenusBottonsSet(False)
         lastLine(True)
-        OurSimualtionOK()
+        run()
         lastLine(False)
         allMenusBottonsSet(True)
     End Sub
@@ -521,11 +528,7 @@ Public Class Form1
     Private Sub MenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem25.Click
         animation = animationGrade.none
         DesignAnExperiment()
-        allMenusBottonsSet(False)
-        lastLine(True)
-        makeReplications()
-        lastLine(False)
-        allMenusBottonsSet(True)
+        runLocked(AddressOf makeReplications)
     End Sub
 
     Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
