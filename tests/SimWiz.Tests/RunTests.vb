@@ -4,10 +4,10 @@ Imports SimWiz
 
 ''' <summary>Run, Experiment and Options menus on small models written to a temp folder.</summary>
 Public Class RunTests
-    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SimWizRun")
+    Friend Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "SimWizRun")
 
     ''' <summary>Writes a one-server model: Customer waits in Line, then Clerk serves it in Service.</summary>
-    Private Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service", Optional ByVal runLength As Integer = 10000) As String
+    Friend Shared Function Model(ByVal name As String, ByVal arrival As String, ByVal service As String, Optional ByVal move As String = " from Line to Service", Optional ByVal runLength As Integer = 10000) As String
         Directory.CreateDirectory(Dir)
         Dim file = Path.Combine(Dir, name & ".swm")
         System.IO.File.WriteAllText(file, String.Join(vbCrLf, {
@@ -28,7 +28,7 @@ Public Class RunTests
     ''' takes the next of saveTo's files (split at "|"), a message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
     ''' ends at once in its own process. Returns the dialogs' texts.
     ''' </summary>
-    Private Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
+    Friend Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
         Dim display = Environment.GetEnvironmentVariable("DISPLAY")
         Environment.SetEnvironmentVariable("DISPLAY", Nothing)
         Dim files As New Queue(Of String)(If(saveTo, "").Split("|"c))
@@ -59,7 +59,7 @@ Public Class RunTests
         Return Nothing
     End Function
 
-    Private Shared Function Number(ByVal report As String, ByVal pattern As String) As Double
+    Friend Shared Function Number(ByVal report As String, ByVal pattern As String) As Double
         Return Double.Parse(Regex.Match(report, pattern).Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
