@@ -216,8 +216,8 @@ Public Class Form1
                 drawLo = 0.0
                 drawMi = drawLo - 2.0
                 ' invF works on the underlying normal, so its 0.5% and 97% points are turned back
-                ' to the lognormal scale with Exp. This also keeps every t above zero for the Log
-                ' below.
+                ' to the lognormal scale with Exp. This also keeps every t above zero for
+                ' lognormalPDF below.
                 mean = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
@@ -236,7 +236,7 @@ Public Class Form1
                 [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
                 For iter = 0 To 20
                     t = mean + iter * [step]
-                    temp = normalPDF(CSng(p1), CSng(p2), CSng(System.Math.Log(t)), errorCode)
+                    temp = lognormalPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
                         Label1.Text = pdfErrString(0) & pdfErrString(CInt(errorCode))

@@ -804,7 +804,7 @@ Cont:
             If Delays(i).PostTasks IsNot Nothing Then PrintLine(fn, Delays(i).HTMLpostShape)
         Next
         If Connections IsNot Nothing Then
-            For i = 0 To UBound(Connections)
+            For i = 0 To Nconnections - 1
                 PrintLine(fn, Connections(i).HTMLconnectShape)
             Next i
         End If
@@ -819,6 +819,7 @@ Cont:
         For k = 0 To UBound(A, 2)
             Print(fn, "<tr>")
             For i = 0 To 3
+                names = Nothing
                 Select Case i
                     Case 0  'entity
                         E = Find.entityClassByName(A(i, k).name, "")

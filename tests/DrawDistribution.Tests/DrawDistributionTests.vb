@@ -83,4 +83,16 @@ Public Class DrawDistributionTests
         Assert.Equal("  2.50", Utility.MyFormat(2.5, 6, 2))
         Assert.Equal("   ?", Utility.MyFormat(12345.6, 4, 1))
     End Sub
+
+    <Fact>
+    Public Sub LognormalPeaksNearItsMode()
+        WithForm(Sub(f)
+                     Draw(f, 4, "0", "1")
+                     Dim xy = Points(f), peak = 0
+                     For i = 1 To 20
+                         If xy(i, 1) > xy(peak, 1) Then peak = i
+                     Next
+                     Assert.InRange(xy(peak, 0), 0.2, 0.6)
+                 End Sub)
+    End Sub
 End Class

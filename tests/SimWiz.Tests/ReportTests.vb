@@ -1,0 +1,53 @@
+Imports System.IO
+Imports SimWiz
+Imports SimWiz.Tests.RunTests
+
+''' <summary>The HTML report written by File > Save with an .htm name (issue 12).</summary>
+Public Class ReportTests
+    ''' <summary>A model whose last move line names no delay is opened (its read error shown), then reported whole.</summary>
+    <Fact>
+    Public Sub ReportAfterARefusedMoveLineIsWhole()
+        Dim bad = Model("Refused", "EXPO(4)", "UNIF(1, 3)", " from Line to Service" & vbCrLf & " from Service to Nowhere")
+        Dim html = Path.Combine(Dir, "Refused.htm")
+        WithMainWindow(Sub(f)
+                           File.Delete(html)
+                           Dim seen = Run(f, Model("Good", "EXPO(4)", "UNIF(1, 3)"), Sub()
+                                                                                   f.MenuItem5.PerformClick()
+                                                                                   f.MenuItem6.PerformClick()
+                                                                               End Sub, bad & "|" & html, Function(d) TypeOf d Is ReadErrFrm AndAlso Click(d, "Close"))
+                           Assert.Contains("Error while Reading the Model", seen)
+                           Assert.Contains("</html>", File.ReadAllText(html))
+                       End Sub)
+    End Sub
+
+    ''' <summary>A second entity type (added on page 1) beside the one resource: no cell of the object table links without a name.</summary>
+    <Fact>
+    Public Sub ObjectTableLinksHaveNames()
+        Dim html = Path.Combine(Dir, "Two.htm")
+        WithMainWindow(Sub(f)
+                           File.Delete(html)
+                           Run(f, Model("Two", "EXPO(4)", "UNIF(1, 3)"), Sub()
+                                                                          f.nextBtn.PerformClick()
+                                                                          f.TextBox1.Text = "VIP"
+                                                                          f.AddBtn.PerformClick()
+                                                                          f.MenuItem6.PerformClick()
+                                                                      End Sub, html)
+                           Assert.DoesNotMatch("<a href=""#L\d+""></a>", File.ReadAllText(html))
+                       End Sub)
+    End Sub
+
+    ''' <summary>After the report, Run > Simulate writes the model back to its .swm, not over the report.</summary>
+    <Fact>
+    Public Sub SimulateAfterTheReportKeepsIt()
+        Dim html = Path.Combine(Dir, "Kept.htm"), results = Path.Combine(Dir, "KeptResults.txt")
+        WithMainWindow(Sub(f)
+                           File.Delete(html)
+                           File.Delete(results)
+                           Run(f, Model("Kept", "EXPO(4)", "UNIF(1, 3)", runLength:=100), Sub()
+                                                                                            f.MenuItem6.PerformClick()
+                                                                                            f.MenuItem20.PerformClick()
+                                                                                        End Sub, html & "|" & results)
+                           Assert.Contains("</html>", File.ReadAllText(html))
+                       End Sub)
+    End Sub
+End Class
