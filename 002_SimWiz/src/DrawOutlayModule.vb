@@ -28,7 +28,7 @@ Module DrawOutlayModule
     Public exitFlag As Boolean
     Dim lamda As Single
     Dim theColor As System.Drawing.Color
-    Dim side As Single
+    Dim side As Single = 8 ' The side of an entity square, in pixels
 
 #End Region
 

@@ -197,9 +197,9 @@ Module Parser
         Dim i, cnt, RIP As Integer
         For i = 1 To Pos
             cnt = cnt + 1   '** cnt goes from 1 to Pos
-            While Mid(S, Pos, 1) = " " : cnt = cnt + 1 : End While      '** Ignore the spaces in S
+            While Mid(S, cnt, 1) = " " : cnt = cnt + 1 : End While      '** Ignore the spaces in S
         Next
-        While Mid(S, Pos, 1) = " " : cnt = cnt + 1 : End While
+        While Mid(S, cnt, 1) = " " : cnt = cnt + 1 : End While
         RIP = cnt   '*** This is the 'real' index of Pos
         RealIndexPos = RIP
     End Function

@@ -567,7 +567,7 @@ Friend Module FileNameRoutines
         End If
     End Function
     Function ExistsFile(ByVal filename As String) As Boolean
-        System.IO.File.Exists(filename)
+        If Not System.IO.File.Exists(filename) Then Return False
         Dim myFile As Integer = FreeFile()
         ' The file is opened for input, so the call does not return True unless that open
         ' succeeds.

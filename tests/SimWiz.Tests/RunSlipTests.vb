@@ -1,0 +1,96 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Threading
+Imports SimWiz
+
+''' <summary>Slips of a run seen by a new user (issue 13): a hang, an empty animation, a locked window.</summary>
+Public Class RunSlipTests
+    ''' <summary>
+    ''' Data of Entities > Apply > Entity Parameters > Expression Builder: Apply on "(2 + 3" shows
+    ''' the syntax error. The window runs on a thread of its own, so a hang fails the test.
+    ''' </summary>
+    <Fact>
+    Public Sub ExpressionBuilderShowsASyntaxErrorOnABlank()
+        Dim reason As String = Nothing, failure As Exception = Nothing
+        Dim apply = Sub(f As Form1)
+                        f.MenuItem12.PerformClick()
+                        moveR.Checked = True
+                        f.ListBox1.SelectedIndex = 0 : f.ListBox2.SelectedIndex = 0
+                        f.ButtonApply.PerformClick()
+                    End Sub
+        Dim t As New Thread(Sub()
+                                Try
+                                    WithMainWindow(Sub(f) RunTests.Run(f, RunTests.Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() apply(f), forms:=Function(d) Builder(d, reason)))
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub) With {.IsBackground = True}
+        t.Start()
+        If Not t.Join(60000) Then t.Abort() : Assert.Fail("Apply on ""(2 + 3"" never returned")
+        Assert.Null(failure)
+        Assert.Equal("Missing ')'", reason)
+    End Sub
+
+    ''' <summary>Go to Step > Data of Entities; Entity Parameters > Expression Builder with "(2 + 3" > Apply; keeps the syntax error's reason.</summary>
+    Private Shared Function Builder(ByVal d As Form, ByRef reason As String) As Boolean
+        If TypeOf d Is GoToStep Then
+            CType(d, GoToStep).ListBox1.SelectedItem = stepTitle(StepKind.EntitiesData)
+        ElseIf TypeOf d Is AdvEntity Then
+            d.BeginInvoke(Sub()
+                              CType(d, AdvEntity).Battrval.PerformClick()
+                              d.Close()
+                          End Sub)
+        ElseIf TypeOf d Is ExpressionBuilder Then
+            CType(d, ExpressionBuilder).TextBox1.Text = "(2 + 3"
+            d.BeginInvoke(Sub()
+                              CType(d, ExpressionBuilder).Bok.PerformClick()
+                              d.Close()
+                          End Sub)
+        Else
+            reason = CType(d, SyntaxErrFrm).lblReason.Text
+            d.Close()
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Run > Animate on a copy of the example Super00: the layout picture shows entity squares in
+    ''' the entity's colour. End stops the run when they are seen, or after 30 seconds.
+    ''' </summary>
+    <Fact>
+    Public Sub AnimationDrawsTheEntities()
+        Dim model = Path.Combine(Directory.CreateDirectory(RunTests.Dir).FullName, "Super00.swm")
+        System.IO.File.Copy(Path.Combine(ExeFolder, "Examples", "Super00.swm"), model, True)
+        WithMainWindow(Sub(f)
+                           DisplayF = Nothing
+                           Dim seen As Boolean = False, stopAt = Now.AddSeconds(30)
+                           Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
+                           AddHandler tmr.Tick, Sub()
+                                                    If animation <> animationGrade.simple Then Return
+                                                    Using bmp As New Bitmap(DisplayF.Width, DisplayF.Height)
+                                                        DisplayF.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+                                                        For x = 0 To bmp.Width - 1
+                                                            For y = 0 To bmp.Height - 1
+                                                                If bmp.GetPixel(x, y).ToArgb() = Entities(0).entityColor.ToArgb() Then seen = True
+                                                            Next
+                                                        Next
+                                                    End Using
+                                                    If seen OrElse Now > stopAt Then f.btnEnd.PerformClick()
+                                                End Sub
+                           tmr.Start()
+                           RunTests.Run(f, model, Sub() f.MenuItem21.PerformClick())
+                           tmr.Stop()
+                           Assert.True(seen, "no entity square in the layout window")
+                       End Sub)
+    End Sub
+
+    ''' <summary>Run > Simulate with a missing inter-arrival file: the program's message, and the menus come back.</summary>
+    <Fact>
+    Public Sub MissingArrivalFileIsReported()
+        WithMainWindow(Sub(f)
+                           Dim seen = RunTests.Run(f, RunTests.Model("NoFile", "read from " & Path.Combine(RunTests.Dir, "NoSuchFile.txt"), "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick())
+                           Assert.StartsWith("Interarrival times for entity type Customer is read from a file. This file is not found", seen(0))
+                           Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
+                       End Sub)
+    End Sub
+End Class
