@@ -210,9 +210,11 @@ Module ExperimentDesign
                     ' An attribute control gets its level as a freshly parsed constant expression,
                     ' and a resource control gets it as fixed capacity. A control with both set is
                     ' treated as an attribute.
+                    controlV(i).Attr = attribClassByName(controlV(i).name, True, False, NameInventory.varKinds.variable)
                     controlV(i).Attr.Ex(0, 0) = New ExpressionClass(CStr(Xpoints(designI, i + 1)))
                     controlV(i).Attr.Ex(0, 0).ParseMe(mError)
                 ElseIf controlV(i).Res IsNot Nothing Then
+                    controlV(i).Res = resourceClassByName(controlV(i).name, False, "")
                     controlV(i).Res.fixedCapacity = Xpoints(designI, i + 1)
                 End If
             Next

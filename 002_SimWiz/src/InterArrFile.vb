@@ -25,7 +25,7 @@ Partial Public Class InterArrFile
         Dim tmpLongName As String = ""
         ' A rejected file name ends here before any entity field is written, so the entity keeps
         ' all its earlier settings.
-        If isNewNameOK(tmpFileNameString, letter, tmpLongName, False, False) = False Then
+        If isNewNameOK(tmpFileNameString, letter, tmpLongName, False, False) = False And tmpLongName <> "" Then
             MsgBox(shortMsg(17), 48, MsgBoxHeads(3))
             Exit Sub
         End If

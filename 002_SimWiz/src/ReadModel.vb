@@ -1295,18 +1295,17 @@ DoRead:
         If dl Is Nothing Then Exit Sub
         k = InStr(S, outPrinTxt(4))
         If k > 0 Then
-            entryName = PickSubText(S, pointer, outPrinTxt(7), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(19), pointer2, True)
-            If Not isNewNameOK(entryName, varKinds.inFile, "", False, False) Then Exit Sub
-            ' With the rewind marker present, the text before it must also pass as a random name.
+            ' With the rewind marker present, the file name is read from the text before it.
             If rewindPos > 0 Then
                 rewindName = Mid(S, 1, rewindPos - 1)
-                If Not isNewNameOK(rewindName, varKinds.inFile, "", False, False) Then Exit Sub
                 dl.rewind = True
             Else
                 rewindName = S
                 dl.rewind = False
 
             End If
+            entryName = PickSubText(rewindName, pointer, outPrinTxt(7), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(19), pointer2, True)
+            If Not isNewNameOK(entryName, varKinds.inFile, "", False, False) Then Exit Sub
         Else
             rewindName = S
             dl.rewind = False

@@ -1,0 +1,74 @@
+Imports System.IO
+Imports SimWiz
+Imports SimWiz.Tests.RunTests
+
+''' <summary>A duration file read back, Entity Parameters re-applied and a design after Simulate (issue 13, items 4-6).</summary>
+Public Class ExperimentSlipTests
+    ''' <summary>Arrivals every 5, durations 4 from a one-line file reread at its end: the clerk is 80% busy.</summary>
+    <Fact>
+    Public Sub DurationFileWithRereadDrivesTheRun()
+        Dim durations = Path.Combine(Dir, "Fours.txt"), results = Path.Combine(Dir, "RereadResults.txt")
+        WithMainWindow(Sub(f)
+                           File.WriteAllText(durations, "4" & vbCrLf)
+                           File.Delete(results)
+                           Run(f, Model("Reread", "5", "read from " & durations & " (on endfile reread from beginning)"), Sub() f.MenuItem20.PerformClick(), results)
+                           Assert.InRange(Number(File.ReadAllText(results), "Clerk +([\d.]+)"), 78, 82)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Entity Parameters on an entity reading a file takes the same file with "reread" as its end-of-file choice.</summary>
+    <Fact>
+    Public Sub EntityParametersReappliesItsFile()
+        Dim arrivals = Path.Combine(Dir, "Fives.txt")
+        WithMainWindow(Sub(f)
+                           File.WriteAllText(arrivals, "5" & vbCrLf)
+                           Run(f, Model("FromFile", "read from " & arrivals, "4"), Sub()
+                                                                                     goToStageNo(StepKind.EntitiesData)
+                                                                                     f.ListBox1.SelectedIndex = 0 : f.ListBox2.SelectedIndex = 0 : delConnR.Checked = True
+                                                                                     f.ButtonApply.PerformClick()
+                                                                                 End Sub, forms:=Function(d)
+                                                                                                     If Not TypeOf d Is InterArrFile Then Return False
+                                                                                                     CType(d, InterArrFile).rbtnRewind.Checked = True
+                                                                                                     d.BeginInvoke(Sub()
+                                                                                                                       Click(d, "Apply") : Click(d, "Close")
+                                                                                                                   End Sub)
+                                                                                                     Return True
+                                                                                                 End Function)
+                           Assert.True(Entities(0).rewind And Entities(0).ExInterArrival.Expression = arrivals)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Waiting time as response, the clerks (1 or 2) as control, Simulate, then Design and Run: the clerks are significant.</summary>
+    <Fact>
+    Public Sub DesignAfterSimulateFindsTheControlSignificant()
+        Dim design = Path.Combine(Dir, "SlipDesign.txt"), results = Path.Combine(Dir, "SlipResults.txt")
+        WithMainWindow(Sub(f)
+                           File.Delete(design) : File.Delete(results)
+                           Run(f, Model("Slip", "EXPO(4)", "UNIF(1, 3)", runLength:=2000), Sub()
+                                                                                             f.MenuItem23.PerformClick() : f.MenuItem24.PerformClick()
+                                                                                             f.MenuItem20.PerformClick() : f.MenuItem25.PerformClick()
+                                                                                         End Sub, results & "|" & design, AddressOf Experiment)
+                           Assert.InRange(Number(File.ReadAllText(design), "Clerk +\S+ +\S+ +\S+ +([\d.]+)"), 0, 0.05)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Answers the Experiment forms as RunTests' experiment test does (RunTests keeps its answerer private).</summary>
+    Private Shared Function Experiment(ByVal d As Form) As Boolean
+        If TypeOf d Is ResponseFrm Then
+            Dim r = CType(d, ResponseFrm)
+            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
+            r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf("Waiting Time")
+            Click(d, "Apply")
+        ElseIf TypeOf d Is ControlsFrm Then
+            CType(d, ControlsFrm).ListBox1.SelectedItem = "Clerk"
+            d.BeginInvoke(Sub() Click(d, "Apply"))
+        ElseIf TypeOf d Is ControlLevelsFrm Then
+            Dim l = CType(d, ControlLevelsFrm)
+            l.txtLo0.Text = "1" : l.txtHi0.Text = "2" : l.chbx0.Checked = True
+            Click(d, "Apply")
+        Else
+            Return False
+        End If
+        Return True
+    End Function
+End Class
