@@ -131,7 +131,7 @@ Partial Class Form1
         Me.lblStart.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblStart.Location = New System.Drawing.Point(0, 320)
         Me.lblStart.Name = "lblStart"
-        Me.lblStart.Size = New System.Drawing.Size(64, 16)
+        Me.lblStart.Size = New System.Drawing.Size(64, 20)
         Me.lblStart.TabIndex = 9
         '
         'lblEnd
@@ -139,7 +139,7 @@ Partial Class Form1
         Me.lblEnd.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblEnd.Location = New System.Drawing.Point(216, 320)
         Me.lblEnd.Name = "lblEnd"
-        Me.lblEnd.Size = New System.Drawing.Size(64, 16)
+        Me.lblEnd.Size = New System.Drawing.Size(64, 20)
         Me.lblEnd.TabIndex = 10
         Me.lblEnd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '

@@ -41,7 +41,7 @@ Partial Class AboutFrm
         Me.Label1.Font = New System.Drawing.Font("Courier New", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.Location = New System.Drawing.Point(32, 8)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(176, 16)
+        Me.Label1.Size = New System.Drawing.Size(176, 20)
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Simulation Wizard"
         '

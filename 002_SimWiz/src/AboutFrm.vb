@@ -9,8 +9,8 @@ Public Class AboutFrm
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        ' No existence check; Notepad is handed the path as it stands.
+        ' No existence check; the viewer is handed the path as it stands.
         Dim FullName As String = DirectoryOfExe & "\SimWizEULA.txt"
-        Process.Start("notepad.exe", FullName)
+        openWrittenFile(FullName)
     End Sub
 End Class

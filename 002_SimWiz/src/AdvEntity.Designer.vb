@@ -128,7 +128,7 @@ Partial Class AdvEntity
         '
         Me.Bperarr.Location = New System.Drawing.Point(184, 80)
         Me.Bperarr.Name = "Bperarr"
-        Me.Bperarr.Size = New System.Drawing.Size(32, 20)
+        Me.Bperarr.Size = New System.Drawing.Size(32, 22)
         Me.Bperarr.TabIndex = 9
         Me.Bperarr.Text = "Yes"
         '
@@ -136,7 +136,7 @@ Partial Class AdvEntity
         '
         Me.Bmaxarr.Location = New System.Drawing.Point(184, 104)
         Me.Bmaxarr.Name = "Bmaxarr"
-        Me.Bmaxarr.Size = New System.Drawing.Size(32, 20)
+        Me.Bmaxarr.Size = New System.Drawing.Size(32, 22)
         Me.Bmaxarr.TabIndex = 10
         Me.Bmaxarr.Text = "Yes"
         '
@@ -144,7 +144,7 @@ Partial Class AdvEntity
         '
         Me.B1stcreat.Location = New System.Drawing.Point(184, 56)
         Me.B1stcreat.Name = "B1stcreat"
-        Me.B1stcreat.Size = New System.Drawing.Size(32, 20)
+        Me.B1stcreat.Size = New System.Drawing.Size(32, 22)
         Me.B1stcreat.TabIndex = 11
         Me.B1stcreat.Text = "Yes"
         '
@@ -177,7 +177,7 @@ Partial Class AdvEntity
         '
         Me.Battrval.Location = New System.Drawing.Point(184, 32)
         Me.Battrval.Name = "Battrval"
-        Me.Battrval.Size = New System.Drawing.Size(32, 20)
+        Me.Battrval.Size = New System.Drawing.Size(32, 22)
         Me.Battrval.TabIndex = 17
         Me.Battrval.Text = "Yes"
         '

@@ -66,7 +66,7 @@ Partial Public Class BoxAlignFrm
         '
         Me.btn2Right.Location = New System.Drawing.Point(128, 48)
         Me.btn2Right.Name = "btn2Right"
-        Me.btn2Right.Size = New System.Drawing.Size(32, 16)
+        Me.btn2Right.Size = New System.Drawing.Size(32, 22)
         Me.btn2Right.TabIndex = 2
         Me.btn2Right.Text = "=>"
         '
@@ -74,7 +74,7 @@ Partial Public Class BoxAlignFrm
         '
         Me.btn2Left.Location = New System.Drawing.Point(128, 80)
         Me.btn2Left.Name = "btn2Left"
-        Me.btn2Left.Size = New System.Drawing.Size(32, 16)
+        Me.btn2Left.Size = New System.Drawing.Size(32, 22)
         Me.btn2Left.TabIndex = 3
         Me.btn2Left.Text = "<="
         '

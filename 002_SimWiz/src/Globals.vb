@@ -424,7 +424,7 @@ Module Globals
         allButtons(3).siz = New Size(40, 24)
         'button = set entity initiate
         allButtons(4).loc = New Point(176, 0)
-        allButtons(4).siz = New Size(136, 20)
+        allButtons(4).siz = New Size(136, 22)
         'buton = new data
         allButtons(5).loc = New Point(8, 32)
         allButtons(5).siz = New Size(40, 24)

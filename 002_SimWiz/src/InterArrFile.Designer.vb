@@ -166,7 +166,7 @@ Partial Public Class InterArrFile
         '
         Me.Bperarr.Location = New System.Drawing.Point(184, 136)
         Me.Bperarr.Name = "Bperarr"
-        Me.Bperarr.Size = New System.Drawing.Size(32, 20)
+        Me.Bperarr.Size = New System.Drawing.Size(32, 22)
         Me.Bperarr.TabIndex = 9
         Me.Bperarr.Text = "Yes"
         '
@@ -174,7 +174,7 @@ Partial Public Class InterArrFile
         '
         Me.Bmaxarr.Location = New System.Drawing.Point(184, 160)
         Me.Bmaxarr.Name = "Bmaxarr"
-        Me.Bmaxarr.Size = New System.Drawing.Size(32, 20)
+        Me.Bmaxarr.Size = New System.Drawing.Size(32, 22)
         Me.Bmaxarr.TabIndex = 10
         Me.Bmaxarr.Text = "Yes"
         '
@@ -182,7 +182,7 @@ Partial Public Class InterArrFile
         '
         Me.B1stcreat.Location = New System.Drawing.Point(184, 112)
         Me.B1stcreat.Name = "B1stcreat"
-        Me.B1stcreat.Size = New System.Drawing.Size(32, 20)
+        Me.B1stcreat.Size = New System.Drawing.Size(32, 22)
         Me.B1stcreat.TabIndex = 11
         Me.B1stcreat.Text = "Yes"
         '
@@ -215,7 +215,7 @@ Partial Public Class InterArrFile
         '
         Me.Battrval.Location = New System.Drawing.Point(264, 8)
         Me.Battrval.Name = "Battrval"
-        Me.Battrval.Size = New System.Drawing.Size(64, 20)
+        Me.Battrval.Size = New System.Drawing.Size(64, 22)
         Me.Battrval.TabIndex = 17
         Me.Battrval.Text = "Browse..."
         '

@@ -254,11 +254,11 @@ Partial Public Class LayoutFrm
 
     End Sub
 
-    Private Sub LayoutFrm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub LayoutFrm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Load
 
         Dim loc As Drawing.Point
         Dim btnSize As Drawing.Size = btnSave.Size
-        loc = New Drawing.Point(Me.Size.Width - btnSize.Width, 0)
+        loc = New Drawing.Point(Me.ClientSize.Width - btnSize.Width, 0)
         If loc.X < 0 Then loc.X = 0
         btnSave.Location = loc
 

@@ -303,7 +303,7 @@ Module MsgBoxTexts
         ' registration key and returns False so the run stops.
         If (ReturnedValue = -15) And (VersionLetter = "0") Then ' the edition reached maximal size
             If MsgBox(extraMsgTxt(6) & vbCrLf & extraMsgTxt(7), MsgBoxStyle.OkCancel, MsgBoxHeads(9)) = MsgBoxResult.Ok Then
-                System.Diagnostics.Process.Start("https://www.regnow.com/softsell/nph-softsell.cgi?item=PRODUCT_ID")
+                openWrittenFile("https://www.regnow.com/softsell/nph-softsell.cgi?item=PRODUCT_ID")
                 Return False
             End If
         Else
@@ -364,7 +364,7 @@ Module MsgBoxTexts
             ' Information with OK and Cancel buttons. OK opens the page for buying a registration
             ' key.
             If MsgBox(OnePart(CInt(I)) & vbCrLf & extraMsgTxt(7), sty + 1, MsgBoxHeads(head)) = MsgBoxResult.Ok Then
-                System.Diagnostics.Process.Start("https://www.regnow.com/softsell/nph-softsell.cgi?item=PRODUCT_ID")
+                openWrittenFile("https://www.regnow.com/softsell/nph-softsell.cgi?item=PRODUCT_ID")
             End If
         Else
             MsgBox(OnePart(CInt(I)), sty, MsgBoxHeads(head))

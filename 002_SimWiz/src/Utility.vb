@@ -187,7 +187,7 @@ Module Utility
         Return mess
     End Function
     ''' <summary>
-    ''' Opens a file the program wrote with the program the system gives its kind. Mono's
+    ''' Opens a file the program wrote, or a link, with the program the system gives its kind. Mono's
     ''' Process.Start finds xdg-open for a file but never runs it ("Access denied"), so on Linux
     ''' xdg-open is started itself.
     ''' </summary>

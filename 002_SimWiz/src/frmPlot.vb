@@ -36,11 +36,11 @@ Partial Public Class frmPlot
         parentClass.drawPlot(e.Graphics, Me.ClientSize, True)
     End Sub
 
-    Private Sub frmPlot_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmPlot_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Load
         ' Keeps the label and button in the top strip. At width 400 the button sits at 352 and the
         ' label is 344 wide. Invalidate repaints the plot at the new client size.
         Label1.Size = New Size(Me.ClientSize.Width - 56, 16)
-        Button1.Location = New Point(Me.ClientSize.Width - 48, 0)
+        Button1.Location = New Point(Me.ClientSize.Width - Button1.Width, 0)
         Me.Invalidate()
     End Sub
 End Class
