@@ -51,24 +51,4 @@ Public Class ExperimentSlipTests
                            Assert.InRange(Number(File.ReadAllText(design), "Clerk +\S+ +\S+ +\S+ +([\d.]+)"), 0, 0.05)
                        End Sub)
     End Sub
-
-    ''' <summary>Answers the Experiment forms as RunTests' experiment test does (RunTests keeps its answerer private).</summary>
-    Private Shared Function Experiment(ByVal d As Form) As Boolean
-        If TypeOf d Is ResponseFrm Then
-            Dim r = CType(d, ResponseFrm)
-            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
-            r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf("Waiting Time")
-            Click(d, "Apply")
-        ElseIf TypeOf d Is ControlsFrm Then
-            CType(d, ControlsFrm).ListBox1.SelectedItem = "Clerk"
-            d.BeginInvoke(Sub() Click(d, "Apply"))
-        ElseIf TypeOf d Is ControlLevelsFrm Then
-            Dim l = CType(d, ControlLevelsFrm)
-            l.txtLo0.Text = "1" : l.txtHi0.Text = "2" : l.chbx0.Checked = True
-            Click(d, "Apply")
-        Else
-            Return False
-        End If
-        Return True
-    End Function
 End Class

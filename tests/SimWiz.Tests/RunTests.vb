@@ -140,7 +140,7 @@ Public Class RunTests
     End Sub
 
     ''' <summary>Answers the response, controls and levels forms of the Experiment menu.</summary>
-    Private Shared Function Experiment(ByVal d As Form) As Boolean
+    Friend Shared Function Experiment(ByVal d As Form) As Boolean
         If TypeOf d Is ResponseFrm Then
             Dim r = CType(d, ResponseFrm)
             r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
