@@ -189,11 +189,14 @@ Module Utility
     ''' <summary>
     ''' Opens a file the program wrote, or a link, with the program the system gives its kind. Mono's
     ''' Process.Start finds xdg-open for a file but never runs it ("Access denied"), so on Linux
-    ''' xdg-open is started itself.
+    ''' xdg-open is started itself; where it is not installed, nothing opens.
     ''' </summary>
     Public Sub openWrittenFile(ByVal fileName As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
-            Process.Start("xdg-open", """" & fileName.Replace("\", "/") & """")
+            Try
+                Process.Start("xdg-open", """" & fileName.Replace("\", "/") & """")
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
         Else
             Process.Start(fileName)
         End If

@@ -11,7 +11,7 @@ Public Class WindowTests
 
     ''' <summary>
     ''' Help > About > License hands the licence to the viewer (xdg-open, which finds no display and
-    ''' ends at once) and returns; About's Close still closes it.
+    ''' ends at once, or none where it is not installed) and returns; About's Close still closes it.
     ''' </summary>
     <Fact>
     Public Sub LicenseReturnsAndAboutStaysUsable()
