@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Threading.Tasks
 Imports SimWiz
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -19,5 +20,21 @@ Public Module MainWindow
                       body(f)
                   End Using
               End Sub)
+    End Sub
+
+    ''' <summary>WithMainWindow, failing after the given seconds instead of hanging the suite.</summary>
+    Public Sub Within(ByVal seconds As Integer, ByVal body As Action(Of Form1))
+        Assert.True(Task.Run(Sub() WithMainWindow(body)).Wait(seconds * 1000), "the window hangs")
+    End Sub
+
+    ''' <summary>Runs act with no display, so the viewer the program opens (xdg-open) ends at once in its own process.</summary>
+    Public Sub WithoutDisplay(ByVal act As Action)
+        Dim display = Environment.GetEnvironmentVariable("DISPLAY")
+        Environment.SetEnvironmentVariable("DISPLAY", Nothing)
+        Try
+            act()
+        Finally
+            Environment.SetEnvironmentVariable("DISPLAY", display)
+        End Try
     End Sub
 End Module

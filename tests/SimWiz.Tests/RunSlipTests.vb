@@ -1,33 +1,23 @@
 Imports System.Drawing
 Imports System.IO
-Imports System.Threading
 Imports SimWiz
 
 ''' <summary>Slips of a run seen by a new user (issue 13): a hang, an empty animation, a locked window.</summary>
 Public Class RunSlipTests
     ''' <summary>
     ''' Data of Entities > Apply > Entity Parameters > Expression Builder: Apply on "(2 + 3" shows
-    ''' the syntax error. The window runs on a thread of its own, so a hang fails the test.
+    ''' the syntax error. A hang fails the test (Within).
     ''' </summary>
     <Fact>
     Public Sub ExpressionBuilderShowsASyntaxErrorOnABlank()
-        Dim reason As String = Nothing, failure As Exception = Nothing
+        Dim reason As String = Nothing
         Dim apply = Sub(f As Form1)
                         f.MenuItem12.PerformClick()
                         moveR.Checked = True
                         f.ListBox1.SelectedIndex = 0 : f.ListBox2.SelectedIndex = 0
                         f.ButtonApply.PerformClick()
                     End Sub
-        Dim t As New Thread(Sub()
-                                Try
-                                    WithMainWindow(Sub(f) RunTests.Run(f, RunTests.Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() apply(f), forms:=Function(d) Builder(d, reason)))
-                                Catch ex As Exception
-                                    failure = ex
-                                End Try
-                            End Sub) With {.IsBackground = True}
-        t.Start()
-        If Not t.Join(60000) Then t.Abort() : Assert.Fail("Apply on ""(2 + 3"" never returned")
-        Assert.Null(failure)
+        Within(60, Sub(f) RunTests.Run(f, RunTests.Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() apply(f), forms:=Function(d) Builder(d, reason)))
         Assert.Equal("Missing ')'", reason)
     End Sub
 

@@ -25,28 +25,26 @@ Public Class RunTests
 
     ''' <summary>
     ''' Opens the model and runs act with its dialogs answered: forms first, else each file dialog
-    ''' takes the next of saveTo's files (split at "|"), a message box gets OK or Yes. The viewer the program opens (xdg-open) gets no display, so it
-    ''' ends at once in its own process. Returns the dialogs' texts.
+    ''' takes the next of saveTo's files (split at "|"), a message box gets OK or Yes. It runs
+    ''' without a display (WithoutDisplay). Returns the dialogs' texts.
     ''' </summary>
     Friend Shared Function Run(ByVal f As Form1, ByVal file As String, ByVal act As Action, Optional ByVal saveTo As String = Nothing, Optional ByVal forms As Func(Of Form, Boolean) = Nothing) As List(Of String)
-        Dim display = Environment.GetEnvironmentVariable("DISPLAY")
-        Environment.SetEnvironmentVariable("DISPLAY", Nothing)
         Dim files As New Queue(Of String)(If(saveTo, "").Split("|"c))
-        Try
-            LoadModel(file, False)
-            Return Answering(act, Sub(d)
-                                      If forms IsNot Nothing AndAlso forms(d) Then Return
-                                      Dim box = FindBox(d)
-                                      If box Is Nothing Then
-                                          If Not Click(d, "OK") Then Click(d, "Yes")
-                                      Else
-                                          box.Text = files.Dequeue()
-                                          If Not Click(d, "Save") Then Click(d, "Open")
-                                      End If
-                                  End Sub)
-        Finally
-            Environment.SetEnvironmentVariable("DISPLAY", display)
-        End Try
+        Dim seen As List(Of String) = Nothing
+        WithoutDisplay(Sub()
+                           LoadModel(file, False)
+                           seen = Answering(act, Sub(d)
+                                                     If forms IsNot Nothing AndAlso forms(d) Then Return
+                                                     Dim box = FindBox(d)
+                                                     If box Is Nothing Then
+                                                         If Not Click(d, "OK") Then Click(d, "Yes")
+                                                     Else
+                                                         box.Text = files.Dequeue()
+                                                         If Not Click(d, "Save") Then Click(d, "Open")
+                                                     End If
+                                                 End Sub)
+                       End Sub)
+        Return seen
     End Function
 
     Private Shared Function FindBox(ByVal c As Control) As Control

@@ -1,38 +1,28 @@
 Imports System.IO
-Imports System.Threading.Tasks
 Imports SimWiz
 
 ''' <summary>Windows as Mono shows them: the licence link, and buttons placed from the window's size.</summary>
 Public Class WindowTests
-    ''' <summary>WithMainWindow, failing after two minutes instead of hanging the suite.</summary>
-    Private Shared Sub Within(ByVal body As Action(Of Form1))
-        Assert.True(Task.Run(Sub() WithMainWindow(body)).Wait(120000), "the window hangs")
-    End Sub
-
     ''' <summary>
     ''' Help > About > License hands the licence to the viewer (xdg-open, which finds no display and
     ''' ends at once, or none where it is not installed) and returns; About's Close still closes it.
     ''' </summary>
     <Fact>
     Public Sub LicenseReturnsAndAboutStaysUsable()
-        Within(Sub(f)
-                   Dim failure As Exception = Nothing
-                   Dim display = Environment.GetEnvironmentVariable("DISPLAY")
-                   Environment.SetEnvironmentVariable("DISPLAY", Nothing)
-                   Try
-                       Dim shown = Answering(Sub() f.MenuItem39.PerformClick(), Sub(d)
-                                                                                     Try
-                                                                                         Click(d, "License")
-                                                                                     Catch ex As Exception
-                                                                                         failure = ex
-                                                                                     End Try
-                                                                                     Click(d, "Close")
-                                                                                 End Sub)
-                       Assert.Equal({"About SimWiz"}, shown)
-                   Finally
-                       Environment.SetEnvironmentVariable("DISPLAY", display)
-                   End Try
-                   Assert.Null(failure)
+        Within(120, Sub(f)
+                        Dim failure As Exception = Nothing
+                        WithoutDisplay(Sub()
+                                           Dim shown = Answering(Sub() f.MenuItem39.PerformClick(), Sub(d)
+                                                                                                         Try
+                                                                                                             Click(d, "License")
+                                                                                                         Catch ex As Exception
+                                                                                                             failure = ex
+                                                                                                         End Try
+                                                                                                         Click(d, "Close")
+                                                                                                     End Sub)
+                                           Assert.Equal({"About SimWiz"}, shown)
+                                       End Sub)
+                        Assert.Null(failure)
                End Sub)
     End Sub
 
@@ -42,21 +32,21 @@ Public Class WindowTests
     ''' </summary>
     <Fact>
     Public Sub MoreObjectsAndPlotSaveLieInsideTheirWindows()
-        Within(Sub(f)
-                   DisplayF = Nothing
-                   f.MenuItem10.PerformClick()
-                   Application.DoEvents()
-                   Assert.True(DisplayF.ClientRectangle.Contains(DisplayF.btnSave.Bounds), DisplayF.btnSave.Bounds.ToString())
-                   Dim file = RunTests.Model("Plotted", "EXPO(4)", "UNIF(1, 3)", runLength:=100)
-                   System.IO.File.AppendAllText(file, "Miscellaneous Operations" & vbCrLf & " Service: at exit plot (TNOW) vs. (TNOW)" & vbCrLf)
-                   Dim results = Path.Combine(RunTests.Dir, "PlottedResults.txt")
-                   System.IO.File.Delete(results)
-                   RunTests.Run(f, file, Sub() f.MenuItem20.PerformClick(), results)
-                   Dim plot = Application.OpenForms.OfType(Of frmPlot)().Single()
-                   Assert.True(plot.ClientRectangle.Contains(plot.Button1.Bounds), plot.Button1.Bounds.ToString())
-                   plot.Close()
-                   DisplayF.Close()
-                   DisplayF = Nothing
-               End Sub)
+        Within(120, Sub(f)
+                        DisplayF = Nothing
+                        f.MenuItem10.PerformClick()
+                        Application.DoEvents()
+                        Assert.True(DisplayF.ClientRectangle.Contains(DisplayF.btnSave.Bounds), DisplayF.btnSave.Bounds.ToString())
+                        Dim file = RunTests.Model("Plotted", "EXPO(4)", "UNIF(1, 3)", runLength:=100)
+                        System.IO.File.AppendAllText(file, "Miscellaneous Operations" & vbCrLf & " Service: at exit plot (TNOW) vs. (TNOW)" & vbCrLf)
+                        Dim results = Path.Combine(RunTests.Dir, "PlottedResults.txt")
+                        System.IO.File.Delete(results)
+                        RunTests.Run(f, file, Sub() f.MenuItem20.PerformClick(), results)
+                        Dim plot = Application.OpenForms.OfType(Of frmPlot)().Single()
+                        Assert.True(plot.ClientRectangle.Contains(plot.Button1.Bounds), plot.Button1.Bounds.ToString())
+                        plot.Close()
+                        DisplayF.Close()
+                        DisplayF = Nothing
+                    End Sub)
     End Sub
 End Class
