@@ -22,8 +22,10 @@ Public Class ResourceQuantity
             D.ExDuration.Expression = txtDuration.Text
             D.durationFromFile = False
         Else
-            ' If the file name is rejected, nothing is written to D and the dialog stays open.
-            If Not NameInventory.isNewNameOK(txtFile.Text, NameInventory.varKinds.inFile, "", False, False) Then
+            ' If the file name is rejected, nothing is written to D and the dialog stays open. A
+            ' name already known (errorString left empty) is taken.
+            Dim errorString As String = ""
+            If Not NameInventory.isNewNameOK(txtFile.Text, NameInventory.varKinds.inFile, errorString, False, False) And errorString <> "" Then
                 MsgBox(MsgBoxTexts.shortMsg(17), MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
                 Exit Sub
             End If

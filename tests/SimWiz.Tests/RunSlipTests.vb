@@ -74,6 +74,41 @@ Public Class RunSlipTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Times and Resources: Service reads its durations from a file. Quantities and Times > Apply
+    ''' with 2 Clerks takes that file with no message, and Service needs 2 Clerks (issue 17).
+    ''' </summary>
+    <Fact>
+    Public Sub QuantitiesAndTimesTakesTheDelaysOwnFile()
+        Dim times = Path.Combine(RunTests.Dir, "Times.txt")
+        Within(60, Sub(f)
+                       Dim seen = RunTests.Run(f, RunTests.Model("FromFile", "EXPO(4)", "read from " & times & " (on endfile reread from beginning)"),
+                                               Sub()
+                                                   f.MenuItem12.PerformClick()
+                                                   f.ListBox1.SelectedIndex = f.ListBox1.Items.IndexOf("Clerk")
+                                                   f.ListBox2.SelectedIndex = f.ListBox2.Items.IndexOf("Service")
+                                                   f.ButtonApply.PerformClick()
+                                               End Sub,
+                                               forms:=Function(d)
+                                                          If TypeOf d Is GoToStep Then
+                                                              CType(d, GoToStep).ListBox1.SelectedItem = stepTitle(StepKind.ResourceDef)
+                                                          ElseIf TypeOf d Is ResourceQuantity Then
+                                                              CType(d, ResourceQuantity).txtBxRes1.Text = "2"
+                                                              ' A refused file leaves the dialog open; it is closed so the test ends.
+                                                              d.BeginInvoke(Sub()
+                                                                                Click(d, "Apply")
+                                                                                d.Close()
+                                                                            End Sub)
+                                                          Else
+                                                              Return False
+                                                          End If
+                                                          Return True
+                                                      End Function)
+                       Assert.DoesNotContain(MsgBoxTexts.shortMsg(17), seen)
+                       Assert.Equal(2, delayClassByName("Service").NeededResources(0).Quant)
+                   End Sub)
+    End Sub
+
     ''' <summary>Run > Simulate with a missing inter-arrival file: the program's message, and the menus come back.</summary>
     <Fact>
     Public Sub MissingArrivalFileIsReported()
