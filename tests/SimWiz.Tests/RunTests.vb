@@ -57,6 +57,14 @@ Public Class RunTests
         Return Nothing
     End Function
 
+    ''' <summary>Run > Simulate on the one-server model with these times; returns the results report it saves.</summary>
+    Private Shared Function Simulate(ByVal f As Form1, ByVal name As String, ByVal arrival As String, ByVal service As String) As String
+        Dim results = Path.Combine(Dir, name & "Results.txt")
+        System.IO.File.Delete(results)
+        Run(f, Model(name, arrival, service), Sub() f.MenuItem20.PerformClick(), results)
+        Return System.IO.File.ReadAllText(results)
+    End Function
+
     Friend Shared Function Number(ByVal report As String, ByVal pattern As String) As Double
         Return Double.Parse(Regex.Match(report, pattern).Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
     End Function
@@ -67,11 +75,8 @@ Public Class RunTests
     ''' </summary>
     <Fact>
     Public Sub SimulateWritesAResultsReportThatFitsTheModel()
-        Dim results = Path.Combine(Dir, "OneResults.txt")
         WithMainWindow(Sub(f)
-                           System.IO.File.Delete(results)
-                           Run(f, Model("One", "EXPO(4)", "UNIF(1, 3)"), Sub() f.MenuItem20.PerformClick(), results)
-                           Dim report = System.IO.File.ReadAllText(results)
+                           Dim report = Simulate(f, "One", "EXPO(4)", "UNIF(1, 3)")
                            Dim entries = Number(report, "Customer +(\d+) ")
                            Assert.InRange(entries, 2250, 2750)
                            Assert.InRange(entries - Number(report, "Customer +\d+ +(\d+)"), 0, 2)
@@ -83,11 +88,8 @@ Public Class RunTests
     ''' <summary>NORM and EXPO times (through invF): arrivals every 5, service NORM(3, 0.5), 60% busy.</summary>
     <Fact>
     Public Sub SimulatesNormalAndExponentialTimes()
-        Dim results = Path.Combine(Dir, "NormResults.txt")
         WithMainWindow(Sub(f)
-                           System.IO.File.Delete(results)
-                           Run(f, Model("Norm", "EXPO(5)", "NORM(3, 0.5)"), Sub() f.MenuItem20.PerformClick(), results)
-                           Dim report = System.IO.File.ReadAllText(results)
+                           Dim report = Simulate(f, "Norm", "EXPO(5)", "NORM(3, 0.5)")
                            Assert.InRange(Number(report, "Customer +(\d+) "), 1800, 2200)
                            Assert.InRange(Number(report, "Clerk +([\d.]+)"), 52, 68)
                        End Sub)
