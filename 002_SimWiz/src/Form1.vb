@@ -320,6 +320,7 @@ Public Class Form1
     Private Sub btnGo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGo.Click
         animation = animationGrade.simple
         aniUserStopOn = False
+        aniMomentaryStopOn = True
         ' Lets a run that waits for the next step go on.
         aniFlip = Not aniFlop
     End Sub
@@ -340,6 +341,7 @@ Public Class Form1
         aniFastPressed = True
         animation = animationGrade.none
         animateEntityMove = False
+        aniMomentaryStopOn = False
         aniFlip = Not aniFlop
     End Sub
 

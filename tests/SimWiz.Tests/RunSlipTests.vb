@@ -45,34 +45,61 @@ Public Class RunSlipTests
 
     ''' <summary>
     ''' Run > Animate on a copy of the example Super00: the layout picture shows entity squares in
-    ''' the entity's colour. End stops the run when they are seen, or after 30 seconds.
+    ''' the entity's colour.
     ''' </summary>
     <Fact>
     Public Sub AnimationDrawsTheEntities()
         Dim model = Path.Combine(Directory.CreateDirectory(RunTests.Dir).FullName, "Super00.swm")
         System.IO.File.Copy(Path.Combine(ExeFolder, "Examples", "Super00.swm"), model, True)
-        WithMainWindow(Sub(f)
-                           DisplayF = Nothing
-                           Dim seen As Boolean = False, stopAt = Now.AddSeconds(30)
-                           Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
-                           AddHandler tmr.Tick, Sub()
-                                                    If animation <> animationGrade.simple Then Return
-                                                    Using bmp As New Bitmap(DisplayF.Width, DisplayF.Height)
-                                                        DisplayF.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
-                                                        For x = 0 To bmp.Width - 1
-                                                            For y = 0 To bmp.Height - 1
-                                                                If bmp.GetPixel(x, y).ToArgb() = Entities(0).entityColor.ToArgb() Then seen = True
-                                                            Next
-                                                        Next
-                                                    End Using
-                                                    If seen OrElse Now > stopAt Then f.btnEnd.PerformClick()
-                                                End Sub
-                           tmr.Start()
-                           RunTests.Run(f, model, Sub() f.MenuItem21.PerformClick())
-                           tmr.Stop()
-                           Assert.True(seen, "no entity square in the layout window")
-                       End Sub)
+        WithMainWindow(Sub(f) Assert.True(Animate(f, model, Function() Shows(New Rectangle(Point.Empty, DisplayF.Size))), "no entity square in the layout window"))
     End Sub
+
+    ''' <summary>
+    ''' Run > Animate and Go on the one-server model: between moves, the Service box shows the
+    ''' customer's square while it is served (issue 20).
+    ''' </summary>
+    <Fact>
+    Public Sub GoHoldsTheCustomerInService()
+        WithMainWindow(Sub(f) Assert.True(Animate(f, RunTests.Model("Animated", "5", "4"),
+                                                  Function()
+                                                      ' Go again at each look: a run that has not yet begun clears it.
+                                                      f.btnGo.PerformClick()
+                                                      Dim service = delayClassByName("Service")
+                                                      Return Not animateEntityMove AndAlso Shows(New Rectangle(service.getX, service.getY, service.getW, service.getH))
+                                                  End Function), "no square in the Service box"))
+    End Sub
+
+    ''' <summary>
+    ''' Run > Animate on the model; every 0.2 s of the run, looks. End stops the run when the look
+    ''' sees what it seeks, or after 30 seconds. Returns whether it was seen.
+    ''' </summary>
+    Private Shared Function Animate(ByVal f As Form1, ByVal model As String, ByVal look As Func(Of Boolean)) As Boolean
+        DisplayF = Nothing
+        Dim seen As Boolean = False, stopAt = Now.AddSeconds(30)
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tmr.Tick, Sub()
+                                 If animation <> animationGrade.simple Then Return
+                                 seen = seen OrElse look()
+                                 If seen OrElse Now > stopAt Then f.btnEnd.PerformClick()
+                             End Sub
+        tmr.Start()
+        RunTests.Run(f, model, Sub() f.MenuItem21.PerformClick())
+        tmr.Stop()
+        Return seen
+    End Function
+
+    ''' <summary>Whether the layout window, drawn now, has the first entity's colour inside the area.</summary>
+    Private Shared Function Shows(ByVal area As Rectangle) As Boolean
+        Using bmp As New Bitmap(DisplayF.Width, DisplayF.Height)
+            DisplayF.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            For x = area.Left To area.Right - 1
+                For y = area.Top To area.Bottom - 1
+                    If bmp.GetPixel(x, y).ToArgb() = Entities(0).entityColor.ToArgb() Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
 
     ''' <summary>
     ''' Times and Resources: Service reads its durations from a file. Quantities and Times > Apply

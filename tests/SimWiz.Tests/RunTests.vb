@@ -19,6 +19,7 @@ Public Class RunTests
             "Data of Entities", "===", " Customer: interarrival time is " & arrival, "",
             "Data of Delays", "===", " Service: duration is " & service, "",
             "Data of Resources", "===", " Clerk: number of available units is 1", "",
+            "Graphical Representation - Location of Delays", "===", " Line: X=20, Y=40 F=1", " Service: X=140, Y=40 F=1", "",
             "Simulate model up to:", "===", " " & runLength & " time units 1 times and warm-up 0", ""}))
         Return file
     End Function
