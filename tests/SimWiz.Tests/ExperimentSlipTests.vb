@@ -7,12 +7,10 @@ Public Class ExperimentSlipTests
     ''' <summary>Arrivals every 5, durations 4 from a one-line file reread at its end: the clerk is 80% busy.</summary>
     <Fact>
     Public Sub DurationFileWithRereadDrivesTheRun()
-        Dim durations = Path.Combine(Dir, "Fours.txt"), results = Path.Combine(Dir, "RereadResults.txt")
+        Dim durations = Path.Combine(Dir, "Fours.txt")
         WithMainWindow(Sub(f)
                            File.WriteAllText(durations, "4" & vbCrLf)
-                           File.Delete(results)
-                           Run(f, Model("Reread", "5", "read from " & durations & " (on endfile reread from beginning)"), Sub() f.MenuItem20.PerformClick(), results)
-                           Assert.InRange(Number(File.ReadAllText(results), "Clerk +([\d.]+)"), 78, 82)
+                           Assert.InRange(Number(RunTests.Simulate(f, "Reread", "5", "read from " & durations & " (on endfile reread from beginning)"), "Clerk +([\d.]+)"), 78, 82)
                        End Sub)
     End Sub
 

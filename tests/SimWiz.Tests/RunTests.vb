@@ -59,7 +59,7 @@ Public Class RunTests
     End Function
 
     ''' <summary>Run > Simulate on the one-server model with these times; returns the results report it saves.</summary>
-    Private Shared Function Simulate(ByVal f As Form1, ByVal name As String, ByVal arrival As String, ByVal service As String) As String
+    Friend Shared Function Simulate(ByVal f As Form1, ByVal name As String, ByVal arrival As String, ByVal service As String) As String
         Dim results = Path.Combine(Dir, name & "Results.txt")
         System.IO.File.Delete(results)
         Run(f, Model(name, arrival, service), Sub() f.MenuItem20.PerformClick(), results)
