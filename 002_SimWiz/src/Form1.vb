@@ -342,6 +342,7 @@ Public Class Form1
         animation = animationGrade.none
         animateEntityMove = False
         aniMomentaryStopOn = False
+        aniUserStopOn = False
         aniFlip = Not aniFlop
     End Sub
 

@@ -70,16 +70,32 @@ Public Class RunSlipTests
     End Sub
 
     ''' <summary>
-    ''' Run > Animate on the model; every 0.2 s of the run, looks. End stops the run when the look
-    ''' sees what it seeks, or after 30 seconds. Returns whether it was seen.
+    ''' Run > Animate on the one-server model, then Step and Fast forward: the run goes on by itself
+    ''' to the fast-forward limit, where simulate freezes it with the clock at the run length (issue 23).
+    ''' </summary>
+    <Fact>
+    Public Sub FastForwardAfterStepReachesTheLimit()
+        WithMainWindow(Sub(f) Assert.True(Animate(f, RunTests.Model("Stepped", "3", "4", runLength:=1000),
+                                                  Function()
+                                                      ' Pressed once the first customer is made: a run that has not yet begun clears them.
+                                                      If animation = animationGrade.simple AndAlso Entities(0).OurNumberCreatedSoFar > 0 Then
+                                                          f.btnStep.PerformClick()
+                                                          f.btnFast.PerformClick()
+                                                      End If
+                                                      Return animation = animationGrade.suspended AndAlso BasicEntityNet.getTime() >= 1000
+                                                  End Function), "the run did not reach the fast-forward limit"))
+    End Sub
+
+    ''' <summary>
+    ''' Run > Animate on the model; every 0.2 s while it animates or is frozen, looks. End stops the
+    ''' run when the look sees what it seeks, or after 30 seconds. Returns whether it was seen.
     ''' </summary>
     Private Shared Function Animate(ByVal f As Form1, ByVal model As String, ByVal look As Func(Of Boolean)) As Boolean
         DisplayF = Nothing
         Dim seen As Boolean = False, stopAt = Now.AddSeconds(30)
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 200}
         AddHandler tmr.Tick, Sub()
-                                 If animation <> animationGrade.simple Then Return
-                                 seen = seen OrElse look()
+                                 If animation <> animationGrade.none Then seen = seen OrElse look()
                                  If seen OrElse Now > stopAt Then f.btnEnd.PerformClick()
                              End Sub
         tmr.Start()
