@@ -21,7 +21,7 @@ namespace Arena {
         [DispIdAttribute(0x60030004)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.CompilerServices.SpecialName()]
-        double get_RunMaximumReplications();
+        int get_RunMaximumReplications();
         
         /// <summary>
         /// This shares DispId 0x60030004 with get_RunMaximumReplications above. The two must stay
@@ -47,7 +47,7 @@ namespace Arena {
         [DispIdAttribute(0x6003000A)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.CompilerServices.SpecialName()]
-        double get_IndexVariable();
+        int get_IndexVariable();
         
         /// <summary>
         /// Rate values are addressed by a one-dimensional index. RatesMaximum reports how many

@@ -16,11 +16,10 @@ namespace Arena
     {
         /// <summary>
         /// A get_ and a set_ marked SpecialName with the same DispId are the two halves of one COM
-        /// property. The getter returns double while the setter takes int, so a value written and
-        /// read back comes across as a double.
+        /// property.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1610743812)]
-        public virtual extern double get_RunMaximumReplications();
+        public virtual extern int get_RunMaximumReplications();
         /// <summary>
         /// This shares DispId 1610743812 with the getter above. If either DispId changes, the two
         /// accessors stop addressing the same COM property.
@@ -33,7 +32,7 @@ namespace Arena
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1610743816)]
         public virtual extern int RunCurrentReplication();
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1610743818)]
-        public virtual extern double get_IndexVariable();
+        public virtual extern int get_IndexVariable();
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1610743820)]
         public virtual extern double get_RateValue([In] int index);
         [MethodImpl(MethodImplOptions.InternalCall), SpecialName, DispId(1610743821)]
