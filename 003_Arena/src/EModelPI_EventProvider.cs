@@ -52,12 +52,12 @@ namespace Arena
         /// </summary>
         public void add_RealTimeGetMaxTimeAdvance(EModelPI_RealTimeGetMaxTimeAdvanceEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
                 // Monitor.Enter with the ref flag lets finally release the lock only if it was
                 // actually taken.
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     // Connects lazily on the first subscription, and again after the last one was
@@ -79,7 +79,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -94,10 +94,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeGetMaxTimeAdvance(EModelPI_RealTimeGetMaxTimeAdvanceEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 // count is read before any removal, so in the 1 < count test below it still holds
                 // the size before removal. A value of 1 there means the helper just removed was
                 // the last one for any event.
@@ -140,7 +140,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -154,10 +154,10 @@ namespace Arena
         /// </summary>
         public void add_RealTimeInitializeMaxTimeAdvance(EModelPI_RealTimeInitializeMaxTimeAdvanceEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -171,7 +171,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -185,10 +185,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeInitializeMaxTimeAdvance(EModelPI_RealTimeInitializeMaxTimeAdvanceEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -215,7 +215,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -228,10 +228,10 @@ namespace Arena
         /// </summary>
         public void add_SimanError(EModelPI_SimanErrorEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -245,7 +245,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -258,10 +258,10 @@ namespace Arena
         /// </summary>
         public void remove_SimanError(EModelPI_SimanErrorEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -288,7 +288,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -301,10 +301,10 @@ namespace Arena
         /// </summary>
         public void add_RealTimeTerminate(EModelPI_RealTimeTerminateEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -318,7 +318,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -331,10 +331,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeTerminate(EModelPI_RealTimeTerminateEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -361,7 +361,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -374,10 +374,10 @@ namespace Arena
         /// </summary>
         public void add_RealTimeReceive(EModelPI_RealTimeReceiveEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -391,7 +391,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -404,10 +404,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeReceive(EModelPI_RealTimeReceiveEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -434,7 +434,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -447,10 +447,10 @@ namespace Arena
         /// </summary>
         public void add_RealTimeSend(EModelPI_RealTimeSendEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -464,7 +464,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -477,10 +477,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeSend(EModelPI_RealTimeSendEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -507,7 +507,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -520,10 +520,10 @@ namespace Arena
         /// </summary>
         public void add_RealTimeInitialize(EModelPI_RealTimeInitializeEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -537,7 +537,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -550,10 +550,10 @@ namespace Arena
         /// </summary>
         public void remove_RealTimeInitialize(EModelPI_RealTimeInitializeEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -580,7 +580,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -593,10 +593,10 @@ namespace Arena
         /// </summary>
         public void add_UserRule(EModelPI_UserRuleEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -610,7 +610,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -623,10 +623,10 @@ namespace Arena
         /// </summary>
         public void remove_UserRule(EModelPI_UserRuleEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -653,7 +653,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -666,10 +666,10 @@ namespace Arena
         /// </summary>
         public void add_UserFunction(EModelPI_UserFunctionEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -683,7 +683,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -695,10 +695,10 @@ namespace Arena
         /// </summary>
         public void remove_UserFunction(EModelPI_UserFunctionEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -725,7 +725,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -738,10 +738,10 @@ namespace Arena
         /// </summary>
         public void add_UserContinuousEquations(EModelPI_UserContinuousEquationsEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -755,7 +755,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -768,10 +768,10 @@ namespace Arena
         /// </summary>
         public void remove_UserContinuousEquations(EModelPI_UserContinuousEquationsEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -798,7 +798,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -810,10 +810,10 @@ namespace Arena
         /// </summary>
         public void add_OnClearStatistics(EModelPI_OnClearStatisticsEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -827,7 +827,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -840,10 +840,10 @@ namespace Arena
         /// </summary>
         public void remove_OnClearStatistics(EModelPI_OnClearStatisticsEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -870,7 +870,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -882,10 +882,10 @@ namespace Arena
         /// </summary>
         public void add_OnFileClose(EModelPI_OnFileCloseEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -899,7 +899,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -912,10 +912,10 @@ namespace Arena
         /// </summary>
         public void remove_OnFileClose(EModelPI_OnFileCloseEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -942,7 +942,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -954,10 +954,10 @@ namespace Arena
         /// </summary>
         public void add_OnFileWrite(EModelPI_OnFileWriteEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -971,7 +971,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -984,10 +984,10 @@ namespace Arena
         /// </summary>
         public void remove_OnFileWrite(EModelPI_OnFileWriteEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1014,7 +1014,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1026,10 +1026,10 @@ namespace Arena
         /// </summary>
         public void add_OnFileRead(EModelPI_OnFileReadEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1043,7 +1043,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1056,10 +1056,10 @@ namespace Arena
         /// </summary>
         public void remove_OnFileRead(EModelPI_OnFileReadEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1086,7 +1086,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1098,10 +1098,10 @@ namespace Arena
         /// </summary>
         public void add_OnKeystroke(EModelPI_OnKeystrokeEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1115,7 +1115,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1127,10 +1127,10 @@ namespace Arena
         /// </summary>
         public void remove_OnKeystroke(EModelPI_OnKeystrokeEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1157,7 +1157,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1169,10 +1169,10 @@ namespace Arena
         /// </summary>
         public void add_RunBreak(EModelPI_RunBreakEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1186,7 +1186,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1199,10 +1199,10 @@ namespace Arena
         /// </summary>
         public void remove_RunBreak(EModelPI_RunBreakEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1229,7 +1229,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1241,10 +1241,10 @@ namespace Arena
         /// </summary>
         public void add_RunRestart(EModelPI_RunRestartEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1258,7 +1258,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1270,10 +1270,10 @@ namespace Arena
         /// </summary>
         public void remove_RunRestart(EModelPI_RunRestartEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1300,7 +1300,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1312,10 +1312,10 @@ namespace Arena
         /// </summary>
         public void add_RunFastForward(EModelPI_RunFastForwardEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1329,7 +1329,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1342,10 +1342,10 @@ namespace Arena
         /// </summary>
         public void remove_RunFastForward(EModelPI_RunFastForwardEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1372,7 +1372,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1384,10 +1384,10 @@ namespace Arena
         /// </summary>
         public void add_RunResume(EModelPI_RunResumeEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1401,7 +1401,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1414,10 +1414,10 @@ namespace Arena
         /// </summary>
         public void remove_RunResume(EModelPI_RunResumeEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1444,7 +1444,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1456,10 +1456,10 @@ namespace Arena
         /// </summary>
         public void add_RunPause(EModelPI_RunPauseEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1473,7 +1473,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1485,10 +1485,10 @@ namespace Arena
         /// </summary>
         public void remove_RunPause(EModelPI_RunPauseEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1515,7 +1515,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1527,10 +1527,10 @@ namespace Arena
         /// </summary>
         public void add_RunStep(EModelPI_RunStepEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1544,7 +1544,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1556,10 +1556,10 @@ namespace Arena
         /// </summary>
         public void remove_RunStep(EModelPI_RunStepEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1586,7 +1586,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1598,10 +1598,10 @@ namespace Arena
         /// </summary>
         public void add_RunEnd(EModelPI_RunEndEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1615,7 +1615,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1628,10 +1628,10 @@ namespace Arena
         /// </summary>
         public void remove_RunEnd(EModelPI_RunEndEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1658,7 +1658,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1670,10 +1670,10 @@ namespace Arena
         /// </summary>
         public void add_RunEndSimulation(EModelPI_RunEndSimulationEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1687,7 +1687,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1700,10 +1700,10 @@ namespace Arena
         /// </summary>
         public void remove_RunEndSimulation(EModelPI_RunEndSimulationEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1730,7 +1730,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1743,10 +1743,10 @@ namespace Arena
         /// </summary>
         public void add_RunEndReplication(EModelPI_RunEndReplicationEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1760,7 +1760,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1773,10 +1773,10 @@ namespace Arena
         /// </summary>
         public void remove_RunEndReplication(EModelPI_RunEndReplicationEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1803,7 +1803,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1815,10 +1815,10 @@ namespace Arena
         /// </summary>
         public void add_RunBeginReplication(EModelPI_RunBeginReplicationEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1832,7 +1832,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1845,10 +1845,10 @@ namespace Arena
         /// </summary>
         public void remove_RunBeginReplication(EModelPI_RunBeginReplicationEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1875,7 +1875,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1887,10 +1887,10 @@ namespace Arena
         /// </summary>
         public void add_RunBeginSimulation(EModelPI_RunBeginSimulationEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1904,7 +1904,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1916,10 +1916,10 @@ namespace Arena
         /// </summary>
         public void remove_RunBeginSimulation(EModelPI_RunBeginSimulationEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -1946,7 +1946,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1958,10 +1958,10 @@ namespace Arena
         /// </summary>
         public void add_RunBegin(EModelPI_RunBeginEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -1975,7 +1975,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -1987,10 +1987,10 @@ namespace Arena
         /// </summary>
         public void remove_RunBegin(EModelPI_RunBeginEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -2017,7 +2017,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -2029,10 +2029,10 @@ namespace Arena
         /// </summary>
         public void add_DocumentSave(EModelPI_DocumentSaveEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -2046,7 +2046,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -2059,10 +2059,10 @@ namespace Arena
         /// </summary>
         public void remove_DocumentSave(EModelPI_DocumentSaveEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -2089,7 +2089,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -2101,10 +2101,10 @@ namespace Arena
         /// </summary>
         public void add_DocumentOpen(EModelPI_DocumentOpenEventHandler NewDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -2118,7 +2118,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
@@ -2131,10 +2131,10 @@ namespace Arena
         /// </summary>
         public void remove_DocumentOpen(EModelPI_DocumentOpenEventHandler OldDelegate)
         {
-            bool semaphoreTaken = false;
+            bool lockTaken = false;
             try
             {
-                Monitor.Enter(this, ref semaphoreTaken);
+                Monitor.Enter(this, ref lockTaken);
                 int count = this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
@@ -2161,7 +2161,7 @@ namespace Arena
             }
             finally
             {
-                if (semaphoreTaken)
+                if (lockTaken)
                 {
                     Monitor.Exit(this);
                 }
