@@ -62,14 +62,14 @@ namespace Arena{
       }
     }
     /// <summary>
-    /// Only this handler gets status and result by ref, so it can read the incoming codes before
+    /// Only this handler gets msgType and msgNum by ref, so it can read the incoming codes before
     /// changing them; with no handler both return as sent.
     /// </summary>
-    public void SimanError(string message, ref int status, ref int result)
+    public void SimanError(string routineName, ref int msgType, ref int msgNum)
     {
       if (m_SimanErrorDelegate != null)
       {
-        m_SimanErrorDelegate(message, ref status, ref result);
+        m_SimanErrorDelegate(routineName, ref msgType, ref msgNum);
         return;
       }
     }
@@ -110,11 +110,11 @@ namespace Arena{
     /// <summary>
     /// Same status rule as RealTimeTerminate.
     /// </summary>
-    public void RealTimeInitialize(string parameter1, string parameter2, ref int status)
+    public void RealTimeInitialize(string processName, string remoteProcessName, ref int status)
     {
       if (m_RealTimeInitializeDelegate != null)
       {
-        m_RealTimeInitializeDelegate(parameter1, parameter2, out status);
+        m_RealTimeInitializeDelegate(processName, remoteProcessName, out status);
         return;
       }
     }
@@ -122,22 +122,22 @@ namespace Arena{
     /// result is out for the handler, so it must assign it; with no handler the caller's result is
     /// left as sent.
     /// </summary>
-    public void UserRule(int index, int entity, ref double result)
+    public void UserRule(int entityID, int ruleID, ref double result)
     {
       if (m_UserRuleDelegate != null)
       {
-        m_UserRuleDelegate(index, entity, out result);
+        m_UserRuleDelegate(entityID, ruleID, out result);
         return;
       }
     }
     /// <summary>
     /// Same result rule as UserRule.
     /// </summary>
-    public void UserFunction(int index, int entity, ref double result)
+    public void UserFunction(int entityID, int functionID, ref double result)
     {
       if (m_UserFunctionDelegate != null)
       {
-        m_UserFunctionDelegate(index, entity, out result);
+        m_UserFunctionDelegate(entityID, functionID, out result);
         return;
       }
     }
