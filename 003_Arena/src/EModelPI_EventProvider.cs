@@ -41,7 +41,7 @@ namespace Arena
             // If this throws, m_ConnectionPoint stays null and no list is created. The exception
             // then reaches the add caller with nothing registered.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (UCOMIConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

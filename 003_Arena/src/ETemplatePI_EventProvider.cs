@@ -18,7 +18,7 @@ namespace Arena{
       // Identifies the outgoing interface to look up; bytes follow the Guid(byte[]) layout.
       System.Guid _uuid = new Guid(new byte[]{20, 48, 32, 38, 32, 29, 208, 17, 178, 181, 0, 32, 175, 109, 12, 173});
       m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out connectionPoint);
-      m_ConnectionPoint = ((UCOMIConnectionPoint)(connectionPoint));
+      m_ConnectionPoint = connectionPoint;
       m_aEventSinkHelpers = new ArrayList();
     }
     public ETemplatePI_EventProvider(object connectionPointContainer)
