@@ -146,7 +146,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         /// <summary>
         /// Both module arguments are marshalled as IDispatch, so they must be COM objects exposing
@@ -180,7 +180,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         /// <summary>
         /// Rotate and Flip are required and sit before the optional value arrays. xVals and yVals
@@ -212,7 +212,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        void Do([System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(0)))] int verb);
+        void Do([System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(0)] int verb);
     }
 
     [System.Runtime.InteropServices.ComImport()]
@@ -224,7 +224,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         /// <summary>
         /// The file path crosses as a BSTR. The Type argument crosses as the underlying integer of
@@ -271,7 +271,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         /// <summary>
         /// Coordinates are ints, so any fractional position must be rounded by the caller first.
@@ -312,7 +312,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         [System.Runtime.InteropServices.DispId(1610743813)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
@@ -339,7 +339,7 @@ namespace Arena {
         /// </summary>
         [System.Runtime.InteropServices.DispId(1610743812)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(((int)(1)))] int start);
+        int Find([System.Runtime.InteropServices.In()] smFindType findType, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Optional()] [System.Runtime.InteropServices.DefaultParameterValue(1)] int start);
         
         [System.Runtime.InteropServices.DispId(1610743813)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
