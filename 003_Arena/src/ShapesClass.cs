@@ -11,7 +11,7 @@ namespace Arena
     /// methods below.
     /// </summary>
     [ClassInterface(ClassInterfaceType.None)]
-    [TypeLibType(2)]
+    [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("379CDA11-1556-11D0-BE7E-0020AF0F614B")]
     [ComImport]
     public class ShapesClass : IShapes, Shapes, IEnumerable
@@ -80,12 +80,12 @@ namespace Arena
         public virtual extern shape CreateText([In] int bottomLeftX, [In] int bottomLeftY, [In][MarshalAs(UnmanagedType.BStr)] string @string, [In][MarshalAs(UnmanagedType.BStr)] string fontName, [In] int height, [In] int angle, [In] bool bold, [In] bool italic, [In] bool underline);
 
         /// <summary>
-        /// TypeLibFunc(64) marks this member as hidden in the type library, but it can still be
+        /// TypeLibFunc FHidden marks this member as hidden in the type library, but it can still be
         /// called.
         /// </summary>
         [DispId(1610743821)]
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc(64)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         public virtual extern void Add([In][MarshalAs(UnmanagedType.IDispatch)] object shape);
 
         /// <summary>
@@ -93,7 +93,7 @@ namespace Arena
         /// </summary>
         [DispId(-4)]
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc(1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         public virtual extern IEnumerator GetEnumerator();
     }
