@@ -9,7 +9,7 @@ namespace Arena
     /// <summary>
     /// Interface ISegments
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("62CA0BC1-16EB-11D0-BE7F-0020AF0F614B")]
     [ComImport]
     public interface ISegments : System.Collections.IEnumerable
@@ -17,8 +17,8 @@ namespace Arena
         /// <summary>
         /// DispId -4 is the standard COM enumerator slot. The custom marshaler wraps the returned
         /// IEnumVARIANT as an IEnumerator, which lets callers use foreach over the segments.
-        /// TypeLibFunc 1 marks the member as restricted, so scripting clients do not see it by
-        /// name.
+        /// TypeLibFunc FRestricted marks the member as restricted, so scripting clients do not see
+        /// it by name.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610743812)]
@@ -49,7 +49,7 @@ namespace Arena
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
     }
@@ -57,7 +57,7 @@ namespace Arena
     /// <summary>
     /// Interface ISeizeAreas
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("90080A91-17D0-11D0-BE81-0020AF0F614B")]
     [ComImport]
     public interface ISeizeAreas : System.Collections.IEnumerable
@@ -90,7 +90,7 @@ namespace Arena
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
     }
@@ -98,7 +98,7 @@ namespace Arena
     /// <summary>
     /// Interface ISelection
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("79253502-1E06-11D0-BE86-0020AF0F614B")]
     [ComImport]
     public interface ISelection : System.Collections.IEnumerable
@@ -200,7 +200,7 @@ namespace Arena
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
 
@@ -224,7 +224,7 @@ namespace Arena
     /// <summary>
     /// Interface IShape
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("A79F55B2-1314-11D0-BE7C-0020AF0F614B")]
     [ComImport]
     public interface IShape
@@ -249,7 +249,7 @@ namespace Arena
     /// <summary>
     /// Interface IShapes
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("A79F55B0-1314-11D0-BE7C-0020AF0F614B")]
     [ComImport]
     public interface IShapes : System.Collections.IEnumerable
@@ -346,17 +346,17 @@ namespace Arena
             [In] bool underline);
 
         /// <summary>
-        /// TypeLibFunc 64 marks this Add as hidden in the type library. It stays callable from
+        /// TypeLibFunc FHidden marks this Add as hidden in the type library. It stays callable from
         /// .NET.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc((short) 64)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden)]
         [DispId(1610743821)]
         void Add([In, MarshalAs(UnmanagedType.IDispatch)] object shape);
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
     }
@@ -364,7 +364,7 @@ namespace Arena
     /// <summary>
     /// Interface IStations
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("F009A300-E6A1-11CF-BE58-0020AF0F614B")]
     [ComImport]
     public interface IStations : System.Collections.IEnumerable
@@ -386,7 +386,7 @@ namespace Arena
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
     }
@@ -394,7 +394,7 @@ namespace Arena
     /// <summary>
     /// Interface IStatusClocks
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("F44AA17A-18AA-11D0-BE81-0020AF0F614B")]
     [ComImport]
     public interface IStatusClocks : System.Collections.IEnumerable
@@ -416,7 +416,7 @@ namespace Arena
         statusClock Create([In] int x1,[In] int y1,[In] int x2,[In] int y2,[In] bool digital,[In] bool military,[In] double unitsPerHour,[In] int StartHour,[In] int StartMinute,[In] int StartSecond,[In] int BorderColor,[In] int areaColor,[In] int fontColor);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [DispId(-4)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
@@ -425,7 +425,7 @@ namespace Arena
     /// <summary>
     /// Interface IStatusDates
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("F44AA176-18AA-11D0-BE81-0020AF0F614B")]
     [ComImport]
     public interface IStatusDates : System.Collections.IEnumerable
@@ -467,7 +467,7 @@ namespace Arena
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         System.Collections.IEnumerator GetEnumerator();
     }
@@ -475,7 +475,7 @@ namespace Arena
     /// <summary>
     /// Interface IStatusHistograms
     /// </summary>
-    [TypeLibType(4160)]
+    [TypeLibType(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [Guid("F44AA182-18AA-11D0-BE81-0020AF0F614B")]
     [ComImport]
     public interface IStatusHistograms : System.Collections.IEnumerable
@@ -518,7 +518,7 @@ namespace Arena
         /// different order. Attribute order has no effect.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [TypeLibFunc((short) 1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         [DispId(-4)]
         System.Collections.IEnumerator GetEnumerator();
