@@ -8,7 +8,7 @@ namespace Arena {
     /// them against the COM class, so changing either breaks the binding. ComImport means the
     /// runtime supplies every call and no managed class implements this interface.
     /// </summary>
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [GuidAttribute("038FE2F6-21E7-11D0-BE8D-0020AF0F614B")]
     [ComImportAttribute()]
     public interface ISIMAN {
