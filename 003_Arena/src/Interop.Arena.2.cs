@@ -153,21 +153,21 @@ namespace Arena
 
 		/// <summary>
 		/// DispId -4 is the standard COM enumerator id. The custom marshaler wraps the returned
-		/// IEnumVARIANT as an IEnumerator, so a foreach over the collection works. TypeLibFunc 1
+		/// IEnumVARIANT as an IEnumerator, so a foreach over the collection works. FRestricted
 		/// marks the member as restricted.
 		/// </summary>
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[DispId(-4)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		new IEnumerator GetEnumerator();
 
 		/// <summary>
-		/// TypeLibFunc 64 marks the member hidden in the type library. It still occupies its vtable
+		/// FHidden marks the member hidden in the type library. It still occupies its vtable
 		/// slot and must stay in place.
 		/// </summary>
 		[DispId(1610743816)]
-		[TypeLibFunc((short)64)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.Interface)]
 		Model OpenEx([In][MarshalAs(UnmanagedType.BStr)]string Name, [In]smModelsOpenExType openType);
@@ -190,7 +190,7 @@ namespace Arena
 
 		[DispId(1610743821)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
-		[TypeLibFunc((short)64)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden)]
 		void Clear();
 	}
 
@@ -210,7 +210,7 @@ namespace Arena
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		int Find([In]smFindType findType, [In][MarshalAs(UnmanagedType.BStr)]string text, [In]int start = 1);
 
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[DispId(-4)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
 		[MethodImpl(MethodImplOptions.InternalCall)]
@@ -242,7 +242,7 @@ namespace Arena
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		Module Create([In][MarshalAs(UnmanagedType.BStr)]string panel, [In][MarshalAs(UnmanagedType.BStr)]string moduleDefinition, [In]int x, [In]int y);
 
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
@@ -295,7 +295,7 @@ namespace Arena
 		namedView Create([In][MarshalAs(UnmanagedType.BStr)]string Name, [In][MarshalAs(UnmanagedType.BStr)]string hotkey, [In][Optional][MarshalAs(UnmanagedType.Struct)]object upperLeftX, [In][Optional][MarshalAs(UnmanagedType.Struct)]object upperLeftY, [In][Optional][MarshalAs(UnmanagedType.Struct)]object lowerRightX, [In][Optional][MarshalAs(UnmanagedType.Struct)]object lowerRightY);
 
 		[DispId(-4)]
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
 		new IEnumerator GetEnumerator();
@@ -323,7 +323,7 @@ namespace Arena
         NetworkLink Create([In][MarshalAs(UnmanagedType.IDispatch)]object srcIntersection, [In][MarshalAs(UnmanagedType.IDispatch)]object destIntersection, [In]bool Rotate, [In]bool Flip, [In][Optional][MarshalAs(UnmanagedType.Struct)]object xVals, [In][Optional][MarshalAs(UnmanagedType.Struct)]object yVals);
 
         [DispId(-4)]
-        [TypeLibFunc((short)1)]
+        [TypeLibFunc(TypeLibFuncFlags.FRestricted)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
@@ -347,7 +347,7 @@ namespace Arena
 		void Delete();
 
 		[DispId(1610743825)]
-		[TypeLibFunc((short)64)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		void Register();
 	}
@@ -373,7 +373,7 @@ namespace Arena
 		[DispId(1610743813)]
 		OPCDataItem Create([In][MarshalAs(UnmanagedType.BStr)]string Name, [In][MarshalAs(UnmanagedType.BStr)]string SimulationTag, [In][ComAliasName("Arena.smDataItemType")]smDataItemType DataItemType, [In][MarshalAs(UnmanagedType.Interface)]OPCDataItem Parent);
 
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
@@ -386,7 +386,7 @@ namespace Arena
 
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(7)]
-		[TypeLibFunc((short)64)]
+		[TypeLibFunc(TypeLibFuncFlags.FHidden)]
 		void Stale();
 	}
 
@@ -424,7 +424,7 @@ namespace Arena
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		int Find([In]smFindType findType, [In][MarshalAs(UnmanagedType.BStr)]string text, [In]int start = 1);
 
-		[TypeLibFunc((short)1)]
+		[TypeLibFunc(TypeLibFuncFlags.FRestricted)]
 		[DispId(-4)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=1.0.3300.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
