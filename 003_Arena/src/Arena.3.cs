@@ -274,7 +274,7 @@ namespace Arena
 	{
 		/// <summary>
 		/// 3 to 5 are skipped; smLayerEntryPoint is 6 and later names count up from it, so
-		/// smLayerGlobal is 34.
+		/// smLayerGlobal is 31.
 		/// </summary>
 		smLayerVisible = 1,
 		smLayerHidden,
@@ -916,7 +916,7 @@ namespace Arena
 		smSelectionRemove
 	}
 	
-	#if ARENA_DUPLICATE // duplicate: the fuller smShapeType (27 members) is in Interop.ARENALib_original.cs
+	#if ARENA_DUPLICATE // duplicate: the fuller smShapeType (30 members) is in Interop.ARENALib_original.cs
 	[Guid("CC1A0CFB-4A31-4DCC-8D8E-8307BAA25255")]
 	public enum smShapeType
 	{
@@ -1278,9 +1278,10 @@ namespace Arena
 	}
 	
 	/// <summary>
-	/// The class GUID equals the IStatusLevels interface GUID, not the StatusLevels
-	/// coclass-interface GUID; CoClass activation of StatusLevels goes through this GUID, so
-	/// changing either one changes which object creation reaches.
+	/// The class GUID is one above the IStatusLevels interface GUID, as for the other Status
+	/// collections, and differs from the StatusLevels coclass-interface GUID; CoClass activation
+	/// of StatusLevels goes through this GUID, so changing either one changes which object
+	/// creation reaches.
 	/// </summary>
 	[ComImport, Guid("F44AA17F-18AA-11D0-BE81-0020AF0F614B"), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	public class StatusLevelsClass : IStatusLevels, StatusLevels, IEnumerable
