@@ -14,12 +14,6 @@ namespace Arena
     [ComImport]
     public interface ISegments : System.Collections.IEnumerable
     {
-        /// <summary>
-        /// DispId -4 is the standard COM enumerator slot. The custom marshaler wraps the returned
-        /// IEnumVARIANT as an IEnumerator, which lets callers use foreach over the segments.
-        /// TypeLibFunc FRestricted marks the member as restricted, so scripting clients do not see
-        /// it by name.
-        /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610743812)]
         [return: MarshalAs(UnmanagedType.I4)]
@@ -44,6 +38,10 @@ namespace Arena
             [In, MarshalAs(UnmanagedType.Struct), Optional] object yVals);
         
         /// <summary>
+        /// DispId -4 is the standard COM enumerator slot. The custom marshaler wraps the returned
+        /// IEnumVARIANT as an IEnumerator, which lets callers use foreach over the segments.
+        /// TypeLibFunc FRestricted marks the member as restricted, so scripting clients do not see
+        /// it by name.
         /// The enumerator reads the live COM collection. Whether items created or deleted during a
         /// foreach show up is decided by the COM server, not by this wrapper.
         /// </summary>
