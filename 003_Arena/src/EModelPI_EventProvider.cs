@@ -2179,8 +2179,7 @@ namespace Arena
         }
 
         /// <summary>
-        /// Runs the finalizer's cleanup now, then suppresses finalization so the GC does not run it
-        /// a second time.
+        /// Only suppresses finalization; the class has no finalizer, so nothing is cleaned up here.
         /// </summary>
         public void Dispose()
         {
