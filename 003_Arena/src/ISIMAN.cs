@@ -6,7 +6,7 @@ namespace Arena {
     /// <summary>
     /// The GUID and flags tie this declaration to the registered type library. The runtime matches
     /// them against the COM class, so changing either breaks the binding. ComImport means the
-    /// runtime supplies every call and no managed class implements this interface.
+    /// runtime supplies every call; SIMANClass implements it only with extern InternalCall members.
     /// </summary>
     [TypeLibTypeAttribute(TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [GuidAttribute("038FE2F6-21E7-11D0-BE8D-0020AF0F614B")]
