@@ -23,9 +23,8 @@ namespace Arena
         public virtual extern int Find([In] smFindType findType, [In][MarshalAs(UnmanagedType.BStr)] string text, [In] int start = 1);
 
         /// <summary>
-        /// The start date and time go as separate integer fields in month, day, year, hour, minute,
-        /// second order. That order differs from the parameter names alone, so keep it when
-        /// forwarding the arguments. The colors are ints and the font is a BSTR.
+        /// The start date and time go as separate int parameters in month, day, year, hour, minute,
+        /// second order, as named. The colors are ints and the font is a BSTR.
         /// </summary>
         [DispId(1610743813)]
         [MethodImpl(MethodImplOptions.InternalCall)]
