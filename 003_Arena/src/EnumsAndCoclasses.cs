@@ -445,7 +445,7 @@ namespace Arena
 		smPublishWithCurrentData
 	}
 	
-	#if ARENA_DUPLICATE // duplicate: the fuller smRefreshType (5 members) is in Interop.ARENALib_original.cs
+	#if ARENA_DUPLICATE // duplicate: the fuller smRefreshType (5 members) is in MoreEnumsAndClasses.cs
 	[Guid("BFF2C921-68A5-40AC-8BEA-C45C50A5FC27")]
 	public enum smRefreshType
 	{
@@ -916,7 +916,7 @@ namespace Arena
 		smSelectionRemove
 	}
 	
-	#if ARENA_DUPLICATE // duplicate: the fuller smShapeType (30 members) is in Interop.ARENALib_original.cs
+	#if ARENA_DUPLICATE // duplicate: the fuller smShapeType (30 members) is in MoreEnumsAndClasses.cs
 	[Guid("CC1A0CFB-4A31-4DCC-8D8E-8307BAA25255")]
 	public enum smShapeType
 	{
@@ -1052,7 +1052,7 @@ namespace Arena
 	{
 	}
 	
-	#if ARENA_DUPLICATE // duplicates: fuller copies of IOperand in Interop.Arena.2.cs, IPanel and IResourcePicture in ArenaDefinitions.cs, IShape in Arena.cs
+	#if ARENA_DUPLICATE // duplicates: fuller copies of IOperand in ModelToPanInterfaces.cs, IPanel and IResourcePicture in ArenaDefinitions.cs, IShape in Arena.cs
 	/// <summary>
 	/// DefaultMember "Name" makes late-bound access to the bare object read its Name.
 	/// </summary>
@@ -1116,7 +1116,7 @@ namespace Arena
 	{
 	}
 	
-	#if ARENA_DUPLICATE // duplicates: fuller copies of ITransporterPictureStates, ITransporterPictures, IStatusLevels in Interop.Arena.3.cs, INamedView in Interop.Arena.2.cs
+	#if ARENA_DUPLICATE // duplicates: fuller copies of ITransporterPictureStates, ITransporterPictures, IStatusLevels in StatusToViewInterfacesAndIntersectionsClass.cs, INamedView in ModelToPanInterfaces.cs
 	/// <summary>
 	/// This interface's GUID sits next to its class GUID, which differs only in the first group.
 	/// </summary>
@@ -1195,7 +1195,7 @@ namespace Arena
 		IEnumerator GetEnumerator();
 	}
 	
-	#if ARENA_DUPLICATE // duplicate: the fuller IStatusPlots is in Interop.Arena.3.cs
+	#if ARENA_DUPLICATE // duplicate: the fuller IStatusPlots is in StatusToViewInterfacesAndIntersectionsClass.cs
 	[ComImport, Guid("F44AA187-18AA-11D0-BE81-0020AF0F614B"), CoClass(typeof(StatusPlotsClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStatusPlots
 	{
@@ -1238,7 +1238,7 @@ namespace Arena
 		IEnumerator GetEnumerator();
 	}
 	
-	#if ARENA_DUPLICATE // duplicates: the fuller IStorageAreas and ISubmodels are in Interop.Arena.3.cs
+	#if ARENA_DUPLICATE // duplicates: the fuller IStorageAreas and ISubmodels are in StatusToViewInterfacesAndIntersectionsClass.cs
 	[ComImport, Guid("3A5D094B-1713-11D0-BE7F-0020AF0F614B"), CoClass(typeof(StorageAreasClass)), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), DefaultMember("Item")]
 	public interface IStorageAreas
 	{

@@ -339,7 +339,7 @@ namespace Arena
         smStatePlaybackStepComplete = 20,
         smStatePlaybackRunComplete = 0x15
     }
-    #if ARENA_DUPLICATE // duplicate: the fuller smVerticalAlignType (4 members) is in Arena.3.cs
+    #if ARENA_DUPLICATE // duplicate: the fuller smVerticalAlignType (4 members) is in EnumsAndCoclasses.cs
     [Guid("348C0403-A7C4-4006-B6B8-AC7B072003C2")]
     public enum smVerticalAlignType
     {
