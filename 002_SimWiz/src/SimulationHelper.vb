@@ -873,15 +873,15 @@ Module SimulationHelper
         Next
     End Sub
     Friend Sub pullAsResIncreased(ByVal cE As Integer)
-        Dim r As Integer, ta As Double, ffff As Boolean
+        Dim r As Integer, ta As Double, noMoreChange As Boolean
         r = getSubType(cE)
         If Resources(r).doesCapacityIncrease Then
             dischargeEntityUponIncreaseOf(Resources(r))
         End If
         ' The subtype of cE is the resource index. The event is disposed when nextChange sets its
         ' flag, and rescheduled with code 6 otherwise.
-        ta = Resources(r).Scedule.nextChange(getTime, ffff)
-        If ffff Then
+        ta = Resources(r).Scedule.nextChange(getTime, noMoreChange)
+        If noMoreChange Then
             Dispose(cE)
         Else
             Schedule(cE, 6, ta)

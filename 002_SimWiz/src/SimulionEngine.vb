@@ -108,11 +108,11 @@ Module SimulionEngine
                 Case eventTypes.RES_INCREASE
                     Dim ii As Integer = getSubType(currentEntity)
                     dischargeEntityUponIncreaseOf(Resources(ii)) 'may create new entries in queues
-                    Dim more As Boolean
-                    Dim nex As Double = Resources(ii).Scedule.nextChange(getTime(), more)
+                    Dim noMoreChange As Boolean
+                    Dim nex As Double = Resources(ii).Scedule.nextChange(getTime(), noMoreChange)
                     ' When nextChange sets the flag the ghost is disposed; otherwise it is
                     ' scheduled again for the next capacity change of the resource.
-                    If more Then Dispose(currentEntity) Else Schedule(currentEntity, eventTypes.RES_INCREASE, nex)
+                    If noMoreChange Then Dispose(currentEntity) Else Schedule(currentEntity, eventTypes.RES_INCREASE, nex)
                 Case eventTypes.RUN_PROGRESS
                     ' RUN_PROGRESS fires every RunLength/20, giving 20 progress steps. For
                     ' example, RunLength 1000 reports every 50 time units.
