@@ -685,7 +685,7 @@ sorry:
     Private Function delCreateTime(ByVal E As EntityClass, ByRef CreateNoMore As Boolean, ByRef isError As Boolean) As Double
         Dim dummy As Double
         Dim IdTime As Double
-        Dim empty As Boolean
+        Dim accepted As Boolean
         Dim ReadError As Utility.ReadError
         isError = False : CreateNoMore = False
         If E.Scedule Is Nothing Then
@@ -719,11 +719,11 @@ sorry:
             ' delCreateTime is the total gap from now, so rejected candidates still push the next
             ' arrival later.
             delCreateTime += dummy
-            empty = E.Scedule.AcceptArrival(IdTime + delCreateTime, CreateNoMore)
+            accepted = E.Scedule.AcceptArrival(IdTime + delCreateTime, CreateNoMore)
             ' A candidate beyond the schedule range stops further creation and the 0 result is not
             ' used.
             If CreateNoMore Then Return 0 ' just not accept at the end beyond the range
-        Loop Until empty
+        Loop Until accepted
         'if in the range created was rejected and it comes back to the acceptance
         'we follow the acceptance rejectiom method until either meineffes or the 
         'new arrival is accepted.
