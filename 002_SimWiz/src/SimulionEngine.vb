@@ -748,7 +748,7 @@ sorry:
     Private Function simArrival(ByVal cE As Integer, ByVal eI As Integer, ByVal dI As Integer) As Int32
         Dim cpC As Int32 'copy of current
         Dim ii, Jstep As Integer
-        Dim cCreateNo, isError, AccDeterm As Boolean 'no room for creation
+        Dim cCreateNo, isError, createNoMore As Boolean 'no room for creation
         Dim itB, nextCr, batchSize As Double
         ' Types at or past Nentities are not created here and are disposed.
         If eI >= Nentities Then
@@ -808,10 +808,10 @@ sorry:
                 If Entities(eI).OurNumberCreatedSoFar >= nextCr Then cCreateNo = False
             End If
             If cCreateNo Then
-                nextCr = delCreateTime(Entities(eI), AccDeterm, isError)
+                nextCr = delCreateTime(Entities(eI), createNoMore, isError)
                 If abortSimulation Then Return runTooLong
                 If isError Then Return unsortedWarning
-                If Not AccDeterm Then
+                If Not createNoMore Then
                     ' The next arrival reuses the entity type and delay subtype of this one.
                     ii = Create(eventTypes.ARRIVAL, nextCr, eI, dI)
                     If ii < failGhost Then
