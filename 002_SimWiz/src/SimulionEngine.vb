@@ -748,7 +748,7 @@ sorry:
     Private Function simArrival(ByVal cE As Integer, ByVal eI As Integer, ByVal dI As Integer) As Int32
         Dim cpC As Int32 'copy of current
         Dim ii, Jstep As Integer
-        Dim cCreateNo, isError, createNoMore As Boolean 'no room for creation
+        Dim mayCreateMore, isError, createNoMore As Boolean 'no room for creation
         Dim itB, nextCr, batchSize As Double
         ' Types at or past Nentities are not created here and are disposed.
         If eI >= Nentities Then
@@ -800,14 +800,14 @@ sorry:
                 End If
             Next Jstep
             'one entity cannot be scheduled for several events, entry and exit.
-            cCreateNo = True
+            mayCreateMore = True
             If Entities(eI).ExMaxArr.Expression <> "" Then
                 nextCr = Entities(eI).ExMaxArr.EvalMe()
                 If abortSimulation Then Return runTooLong
                 ' Once the created count reaches ExMaxArr, no further arrival is scheduled.
-                If Entities(eI).OurNumberCreatedSoFar >= nextCr Then cCreateNo = False
+                If Entities(eI).OurNumberCreatedSoFar >= nextCr Then mayCreateMore = False
             End If
-            If cCreateNo Then
+            If mayCreateMore Then
                 nextCr = delCreateTime(Entities(eI), createNoMore, isError)
                 If abortSimulation Then Return runTooLong
                 If isError Then Return unsortedWarning
