@@ -78,9 +78,9 @@ Module SimulationHelper
 
     Private Function isOpenOK(ByVal T As TaskClass, ByVal inOut As OpenMode) As Boolean
         Dim namNo As Integer, ItNo As Integer
-        Dim notFound As Boolean
-        namNo = nameIndexByName(T.secondLine, notFound)
-        If namNo < 0 Or notFound Then
+        Dim isErased As Boolean
+        namNo = nameIndexByName(T.secondLine, isErased)
+        If namNo < 0 Or isErased Then
             twoPartsMsg(twoPartsKind.noFileFound, T.secondLine, MsgBoxHeadTypes.InvalidModel)
             Return False
         End If

@@ -96,7 +96,7 @@ Public Class TaskClass
 
     Private Sub placeValueTo(ByVal theValue As Double, ByVal canBeStochastic As Boolean)
         Dim tClock As Double = getTime()
-        Dim foundOK As Boolean
+        Dim isErased As Boolean
         Dim foundIndex As Integer
         Dim indx1, indx2 As Integer
         Dim aVar As attribClass
@@ -106,7 +106,7 @@ Public Class TaskClass
         Dim ex As ExpressionClass = Nothing
         Dim attribIndex As Integer
         If areArrayIndecesOK(firstLine, tmp, index1, index2, rem1) Then
-            foundIndex = nameIndexByName(tmp, foundOK)
+            foundIndex = nameIndexByName(tmp, isErased)
             If foundIndex < 0 Then Exit Sub
             Dim whatGroup As String = AllNames(0, foundIndex)
             If whatGroup = "attribute" Then
