@@ -100,12 +100,12 @@ Public Sub DrawOutlayAni(ByVal g As Graphics)
         bmp4file = New Bitmap(sizeOfPicture.Width, sizeOfPicture.Height)
         ' Frame numbers have three digits: 7 becomes "007" and 42 becomes "042". At 1000, saving
         ' is switched off and this frame is not written.
-        If Axxx < 10 Then
-            indexS = "00" & Trim(Axxx)
-        ElseIf Axxx < 100 Then
-            indexS = "0" & Trim(Axxx)
-        ElseIf Axxx < 1000 Then
-            indexS = Trim(Axxx)
+        If aniFrameNumber < 10 Then
+            indexS = "00" & Trim(aniFrameNumber)
+        ElseIf aniFrameNumber < 100 Then
+            indexS = "0" & Trim(aniFrameNumber)
+        ElseIf aniFrameNumber < 1000 Then
+            indexS = Trim(aniFrameNumber)
         Else
 
             aniFrameSave = False
@@ -113,7 +113,7 @@ Public Sub DrawOutlayAni(ByVal g As Graphics)
             DisplayF.startSave = False
             Exit Sub
         End If
-        Axxx = Axxx + 1
+        aniFrameNumber = aniFrameNumber + 1
 
         fileName = AniFramesDirectory & "\" & AniFramesName & indexS & ".jpg"
 

@@ -110,8 +110,8 @@ Module GlobalStepping
             pValue = 0.05
         End If
 
-        Nxxx = 11  'bring back Nxxx to default value
-        Axxx = 0 'controls shift tables horizontally
+        nextFileNumber = 11  'bring back nextFileNumber to default value
+        aniFrameNumber = 0 'saved animation frames are numbered from 0 again
         modelChanged = False
         ' The new model always holds one entity, one resource and one delay, and each count
         ' matches its array length.

@@ -159,8 +159,8 @@ Module Globals
     '=================================================
     Public Stage As StepKind = StepKind.Introduction  'current stage
     Public stageIndex As Integer = 0     'current stage
-    Public Nxxx As Integer = 11      'to be used for ADAPTING FOR PROGRAMMIG as used
-    Public Axxx As Integer = 0
+    Public nextFileNumber As Integer = 11      'next free file number for FileOpen
+    Public aniFrameNumber As Integer = 0
     Public thisModel As String = "SWmodel"
     Public wasModel As String = "SWmodel.swm"
     Public modelChanged As Boolean = False

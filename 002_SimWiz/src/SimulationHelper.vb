@@ -88,10 +88,10 @@ Module SimulationHelper
         ' so the file is opened once and its number is shared by every task naming it.
         If AllNames(2, namNo) = "" Then
             ItNo = T.MyInterTaskIndex
-            intTasks(ItNo).OurFileNo = Nxxx
-            AllNames(2, namNo) = CStr(Nxxx)
-            FileOpen(Nxxx, T.secondLine, inOut)
-            Nxxx = Nxxx + 1
+            intTasks(ItNo).OurFileNo = nextFileNumber
+            AllNames(2, namNo) = CStr(nextFileNumber)
+            FileOpen(nextFileNumber, T.secondLine, inOut)
+            nextFileNumber = nextFileNumber + 1
         ElseIf IsNumeric(AllNames(2, namNo)) Then
             ItNo = T.MyInterTaskIndex
             intTasks(ItNo).OurFileNo = AllNames(2, namNo)
@@ -273,8 +273,8 @@ Module SimulationHelper
         simProgress.Value = 0
         simProgress.Step = 1
         ' File numbers are handed out upward from here. Every FileOpen in this module increments
-        ' Nxxx afterwards.
-        Nxxx = 11
+        ' nextFileNumber afterwards.
+        nextFileNumber = 11
         ReportText = ""
         sal1 = UBound(AllNames, 2) ' number of variables and functions
         ReDim VarsValue(sal1)
@@ -333,9 +333,9 @@ Module SimulationHelper
                     Entities(i).Scedule.r(1).resetSeed(NradomVariates)
                 End If
             ElseIf Not Entities(i).innerGener Then
-                FileOpen(Nxxx, Entities(i).ExInterArrival.Expression, OpenMode.Input)
-                Entities(i).OurFileNumber = Nxxx
-                Nxxx = Nxxx + 1
+                FileOpen(nextFileNumber, Entities(i).ExInterArrival.Expression, OpenMode.Input)
+                Entities(i).OurFileNumber = nextFileNumber
+                nextFileNumber = nextFileNumber + 1
             End If
             Entities(i).OurComNpassed = New Statistic("")
             Entities(i).OurComSojournTime = New Statistic("")
@@ -345,9 +345,9 @@ Module SimulationHelper
         Next
         For i = 0 To Ndelays - 1
             If Delays(i).durationFromFile Then
-                FileOpen(Nxxx, Delays(i).ExDuration.Expression, OpenMode.Input)
-                Delays(i).OurFileNumber = Nxxx
-                Nxxx = Nxxx + 1
+                FileOpen(nextFileNumber, Delays(i).ExDuration.Expression, OpenMode.Input)
+                Delays(i).OurFileNumber = nextFileNumber
+                nextFileNumber = nextFileNumber + 1
             End If
         Next
 
