@@ -695,7 +695,7 @@ Module SimulationHelper
                             ' in its subtype, and is scheduled at the current time with code 2, so
                             ' it is routed before time advances.
                             setAttribute(k, 9, indexOfDelay(D))
-                            setSubType(k, CSng(D.delayExitDelays(JD).OurQnumber))
+                            setSubType(k, D.delayExitDelays(JD).OurQnumber)
                             Call Schedule(k, 2, 0.0#) ' 2 is tmCurrent, 2 is the Group number of all local copies (speadsheet for details)
                         End If
                     Next
@@ -712,7 +712,7 @@ Module SimulationHelper
         removeFromThisState(Hndl)
         setStatsOnLeave(fromD, Hndl)
         setAttribute(Hndl, 9, indexOfDelay(fromD))
-        setSubType(Hndl, CSng(indexOfNextD))
+        setSubType(Hndl, indexOfNextD)
         ' reserveResource4 reads the subtype, so setSubType must come before it.
         reserveResource4(Hndl) ' bussy at the moment,resources not checked. Special action not to be done in DelayReady1
         ' checked here since selection of next delay is on line, not follows FIFO
