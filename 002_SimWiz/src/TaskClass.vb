@@ -359,9 +359,8 @@ Public Class TaskClass
             Case taskKind.Write
                 ' Each line is written as "clock, value".
                 Dim w As String = CStr(tNow) & ", " & CStr(ExLine.EvalMe)
-                Dim f As Integer = MyInterTaskIndex
                 Try
-                    PrintLine(intTasks(f).OurFileNo, w)
+                    PrintLine(intTasks(MyInterTaskIndex).OurFileNo, w)
                 Catch ex As Exception
                     MsgBox("Cannot write on file " & secondLine)
                 End Try
