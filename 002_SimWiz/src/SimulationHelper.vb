@@ -660,12 +660,12 @@ Module SimulationHelper
                     ' Attribute 2 holds the last Sequence choice, so j is one past it and selects
                     ' the next comma list in SP. The attribute is only advanced when an exit in
                     ' that list is eligible.
-                    j = CInt(getAttribute(getCurrentEntity, 2) + 1) ' attribute 2 stores the last choise in Sequence type rule
+                    j = CInt(getAttribute(getCurrentEntity, sysAttrib.JobStep) + 1) ' attribute 2 stores the last choise in Sequence type rule
                     Call brakeToSubs(SP(j), ",", a2)
                     For i = 0 To UBound(a2)
                         JD = CInt(a2(i)) - 1
                         If exECC(JD) Then
-                            Call setAttribute(getCurrentEntity, 2, j)
+                            Call setAttribute(getCurrentEntity, sysAttrib.JobStep, j)
                             Return D.delayExitDelays(JD)
                         End If
                     Next
@@ -694,7 +694,7 @@ Module SimulationHelper
                             ' The copy records the splitting delay in slot 9 and its target queue
                             ' in its subtype, and is scheduled at the current time with code 2, so
                             ' it is routed before time advances.
-                            setAttribute(k, 9, indexOfDelay(D))
+                            setAttribute(k, sysAttrib.leftDelayIndex, indexOfDelay(D))
                             setSubType(k, D.delayExitDelays(JD).OurQnumber)
                             Call Schedule(k, 2, 0.0#) ' 2 is tmCurrent, 2 is the Group number of all local copies (speadsheet for details)
                         End If
@@ -711,7 +711,7 @@ Module SimulationHelper
         ' to fromD, and only then are slot 9 and the subtype overwritten.
         removeFromThisState(Hndl)
         setStatsOnLeave(fromD, Hndl)
-        setAttribute(Hndl, 9, indexOfDelay(fromD))
+        setAttribute(Hndl, sysAttrib.leftDelayIndex, indexOfDelay(fromD))
         setSubType(Hndl, indexOfNextD)
         ' reserveResource4 reads the subtype, so setSubType must come before it.
         reserveResource4(Hndl) ' bussy at the moment,resources not checked. Special action not to be done in DelayReady1
@@ -735,25 +735,25 @@ Module SimulationHelper
             If DtraceDo And t >= startTrace And t <= endTrace Then D.Dtrace.addNewValue(k)
             If t >= WarmUp Then
                 Dim dt As Double, dcost As Double
-                dt = t - getAttribute(leavingHndl, 4)
+                dt = t - getAttribute(leavingHndl, sysAttrib.TimeEntrance)
                 If EDstats IsNot Nothing Then
                     ' EDstats rows are indexed by queue number minus 1 and main type.
                     i = D.OurQnumber - 1
                     finishEDstats(D.OurQnumber, leavingHndl)
                 End If
-                dt = t - getAttribute(leavingHndl, 4)
+                dt = t - getAttribute(leavingHndl, sysAttrib.TimeEntrance)
                 ' Attribute 4 is the entry time and attribute 5 the accumulated wait. Example:
                 ' entry at 12.5, leaving at 20, previous wait 3 gives 10.5.
-                dcost = dt + getAttribute(leavingHndl, 5)
-                setAttribute(leavingHndl, 5, dcost)
+                dcost = dt + getAttribute(leavingHndl, sysAttrib.AccWaitT)
+                setAttribute(leavingHndl, sysAttrib.AccWaitT, dcost)
                 ' in case leavingHndl is a batch, update the BatchMembers
                 If mt = Nentities Then ' leavingHndl is an ID of a batch
                     j = getFirstHandle(batchQ)
                     Do While j >= 0
-                        If getAttribute(j, 7) = getAttribute(leavingHndl, 7) Then
-                            dt = t - getAttribute(j, 4)
-                            dcost = dt + getAttribute(j, 5)
-                            setAttribute(j, 5, dcost)
+                        If getAttribute(j, sysAttrib.SerialOfBatch) = getAttribute(leavingHndl, sysAttrib.SerialOfBatch) Then
+                            dt = t - getAttribute(j, sysAttrib.TimeEntrance)
+                            dcost = dt + getAttribute(j, sysAttrib.AccWaitT)
+                            setAttribute(j, sysAttrib.AccWaitT, dcost)
                             finishEDstats(D.OurQnumber, j)
                         End If
                         j = getNextHandle(j)
@@ -765,7 +765,7 @@ Module SimulationHelper
     Friend Sub finishEDstats(ByVal SSSqNumber As Integer, ByVal SSShndl As Integer)
         Dim i As Integer, mt As Integer, dt As Double
         i = SSSqNumber - 1
-        dt = getTime - getAttribute(SSShndl, 4)
+        dt = getTime - getAttribute(SSShndl, sysAttrib.TimeEntrance)
         mt = getMainType(SSShndl)
         EDstats(i, mt).exits = EDstats(i, mt).exits + 1
         EDstats(i, mt).AccDelay.addObservation(dt)

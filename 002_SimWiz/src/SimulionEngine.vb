@@ -65,7 +65,7 @@ Module SimulionEngine
         ' traced.
         If getTime() < startTrace Or getTime() > endTrace Or Not EventTraceDo Then Exit Sub
         If eventCode = eventTypes.ARRIVAL Or eventCode = eventTypes.RUN_PROGRESS Then Exit Sub
-        eventTraceStr += "At " + MyFormat(getTime(), ColWidthTime, decPlacesTime) + " entity #" + CStr(getAttribute(cE, 1)) + eventStr(eventCode)
+        eventTraceStr += "At " + MyFormat(getTime(), ColWidthTime, decPlacesTime) + " entity #" + CStr(getAttribute(cE, sysAttrib.SerialNumber)) + eventStr(eventCode)
         If eventCode = eventTypes.ENTER_DELAY Or eventCode = eventTypes.EXIT_DELAY Then eventTraceStr += Delays(dI).getName
         For i = 0 To 6
         Next
@@ -766,7 +766,7 @@ sorry:
                     If getTime() >= WarmUp Then Entities(eI).OurNumberEbtries += 1
                     setAttribute(cE, sysAttrib.TimeCreated, getTime())
                     SerialN += 1
-                    setAttribute(cE, 1, SerialN) 'serial number
+                    setAttribute(cE, sysAttrib.SerialNumber, SerialN) 'serial number
                     ' JobStep -1 marks an entity that has not been sorted into a batch.
                     setAttribute(cE, sysAttrib.JobStep, -1) 'to be sorted out batches
                     EDtraceStart(SerialN, Entities(eI).Name)
@@ -787,7 +787,7 @@ sorry:
                     Entities(eI).OurNumberCreatedSoFar += 1
                     If getTime() >= WarmUp Then Entities(eI).OurNumberEbtries += 1
                     SerialN += 1
-                    setAttribute(cpC, 1, SerialN)
+                    setAttribute(cpC, sysAttrib.SerialNumber, SerialN)
                     EDtraceStart(SerialN, Entities(eI).Name)
                     If Not canEnterConcerningResources(Entities(eI).firstDelay) Then
                         If eraseUnplacableEntities(Entities(eI).firstDelay.getName, False) Then Return unsortedWarning
@@ -836,8 +836,8 @@ sorry:
             ' if first queue is not the one, each copy after batch is made must be erased
             kJ = getFirstHandle(batchQ)
             Do While kJ >= 0
-                If getAttribute(kJ, 7) = getAttribute(cE, sysAttrib.SerialOfBatch) Then 'batch
-                    setAttribute(kJ, 4, getTime())
+                If getAttribute(kJ, sysAttrib.SerialOfBatch) = getAttribute(cE, sysAttrib.SerialOfBatch) Then 'batch
+                    setAttribute(kJ, sysAttrib.TimeEntrance, getTime())
                     If Delays(dI).isQueueType And getTime() >= WarmUp Then
                         EDstats(Delays(dI).OurQnumber - 1, getMainType(kJ)).entries += 1
                     End If
@@ -898,7 +898,7 @@ sorry:
                         If eI = Nentities Then
                             kJ = getFirstHandle(batchQ)
                             Do While kJ >= 0
-                                If getAttribute(kJ, 7) = getAttribute(cE, sysAttrib.SerialOfBatch) Then 'batch
+                                If getAttribute(kJ, sysAttrib.SerialOfBatch) = getAttribute(cE, sysAttrib.SerialOfBatch) Then 'batch
                                     EDstats(Delays(dI).OurQnumber - 1, getMainType(kJ)).entries -= 1
                                 End If
                                 kJ = getNextHandle(kJ)

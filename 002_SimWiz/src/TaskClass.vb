@@ -166,12 +166,12 @@ Public Class TaskClass
         If currentEnt < 0 Or entFirst < 0 Then Return False
         ' Attribute 7 holds the batch id; every entity in batchQ with the same id as the current
         ' one belongs to this batch.
-        Dim whichId As Integer = getAttribute(currentEnt, 7)
+        Dim whichId As Integer = getAttribute(currentEnt, sysAttrib.SerialOfBatch)
         Dim parentSubType As Integer = getSubType(currentEnt)
         Dim EntArray() As Integer
         index = -1
         While Not entFirst < 0
-            If getAttribute(entFirst, 7) = whichId Then
+            If getAttribute(entFirst, sysAttrib.SerialOfBatch) = whichId Then
                 If EntArray Is Nothing Then
                     index = 0
                     ReDim EntArray(index)
@@ -278,7 +278,7 @@ Public Class TaskClass
         relevantEntity = -1
         If earlierIsOK < 0 Then Return earlierIsOK
         ' Attribute 6 gets the time still to go, e.g. event at 12.5 with clock at 10 gives 2.5.
-        setAttribute(Ent, 6, getEventTime(Ent) - getTime())
+        setAttribute(Ent, sysAttrib.LeftOverT, getEventTime(Ent) - getTime())
         ReleaseResourcesIn(Dfrom)
         Return earlierIsOK
     End Function
