@@ -221,7 +221,7 @@ Public Class ResourceClass
             ' -1 marks the failure in the trace.
             If RtraceDo Then Rtrace.addNewValue(-1)
             Dim ourIndexAtArray As Integer = Find.resourceIndexByClass(Me)
-            updateUponRelease = Create(5, downTme, -2, ourIndexAtArray)
+            updateUponRelease = Create(eventTypes.END_FAIL, downTme, failGhost, ourIndexAtArray)
             ' Results of -1 and -2 are passed back to the caller. Lower values are errors. A False
             ' answer from the message box ends the application.
             If updateUponRelease < -2 Then  '-3 simulation ERROR

@@ -692,11 +692,11 @@ Module SimulationHelper
                                 Return Nothing
                             End If
                             ' The copy records the splitting delay in slot 9 and its target queue
-                            ' in its subtype, and is scheduled at the current time with code 2, so
+                            ' in its subtype, and is scheduled at the current time with ENTER_DELAY, so
                             ' it is routed before time advances.
                             setAttribute(k, sysAttrib.leftDelayIndex, indexOfDelay(D))
                             setSubType(k, D.delayExitDelays(JD).OurQnumber)
-                            Call Schedule(k, 2, 0.0#) ' 2 is tmCurrent, 2 is the Group number of all local copies (speadsheet for details)
+                            Call Schedule(k, eventTypes.ENTER_DELAY, 0.0#)
                         End If
                     Next
                     Return D.delayExitDelays(D.allExits - 1)
@@ -716,7 +716,7 @@ Module SimulationHelper
         ' reserveResource4 reads the subtype, so setSubType must come before it.
         reserveResource4(Hndl) ' bussy at the moment,resources not checked. Special action not to be done in DelayReady1
         ' checked here since selection of next delay is on line, not follows FIFO
-        Schedule(Hndl, 2, 0.0#)
+        Schedule(Hndl, eventTypes.ENTER_DELAY, 0.0#)
     End Sub
     Friend Sub setStatsOnLeave(ByVal D As DelayClass, ByVal leavingHndl As Integer)
         Dim qn As Integer, t As Double, j As Integer, mt As Integer, i As Integer, k As Integer
@@ -879,12 +879,12 @@ Module SimulationHelper
             dischargeEntityUponIncreaseOf(Resources(r))
         End If
         ' The subtype of cE is the resource index. The event is disposed when nextChange sets its
-        ' flag, and rescheduled with code 6 otherwise.
+        ' flag, and rescheduled as RES_INCREASE otherwise.
         ta = Resources(r).Scedule.nextChange(getTime, noMoreChange)
         If noMoreChange Then
             Dispose(cE)
         Else
-            Schedule(cE, 6, ta)
+            Schedule(cE, eventTypes.RES_INCREASE, ta)
         End If
     End Sub
 End Module

@@ -197,9 +197,9 @@ Public Class TaskClass
                 Disposing(currentEnt, getMainType(currentEnt))
             Else
                 If isEnterDelay Then
-                    Schedule(currentEnt, 2, 0) 'will enter the delay, if possible
+                    Schedule(currentEnt, eventTypes.ENTER_DELAY, 0) 'will enter the delay, if possible
                 Else
-                    Schedule(currentEnt, 3, 0)
+                    Schedule(currentEnt, eventTypes.EXIT_DELAY, 0)
                 End If
             End If
         Next
