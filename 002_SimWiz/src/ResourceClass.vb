@@ -205,7 +205,7 @@ Public Class ResourceClass
         End If
         ' delalyUsing must already be filled by numberDelaysUsing for a resource that can fail.
         Dim currFailUpTime As Double = ExFailUpTime.EvalMe
-        If abortSimulation Then Return -48
+        If abortSimulation Then Return runTooLong
         If OurFailCounter >= currFailUpTime Then
             ' time to make resource fail:
             Dim tmpI As Integer
@@ -217,7 +217,7 @@ Public Class ResourceClass
             OurState = State.broken
             '... create failure event for it:
             Dim downTme As Double = ExFailDownTime.EvalMe
-            If abortSimulation Then Return -48
+            If abortSimulation Then Return runTooLong
             ' -1 marks the failure in the trace.
             If RtraceDo Then Rtrace.addNewValue(-1)
             Dim ourIndexAtArray As Integer = Find.resourceIndexByClass(Me)

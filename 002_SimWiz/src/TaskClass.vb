@@ -223,7 +223,7 @@ Public Class TaskClass
             Case extremeKind.byGivenArg
                 Dim RankNo As Integer = CInt(ExLine.EvalMe)
                 ' -48 is returned whenever formula evaluation set abortSimulation.
-                If abortSimulation Then Return -48
+                If abortSimulation Then Return runTooLong
                 If RankNo < 1 Then
                 Else
                     Ent = entityFromRankIn(Qfrom, RankNo)
@@ -235,7 +235,7 @@ Public Class TaskClass
                     ' any return other than the abort.
                     relevantEntity = Ent
                     result = ExLine.EvalMe
-                    If abortSimulation Then Return -48
+                    If abortSimulation Then Return runTooLong
                     ' The condition is true when it evaluates above 0.5, so 1 counts as true and 0
                     ' as false.
                     If result > 0.5 Then
@@ -263,7 +263,7 @@ Public Class TaskClass
                 If (extrme = extremeKind.byCondition) Then
                     relevantEntity = Ent
                     Dim result As Double = ExLine.EvalMe
-                    If abortSimulation Then Return -48
+                    If abortSimulation Then Return runTooLong
                     If result > 0.5 Then
                         earlierIsOK = Ent
                         Exit While
