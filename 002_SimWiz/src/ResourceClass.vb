@@ -224,7 +224,7 @@ Public Class ResourceClass
             updateUponRelease = Create(eventTypes.END_FAIL, downTme, failGhost, ourIndexAtArray)
             ' Results of -1 and -2 are passed back to the caller. Lower values are errors. A False
             ' answer from the message box ends the application.
-            If updateUponRelease < -2 Then  '-3 simulation ERROR
+            If updateUponRelease < failGhost Then  '-3 simulation ERROR
                 If SSSerrMsgBox("", updateUponRelease) Then
                     Exit Function
                 Else

@@ -393,7 +393,7 @@ Module SimulationHelper
         ent = setEntityAdministrator(len, ASSS, batchQ)
         SSSerrMsgBox("", CInt(ent))
         ' Only codes below -2 abort; -1 and -2 still let the run start.
-        If ent < -2 Then Return False
+        If ent < failGhost Then Return False
         setDisciplines()
         comTotalCost = New Statistic("Total cost ")
         Return True ' no initial value fault
@@ -687,7 +687,7 @@ Module SimulationHelper
                     For JD = 0 To D.allExits - 2
                         If exECC(JD) Then
                             k = getCopy(getCurrentEntity)
-                            If k < -2 Then ' -1 is ommited since just below -1 minlyber is caught
+                            If k < failGhost Then ' -1 and -2 are not errors
                                 errorCode = k
                                 Return Nothing
                             End If

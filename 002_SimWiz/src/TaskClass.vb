@@ -314,7 +314,7 @@ Public Class TaskClass
                 ' secondLine must be numeric; it is the amount released.
                 If IsNumeric(secondLine) Then
                     newValue = theResClass.updateUponRelease(CDbl(secondLine))
-                    If newValue < -2 Then Return False
+                    If newValue < failGhost Then Return False
                 Else
                     Return False
                 End If
