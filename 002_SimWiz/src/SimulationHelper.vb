@@ -288,7 +288,7 @@ Module SimulationHelper
                     VarsValue(i) = resourceIndexByClass(resourceClassByName(AllNames(1, i), False, ""))
                 Case "attribute"
                     ' Attribute slots are stored offset by 9 from their position in the entity.
-                    VarsValue(i) = AttribNinEntity(AllNames(1, i)) + 9
+                    VarsValue(i) = AttribNinEntity(AllNames(1, i)) + sysAttribN
                 Case "inFileName", "outFileName"
                     ' Clearing the number makes isOpenOK open and number the file again on each
                     ' run.
@@ -386,7 +386,7 @@ Module SimulationHelper
                 Delays(i).Dtrace = New TraceClass()
             End If
         Next i
-        ASSS = 9 + countAttribs() ' Attribute start slot
+        ASSS = sysAttribN + countAttribs() ' Attribute start slot
         batchQ = countQueues() + 1
         Dim len As Integer = 30000 ' Arena belief that this is "unlimeted"
         If VersionLetter = "0" Then len = 100
