@@ -407,11 +407,11 @@ Module SimulationHelper
             If Delays(i).isQueueType And Delays(i).QueueDiscipline <> DelayClass.qDiscipline.FIFO Then
                 Select Case Delays(i).QueueDiscipline
                     Case DelayClass.qDiscipline.LIFO
-                        setQueueDiscipline(Delays(i).OurQnumber, 76)
+                        setQueueDiscipline(Delays(i).OurQnumber, SSSqueueDiscipline.LIFO)
                     Case DelayClass.qDiscipline.MaxValFirst
-                        setQueueDiscipline(Delays(i).OurQnumber, 66)
+                        setQueueDiscipline(Delays(i).OurQnumber, SSSqueueDiscipline.LVF)
                     Case DelayClass.qDiscipline.MinValFirst
-                        setQueueDiscipline(Delays(i).OurQnumber, 83)
+                        setQueueDiscipline(Delays(i).OurQnumber, SSSqueueDiscipline.SVF)
                 End Select
             End If
         Next i
