@@ -544,11 +544,11 @@ Module SimulationHelper
         ' Unplacable Entity: a wainting entity for a queue of given size, and the queue is full.
         Dispose(getCurrentEntity)
         If isleft Then
-            Return MsgBox(OnePart(45) & vbCrLf & OnePart(48) & delayname & OnePart(49) & CStr(getTime()) & _
-               vbCrLf & OnePart(47), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, MsgBoxHeads(12)) = MsgBoxResult.Yes
+            Return MsgBox(OnePart(OnePartTypes.EntitesDestroy1) & vbCrLf & OnePart(OnePartTypes.EntitesDestroy4) & delayname & OnePart(OnePartTypes.EntitesDestroy5) & CStr(getTime()) & _
+               vbCrLf & OnePart(OnePartTypes.EntitesDestroy3), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.InvalidModel)) = MsgBoxResult.Yes
         Else
-            Return MsgBox(OnePart(45) & vbCrLf & OnePart(46) & delayname & OnePart(49) & CStr(getTime()) & _
-              vbCrLf & OnePart(47), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, MsgBoxHeads(12)) = MsgBoxResult.Yes
+            Return MsgBox(OnePart(OnePartTypes.EntitesDestroy1) & vbCrLf & OnePart(OnePartTypes.EntitesDestroy2) & delayname & OnePart(OnePartTypes.EntitesDestroy5) & CStr(getTime()) & _
+              vbCrLf & OnePart(OnePartTypes.EntitesDestroy3), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.InvalidModel)) = MsgBoxResult.Yes
         End If
     End Function
     ''' <summary>

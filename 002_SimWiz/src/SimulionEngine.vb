@@ -235,7 +235,7 @@ Module SimulionEngine
                 ' If the run ended before WarmUp no statistics were collected, so only a message
                 ' is shown.
                 If LastTime <= WarmUp Then
-                    MsgBox(OnePart(44))
+                    MsgBox(OnePart(OnePartTypes.nothing2report))
                 ElseIf Not (is4experiment Or is4ANOVA) Then
                     Do While Not PrintSimResults.areResultsPrintedOK()
                     Loop
