@@ -557,7 +557,7 @@ DoRead:
         Static Erule As RuleClass.Rulekind
         Dim param As String
         Dim pointer As Integer
-        Dim bottomIndex As Boolean, topIndex As Boolean
+        Dim isAnEntry As Boolean, isSplitOrComb As Boolean
         Dim beforeSub As String, remark As String
         Dim i As Integer
         Dim associatedDelay() As DelayClass
@@ -649,9 +649,9 @@ DoRead:
             i = pointer + 1
             beforeSub = Trim(PickSubText(S, i, "", "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(33), pointer, True))
             If beforeSub = "" Then Exit Sub
-            Erule = RuleClass.recognizeRule(beforeSub, bottomIndex, topIndex, remark)
+            Erule = RuleClass.recognizeRule(beforeSub, isAnEntry, isSplitOrComb, remark)
 
-            If Not bottomIndex Then Exit Sub
+            If Not isAnEntry Then Exit Sub
 
             If Erule = RuleClass.Rulekind.unRecognized Then
                 msgReadErr(RETxt(23), S) 'unrecognized
@@ -713,8 +713,8 @@ DoRead:
         Static NentriesGotInEList As Integer
 
         Dim [rem] As String
-        Dim connectionCheckNeeded As Boolean
-        Dim ruleFlag As Boolean
+        Dim isAnEntry As Boolean
+        Dim isSplitOrComb As Boolean
         Dim param As String
         Dim beforeSub As String
         Static totalExitN As Integer
@@ -825,9 +825,9 @@ DoRead:
 
         If beforeSub = "" Then Exit Sub
 
-        Erule = RuleClass.recognizeRule(beforeSub, connectionCheckNeeded, ruleFlag, remark)
+        Erule = RuleClass.recognizeRule(beforeSub, isAnEntry, isSplitOrComb, remark)
 
-        If connectionCheckNeeded Then Exit Sub
+        If isAnEntry Then Exit Sub
 
         If Not (areAllExitDealysQtypesWhenShouldBe(Dout, Erule)) Then
             msgReadErr(Dout.getName() & RETxt(52), S)
@@ -883,7 +883,7 @@ DoRead:
             totalExitN = Dout.allExits
         Else
             ' The remaining rules need no indented lines.
-            RuleClass.newRuleCreate(Erule, connectionCheckNeeded, Dout, "", [rem])
+            RuleClass.newRuleCreate(Erule, isAnEntry, Dout, "", [rem])
         End If
 
     End Sub
