@@ -1271,7 +1271,7 @@ DoRead:
     ''' </summary>
     Private Sub getDdata(ByVal S As String)
         Dim pointer As Integer
-        Dim EntName As String
+        Dim pickedText As String
 
         Dim i As Integer
         Dim j As Integer
@@ -1288,9 +1288,9 @@ DoRead:
         Dim Q2 As String
         rewindPos = InStr(S, outPrinTxt(69))
 
-        EntName = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
-        If EntName = "" Then Exit Sub
-        dl = delayClassByName(EntName, True, S)
+        pickedText = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
+        If pickedText = "" Then Exit Sub
+        dl = delayClassByName(pickedText, True, S)
 
         If dl Is Nothing Then Exit Sub
         k = InStr(S, outPrinTxt(4))
@@ -1316,30 +1316,30 @@ DoRead:
         j = InStr(S, Mid(outPrinTxt(11), 3))
         i = pointer
         If k = 0 And l = 0 And j = 0 Then
-            EntName = PickSubText(rewindName, i, Mid(outPrinTxt(8), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(12), pointer, True)
-            If EntName = "" Then Exit Sub
-            dl.ExDuration.Expression = EntName
+            pickedText = PickSubText(rewindName, i, Mid(outPrinTxt(8), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(12), pointer, True)
+            If pickedText = "" Then Exit Sub
+            dl.ExDuration.Expression = pickedText
 
             dl.durationFromFile = False
         ElseIf k > 0 Then
-            EntName = PickSubText(rewindName, i, outPrinTxt(7), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(19), pointer, True)
-            EntName = Trim(EntName)
-            If EntName = "" Then Exit Sub
-            dl.ExDuration.Expression = EntName
+            pickedText = PickSubText(rewindName, i, outPrinTxt(7), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(19), pointer, True)
+            pickedText = Trim(pickedText)
+            If pickedText = "" Then Exit Sub
+            dl.ExDuration.Expression = pickedText
 
             dl.durationFromFile = True
         ElseIf l > 0 Then
             k = InStr(S, Mid(outPrinTxt(9), 3))
             If k > 0 Then
-                EntName = PickSubText(S, i, Mid(outPrinTxt(9), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(25), pointer, True)
-                If EntName = "" Then Exit Sub
-                If Mid(EntName, Len(EntName), 1) <> ")" Then
-                    Q2 = PickSubText(EntName, 1, "", outPrinTxt(10), _
+                pickedText = PickSubText(S, i, Mid(outPrinTxt(9), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(25), pointer, True)
+                If pickedText = "" Then Exit Sub
+                If Mid(pickedText, Len(pickedText), 1) <> ")" Then
+                    Q2 = PickSubText(pickedText, 1, "", outPrinTxt(10), _
                                         StringPlus.NotFoundResponse.ReturnEmpty, RETxt(24), pointer, True)
 
                     If Q2 = "" Then Exit Sub
                 Else
-                    Q2 = EntName
+                    Q2 = pickedText
                 End If
 
                 ' FIFO and LIFO need no attribute. Other disciplines order by an attribute, and a
@@ -1348,9 +1348,9 @@ DoRead:
                 If dl.QueueDiscipline <> DelayClass.qDiscipline.FIFO And _
                     dl.QueueDiscipline <> DelayClass.qDiscipline.LIFO Then
                     Dim Q2Attib As String
-                    Q2Attib = PickSubText(EntName, 1, outPrinTxt(10), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(5), pointer, True)
+                    Q2Attib = PickSubText(pickedText, 1, outPrinTxt(10), "", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(5), pointer, True)
 
-                    If EntName <> "" Then
+                    If pickedText <> "" Then
                         Dim isSys As Integer, sysAtt As Integer
 
                         If isSysAttrib(Q2Attib, isSys, sysAtt) = True Then
@@ -1364,18 +1364,18 @@ DoRead:
             End If
         ElseIf j > 0 Then
             'priority
-            EntName = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
-            If EntName = "" Then Exit Sub
-            dl = delayClassByName(EntName, True, S)
+            pickedText = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
+            If pickedText = "" Then Exit Sub
+            dl = delayClassByName(pickedText, True, S)
 
             If dl Is Nothing Then Exit Sub
             i = pointer
-            EntName = PickSubText(S, i, Mid(outPrinTxt(11), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, "", pointer, False)
+            pickedText = PickSubText(S, i, Mid(outPrinTxt(11), 3), "", StringPlus.NotFoundResponse.ReturnEmpty, "", pointer, False)
 
             ' PriorityText(1) and PriorityText(3) map to 1 and 3. Any other text gives priority 2.
-            If EntName = PriorityText(1) Then
+            If pickedText = PriorityText(1) Then
                 dl.Priority = 1
-            ElseIf EntName = PriorityText(3) Then
+            ElseIf pickedText = PriorityText(3) Then
                 dl.Priority = 3
             Else
                 dl.Priority = 2
