@@ -1472,7 +1472,7 @@ DoRead:
     Private Sub getMisc(ByVal S As String)
         Dim [rem] As String = remarkPart(S)
         Dim pointer As Integer
-        Dim outCount As String
+        Dim delayName As String
         Dim delay As DelayClass
         Dim i As Integer
         Dim taskK As TaskClass.taskKind
@@ -1485,9 +1485,9 @@ DoRead:
         Dim tpe As String
         Dim remText As String
 
-        outCount = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
-        If outCount = "" Then Exit Sub
-        delay = delayClassByName(outCount, True, S)
+        delayName = PickSubText(S, 2, "", ":", StringPlus.NotFoundResponse.ReturnEmpty, RETxt(10), pointer, True)
+        If delayName = "" Then Exit Sub
+        delay = delayClassByName(delayName, True, S)
         If delay Is Nothing Then Exit Sub
         If InStr(S, outPrinTxt(19)) = 0 Then
             temporaryvan = False
