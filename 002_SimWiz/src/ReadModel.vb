@@ -1517,7 +1517,7 @@ DoRead:
         If taskK = TaskClass.taskKind.Free Or taskK = TaskClass.taskKind.Remove _
         Or taskK = TaskClass.taskKind.Separate Or taskK = TaskClass.taskKind.unrecognized Then Exit Sub
         j = pointer
-        attribName = PickSubText(S, j, CType(addTaskOption(CInt(taskK), 6), String), CType(addTaskOption(CInt(taskK), 7), String), _
+        attribName = PickSubText(S, j, addTaskOption(CInt(taskK), 6), addTaskOption(CInt(taskK), 7), _
             StringPlus.NotFoundResponse.ReturnEmpty, RETxt(36) & addTaskOption(CInt(taskK), 6) & "'", pointer, True)
         If attribName = "" Then Exit Sub
         j = pointer
