@@ -944,7 +944,7 @@ DoRead:
             inTemp = False
         End If
 
-        dEL.AddNewTask(inTemp, addTaskOption(3, 0), "", "", "")
+        dEL.AddNewTask(inTemp, addTaskOption(TaskClass.taskKind.Separate, 0), "", "", "")
 
     End Sub
 
@@ -996,7 +996,7 @@ DoRead:
                 StringPlus.NotFoundResponse.ReturnEmpty, RETxt(26), cord, True)
             If DelayText = "" Then Exit Sub
             ' In the second layout the last field is a condition, and the task is added at once.
-            Dim extremTask = New TaskClass(inBefore, addTaskOption(4, 0), outCountTxt, attrib1, DelayText)
+            Dim extremTask = New TaskClass(inBefore, addTaskOption(TaskClass.taskKind.Remove, 0), outCountTxt, attrib1, DelayText)
             extremTask.extrme = TaskClass.extremeKind.byCondition
             D.AddExistingTask(extremTask)
             Exit Sub
@@ -1015,7 +1015,7 @@ DoRead:
                 If extremArg = "" Then Exit Sub
             End If
         End If
-        Dim TA As New TaskClass(inBefore, addTaskOption(4, 0), outCountTxt, attrib1, extremArg)
+        Dim TA As New TaskClass(inBefore, addTaskOption(TaskClass.taskKind.Remove, 0), outCountTxt, attrib1, extremArg)
         TA.extrme = extrem
         D.AddExistingTask(TA)
 
@@ -1125,7 +1125,7 @@ DoRead:
         If SRobj Is Nothing Then
             Exit Sub
         End If
-        Dim newFreeTask As New TaskClass(inBefore, addTaskOption(6, 0), SRname, Quantity, "")
+        Dim newFreeTask As New TaskClass(inBefore, addTaskOption(TaskClass.taskKind.Free, 0), SRname, Quantity, "")
         newFreeTask.kind = TaskClass.taskKind.Free
 
         D.AddExistingTask(newFreeTask)
@@ -1503,10 +1503,10 @@ DoRead:
         ' A Free match is re-tested against the Count and Plot markers, and a match there takes
         ' precedence.
         If taskK = TaskClass.taskKind.Free Then
-            If InStr(S, addTaskOption(7, 6)) > 0 Then
+            If InStr(S, addTaskOption(TaskClass.taskKind.Count, 6)) > 0 Then
                 taskK = TaskClass.taskKind.Count
             End If
-            If InStr(S, addTaskOption(8, 7)) > 0 Then
+            If InStr(S, addTaskOption(TaskClass.taskKind.Plot, 7)) > 0 Then
                 taskK = TaskClass.taskKind.Plot
             End If
         End If
