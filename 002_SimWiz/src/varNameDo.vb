@@ -25,7 +25,7 @@ Partial Public Class varNameDo
     Private Sub BtnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnApply.Click
         Dim tmpS, tmpIndx1, tmpIndx2, tmpIndxAsName As String
         Dim newT As TaskClass
-        Dim RaiseAsName As Boolean
+        Dim isFileName As Boolean
         ' Both fields are required for every task kind.
         If Me.Txt1.Text = "" Or Me.Txt2.Text = "" Then
             MsgBoxTexts.CannotProcessMsg(MsgBoxTexts.cannitReqs.bothMustBeFull)
@@ -36,8 +36,8 @@ Partial Public Class varNameDo
         If kind <> taskKind.Assign And kind <> taskKind.Plot Then
             ' Only Read and Write pass True as the third argument of isLegalName. For those two
             ' kinds, Txt2 can be filled with a file path through Btn2.
-            RaiseAsName = kind = taskKind.Read Or kind = taskKind.Write
-            If Not isLegalName(Me.Txt2.Text, True, RaiseAsName, tmpS) Then
+            isFileName = kind = taskKind.Read Or kind = taskKind.Write
+            If Not isLegalName(Me.Txt2.Text, True, isFileName, tmpS) Then
                 MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(3))
                 Exit Sub
             End If
