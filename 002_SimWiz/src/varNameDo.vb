@@ -131,11 +131,11 @@ Partial Public Class varNameDo
 
     Private Sub btnAnnotate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnnotate.Click
         If kind = taskKind.Assign Then
-            Dim Form1 As New AnnotationFrm
+            Dim annotationForm As New AnnotationFrm
             remarkText = myAnnotation
-            Form1.Text = "Annotation for the formula"
-            Form1.TextBox1.Text = remarkText
-            Form1.ShowDialog()
+            annotationForm.Text = "Annotation for the formula"
+            annotationForm.TextBox1.Text = remarkText
+            annotationForm.ShowDialog()
             myAnnotation = Trim(remarkText)
         ElseIf kind = taskKind.Plot Then
             Dim PlottingDetailsF As New frmAxisNames
