@@ -34,7 +34,7 @@ Partial Public Class RandomStreamForm
         ' Fractional input is rounded before the range check, e.g. "12.7" is tested as 13.
         Dim txtdec As Integer = CInt(CSng(txtSubStart.Text))
         If (txtdec < 0) Or (txtdec > 21470) Then
-            MsgBox(MsgBoxTexts.extraMsgTxt(3), MsgBoxStyle.Critical, MsgBoxTexts.MsgBoxHeads(3))
+            MsgBox(MsgBoxTexts.extraMsgTxt(3), MsgBoxStyle.Critical, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
             Exit Sub
         End If
         SubStream1 = CInt(txtSubStart.Text)

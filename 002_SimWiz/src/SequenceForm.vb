@@ -27,7 +27,7 @@ Public Class SequenceForm
             thisRule.isSingleSequence = True
 
             If isRuleFaulty(thisRule, -1, mess, msg, Nothing) Then
-                MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(3))
+                MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
             Else
                 MyOwner.isApplied = True
 
@@ -46,7 +46,7 @@ Public Class SequenceForm
             thisRule.isSingleSequence = False
 
             If isRuleFaulty(thisRule, j, mess, msg, Nothing) Then
-                MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(3))
+                MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
                 ' A rejected sequence is blanked so only checked text stays; the form stays open
                 ' for other entities.
                 Entities(j).Sequence = ""

@@ -38,7 +38,7 @@ Partial Public Class varNameDo
             ' kinds, Txt2 can be filled with a file path through Btn2.
             isFileName = kind = taskKind.Read Or kind = taskKind.Write
             If Not isLegalName(Me.Txt2.Text, True, isFileName, tmpS) Then
-                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(3))
+                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
                 Exit Sub
             End If
             If kind = taskKind.Read Then
@@ -61,13 +61,13 @@ Partial Public Class varNameDo
             ' Only Assign splits array indices out of Txt1. On failure the handler exits before
             ' the task list is touched.
             If Not CheckModel2.areArrayIndecesOK(Me.Txt1.Text, tmpIndxAsName, tmpIndx1, tmpIndx2, tmpS) Then
-                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(3))
+                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
                 Exit Sub
             End If
         End If
         If kind = taskKind.Read Then
             If Not isLegalName(Me.Txt1.Text, True, False, tmpS) Then
-                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(3))
+                MsgBox(tmpS, MsgBoxStyle.Exclamation, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.inputErr))
                 Exit Sub
             Else
                 NofOKvars(Me.Txt1.Text, True, False)
