@@ -22,7 +22,7 @@ Partial Public Class ReadErrFrm
         ' With neither box ticked, Yes keeps this form open for another choice; No closes it with
         ' nothing shown or saved.
         If (chkbxSave.Checked = False) And (chkbxScreen.Checked = False) Then
-            If MsgBox(MsgBoxTexts.twoParts(32, 0), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.readErr)) _
+            If MsgBox(MsgBoxTexts.twoParts(MsgBoxTexts.twoPartsKind.readErrsSee, 0), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.readErr)) _
                             = MsgBoxResult.Yes Then Exit Sub
             Me.Close()
         End If
