@@ -204,7 +204,7 @@ Public Class SchedForm
             AllIndex = nameIndexByName(presentAttribute.name, bVar)
             ' The AllNames entry changes only when the name is found.
             If AllIndex >= 0 Then
-                AllNames(0, AllIndex) = varKindVerbose(7)
+                AllNames(0, AllIndex) = varKindVerbose(varKinds.timeFunc)
             End If
 
             For n = 0 To ListBox1.Items.Count - 1
