@@ -26,7 +26,7 @@ Public Class QdisciplForm
 
         ' Disciplines from 2 upward order by an attribute; a system attribute is stored under its
         ' AllFunctions name, as the model reader does.
-        If i >= 2 Then
+        If i >= DelayClass.qDiscipline.MinValFirst Then
             Dim isSys As Integer, sysAtt As Integer
             If isSysAttrib(Trim(txtAttribute.Text), isSys, sysAtt) Then
                 D.QueueDiscipAttrib = AllFunctions(isSys, 2)
@@ -48,7 +48,7 @@ Public Class QdisciplForm
     ''' Disciplines 0 and 1 take no attribute; from 2 upward the attribute name is shown.
     ''' </summary>
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        lblAttribute.Visible = ListBox1.SelectedIndex >= 2
-        txtAttribute.Visible = ListBox1.SelectedIndex >= 2
+        lblAttribute.Visible = ListBox1.SelectedIndex >= DelayClass.qDiscipline.MinValFirst
+        txtAttribute.Visible = ListBox1.SelectedIndex >= DelayClass.qDiscipline.MinValFirst
     End Sub
 End Class
