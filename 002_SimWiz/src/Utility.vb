@@ -71,10 +71,9 @@ Module Utility
     Public Sub msgReadErr(ByVal errorText As String, ByVal fromLine As String)
         Dim S As String
         S = errorText + readErrTxt(1) + "[" + fromLine + "]"
-        ' Style 48 is the exclamation icon. Every message is appended to the saved text, even when
-        ' no box is shown.
+        ' Every message is appended to the saved text, even when no box is shown.
         If ErrRepFileOn Then
-            MsgBox(S, 48, readErrTxt(0))
+            MsgBox(S, MsgBoxStyle.Exclamation, readErrTxt(0))
         End If
         ErrRepFileOnSaveFile = ErrRepFileOnSaveFile + S + vbNewLine
     End Sub
