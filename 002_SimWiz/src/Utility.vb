@@ -115,17 +115,13 @@ Module Utility
         Dim B As System.Drawing.Rectangle = Screen.GetBounds(P)
         Select Case corner
             Case FourCorners.NE
-                P = New System.Drawing.Point(B.Width - S.Width, 0)
-                Return P
+                Return New System.Drawing.Point(B.Width - S.Width, 0)
             Case FourCorners.NW
-                P = New System.Drawing.Point(0, 0)
-                Return P
+                Return New System.Drawing.Point(0, 0)
             Case FourCorners.SE
-                P = New System.Drawing.Point(B.Width - S.Width, B.Height - 30 - S.Height)
-                Return P
+                Return New System.Drawing.Point(B.Width - S.Width, B.Height - 30 - S.Height)
             Case FourCorners.SW
-                P = New System.Drawing.Point(0, B.Height - 30 - S.Height)
-                Return P
+                Return New System.Drawing.Point(0, B.Height - 30 - S.Height)
         End Select
     End Function
     ''' <summary>
