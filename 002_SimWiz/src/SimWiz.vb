@@ -67,8 +67,7 @@ Friend Module Find
         Else
             ReDim Preserve intTasks(NintTask)
         End If
-        Dim NIT As New InterTaskClass(N, taskKind)
-        intTasks(NintTask) = NIT
+        intTasks(NintTask) = New InterTaskClass(N, taskKind)
         NintTask += 1
         ' Marks the model as changed because a new entry was added.
         modelChanged = True
@@ -203,8 +202,7 @@ Friend Module Find
         If makeAnyhow Then
             ' Unlike the other creators, this call refuses indexed names (allowIndexedName False)
             ' and relies on the Boolean result.
-            Dim ok As Boolean = NameInventory.isNewNameOK(N, NameInventory.varKinds.resource, s, False, False)
-            If ok Then
+            If NameInventory.isNewNameOK(N, NameInventory.varKinds.resource, s, False, False) Then
                 If Nresources = 0 Then
                     ReDim Resources(Nresources)
                 Else
@@ -533,8 +531,7 @@ Friend Module FileNameRoutines
         ' a backslash comes back whole.
         ' Mono gives paths with "/": they are split the same way, and MONO_IOMAP reads the "\" back.
         Dim tempArr() As String = Split(pathName.Replace(IO.Path.DirectorySeparatorChar, "\"c), "\")
-        Dim temp As String = tempArr(UBound(tempArr))
-        Return temp
+        Return tempArr(UBound(tempArr))
     End Function
     ''' <summary>
     ''' Takes the text after the last dot; a name without a dot comes back whole.
