@@ -299,7 +299,7 @@ Friend Module Find
         End If
         Dim ind As Integer = CInt(NameInventory.VarsValue(indexName))
         ' Only 10..ASSS are accepted here, because ATTRIB numbers 0..9 are system attributes.
-        If ind <= 9 Or _
+        If ind <= SimulionEngine.sysAttribN Or _
         (ind > SimulionEngine.ASSS) Then
             ' the values are set.... see in p 1159: there are 10 SYSTEM ATTRIBUTES
             ' so ATTRIB(1....ASSS) have lower numbers
