@@ -514,7 +514,7 @@ Friend Module ReadWrite
         Dim k As Integer
         Dim ixs() As Integer
         Dim rKind As RuleClass.Rulekind
-        Dim comma As String
+        Dim remarkSuffix As String
         Dim dispars() As String
         Dim I As Integer
         Dim msg As String
@@ -549,14 +549,14 @@ Friend Module ReadWrite
                                       & outPrinTxt(37) & dispars(k))
                                 Else
                                     If (Delays(I).queueSelection.remName = "") Then
-                                        comma = ""
+                                        remarkSuffix = ""
                                     ElseIf Not encoded Then
-                                        comma = " // " & Delays(I).queueSelection.remName
-                                    Else : comma = ""
+                                        remarkSuffix = " // " & Delays(I).queueSelection.remName
+                                    Else : remarkSuffix = ""
                                     End If
                                     PrintLineS(fn, space1 & space1 _
                                        & Delays(I).queueEntryDelays(ixs(k) - 1).properName(encoded) _
-                                       & outPrinTxt(38) & comma)
+                                       & outPrinTxt(38) & remarkSuffix)
                                     PrintLine(fn, "")
                                 End If
                             Next k
@@ -592,7 +592,7 @@ Friend Module ReadWrite
         Dim I As Integer
         Dim dispars() As String
         Dim controlValue As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         Dim j, il As Integer
         Dim RKD As String
         Dim row() As String
@@ -652,14 +652,14 @@ Friend Module ReadWrite
                                       & outPrinTxt(37) & dispars(k))
                                 Else
                                     If (Delays(I).delaySelection.remName = "") Then
-                                        comma = ""
+                                        remarkSuffix = ""
                                     ElseIf Not encoded Then
-                                        comma = " // " & Delays(I).delaySelection.remName
+                                        remarkSuffix = " // " & Delays(I).delaySelection.remName
                                     Else
-                                        comma = ""
+                                        remarkSuffix = ""
                                     End If
 
-                                    PrintLineS(fn, space1 & space1 & Delays(I).delayExitDelays(ixs(k) - 1).properName(encoded) & outPrinTxt(38) & comma)
+                                    PrintLineS(fn, space1 & space1 & Delays(I).delayExitDelays(ixs(k) - 1).properName(encoded) & outPrinTxt(38) & remarkSuffix)
                                     PrintLine(fn, "")
                                 End If
                             Next k
@@ -684,7 +684,7 @@ Friend Module ReadWrite
     ''' condition, even for kinds not handled below.
     ''' </summary>
     Private Sub exitConditions(ByVal fn As Integer)
-        Dim t, comma As String
+        Dim t, remarkSuffix As String
         Dim seme As ExitDetail.exitDetailKinds
         For j As Integer = 0 To Ndelays - 1
             If Delays(j).exitCondition IsNot Nothing Then
@@ -712,13 +712,13 @@ Friend Module ReadWrite
                         End If
                     Case ExitDetail.exitDetailKinds.condition
                         If Delays(j).exitCondition.remName = "" Then
-                            comma = ""
+                            remarkSuffix = ""
                         ElseIf Not encoded Then
-                            comma = " // " & Delays(j).exitCondition.remName
+                            remarkSuffix = " // " & Delays(j).exitCondition.remName
                         Else
-                            comma = ""
+                            remarkSuffix = ""
                         End If
-                        PrintLineS(fn, t & Delays(j).exitCondition.exText.Expression & comma)
+                        PrintLineS(fn, t & Delays(j).exitCondition.exText.Expression & remarkSuffix)
                     Case ExitDetail.exitDetailKinds.synchronizing
                         PrintLineS(fn, t & outPrinTxt(48) & Delays(j).exitCondition.exText.Expression)
                         If Delays(j).exitCondition.isSameAttr Then
@@ -915,15 +915,15 @@ Friend Module ReadWrite
         If Nentities = 0 Then Exit Sub
         PrintLineS(fn, subHeading(0))
         Dim j As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         For j = 1 To Nentities
             If Entities(j - 1).remName = "" Then
-                comma = ""
+                remarkSuffix = ""
             ElseIf Not encoded Then
-                comma = " // " & Entities(j - 1).remName
-            Else : comma = ""
+                remarkSuffix = " // " & Entities(j - 1).remName
+            Else : remarkSuffix = ""
             End If
-            PrintLineS(fn, space1 & Entities(j - 1).properName(encoded) & comma)
+            PrintLineS(fn, space1 & Entities(j - 1).properName(encoded) & remarkSuffix)
         Next j
         Print(fn, vbCrLf)
 
@@ -932,21 +932,21 @@ Friend Module ReadWrite
         If Ndelays = 0 Then Exit Sub
         PrintLineS(fn, subHeading(1))
         Dim j As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         For j = 1 To Ndelays
             If Delays(j - 1).remName = "" Then
-                comma = ""
+                remarkSuffix = ""
             ElseIf Not encoded Then
-                comma = " // " & Delays(j - 1).remName
+                remarkSuffix = " // " & Delays(j - 1).remName
             Else
-                comma = ""
+                remarkSuffix = ""
             End If
             ' The reason text is added only when getReason is a valid index into reasonString;
             ' otherwise only the name and remark are written.
             If Delays(j - 1).getReason() <= UBound(reasonString) Then
-                PrintLineS(fn, space1 & Delays(j - 1).properName(encoded) & outPrinTxt(58) & reasonString(Delays(j - 1).getReason()) & comma)
+                PrintLineS(fn, space1 & Delays(j - 1).properName(encoded) & outPrinTxt(58) & reasonString(Delays(j - 1).getReason()) & remarkSuffix)
             Else
-                PrintLineS(fn, space1 & Delays(j - 1).properName(encoded) & comma)
+                PrintLineS(fn, space1 & Delays(j - 1).properName(encoded) & remarkSuffix)
             End If
         Next j
         Print(fn, vbCrLf)
@@ -956,16 +956,16 @@ Friend Module ReadWrite
         If Nresources <= 1 Then Exit Sub
         PrintLineS(fn, subHeading(2))
         Dim j As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         For j = 2 To Nresources
             If Resources(j - 1).remName = "" Then
-                comma = ""
+                remarkSuffix = ""
             ElseIf Not encoded Then
-                comma = " // " & Resources(j - 1).remName
+                remarkSuffix = " // " & Resources(j - 1).remName
             Else
-                comma = ""
+                remarkSuffix = ""
             End If
-            PrintLineS(fn, space1 & Resources(j - 1).properName(encoded) & comma)
+            PrintLineS(fn, space1 & Resources(j - 1).properName(encoded) & remarkSuffix)
         Next j
         Print(fn, vbCrLf)
     End Sub
@@ -973,17 +973,17 @@ Friend Module ReadWrite
         If countAttribs() = 0 Then Exit Sub
         PrintLineS(fn, subHeading(3))
         Dim j As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         For j = 0 To Nattributes - 1
             If Attributes(j).remName = "" Then
-                comma = ""
+                remarkSuffix = ""
             ElseIf Not encoded Then
-                comma = " // " & Attributes(j).remName
+                remarkSuffix = " // " & Attributes(j).remName
             Else
-                comma = ""
+                remarkSuffix = ""
             End If
             ' Variables share the Attributes array and are written by printVs instead.
-            If Not Attributes(j).varNotAttrib Then PrintLineS(fn, space1 & Attributes(j).properName(encoded) & comma)
+            If Not Attributes(j).varNotAttrib Then PrintLineS(fn, space1 & Attributes(j).properName(encoded) & remarkSuffix)
         Next j
         Print(fn, vbCrLf)
     End Sub
@@ -993,28 +993,28 @@ Friend Module ReadWrite
         If countVars() = 0 Then Exit Sub 'variables
         PrintLineS(fn, subHeading(4))
         Dim i As Integer
-        Dim comma As String
+        Dim remarkSuffix As String
         For i = 0 To Nattributes - 1
             If Attributes(i).varNotAttrib Then
                 If Attributes(i).remName = "" Then
-                    comma = ""
+                    remarkSuffix = ""
                 ElseIf Not encoded Then
-                    comma = " // " & Attributes(i).remName
-                Else : comma = ""
+                    remarkSuffix = " // " & Attributes(i).remName
+                Else : remarkSuffix = ""
                 End If
                 A = space1 & Attributes(i).properName(encoded)
                 If Attributes(i).isTimeFunction Then
                     ' Time-function variables point down to their schedule, which PrintTabular
                     ' writes.
-                    PrintLineS(fn, A & space1 & referDown(0) & referDown(1) & comma)
+                    PrintLineS(fn, A & space1 & referDown(0) & referDown(1) & remarkSuffix)
                 ElseIf Attributes(i).isTimeAveraged Then
-                    PrintLineS(fn, A & outPrinTxt(68) & comma)
+                    PrintLineS(fn, A & outPrinTxt(68) & remarkSuffix)
                 ElseIf Attributes(i).Ex Is Nothing Then
                     PrintLineS(fn, A)
                 Else
                     ' Both bounds 0 means a single value, printed as "= expression".
                     If (Attributes(i).maxColN = 0) And (Attributes(i).maxRowN = 0) Then
-                        PrintLineS(fn, A & " = " & Attributes(i).Ex(0, 0).Expression & comma)
+                        PrintLineS(fn, A & " = " & Attributes(i).Ex(0, 0).Expression & remarkSuffix)
                     Else
                         Select Case Attributes(i).rowIndexKind
                             Case AttribClass.indexKind.delay : A = A & outPrinTxt(59)
@@ -1038,7 +1038,7 @@ Friend Module ReadWrite
                                 Case AttribClass.indexKind.resource : A = A & outPrinTxt(66)
                             End Select
                         End If
-                        PrintLineS(fn, A & referDown(1) & comma)
+                        PrintLineS(fn, A & referDown(1) & remarkSuffix)
                     End If
                 End If
             End If
