@@ -518,14 +518,14 @@ Friend Module ReadWrite
         Dim dispars() As String
         Dim I As Integer
         Dim msg As String
-        Dim controlName As String
+        Dim attribName As String
         For I = 0 To Ndelays - 1
             ' Delays with no queue-selection rule, or with one that isRuleFaulty rejects, are
             ' skipped without output. isRuleFaulty also fills dispars and msg.
             If Delays(I).queueSelection IsNot Nothing AndAlso Not isRuleFaulty(Delays(I).queueSelection, -1, dispars, msg, Delays(I)) Then
 
                 RKQ = space1 & Delays(I).properName(encoded) & ":" & Delays(I).queueSelection.description
-                rKind = Delays(I).queueSelection.getRuleKind(controlName)
+                rKind = Delays(I).queueSelection.getRuleKind(attribName)
                 If rKind = RuleClass.Rulekind.inFunction Then RKQ = RKQ & outPrinTxt(35)
                 PrintLineS(fn, RKQ)
                 Select Case rKind
@@ -767,14 +767,14 @@ Friend Module ReadWrite
             Dim i, j, I1 As Integer
             Dim rs As String
             Dim v() As String
-            Dim controlName As String
+            Dim attribName As String
             Dim Psequence As String
             Dim rKind As RuleClass.Rulekind
             Dim mc, conOr As Boolean
             PrintLineS(fn, subHeading(9))
             For i = 0 To Ndelays - 1
                 If Delays(i).delaySelection IsNot Nothing Then
-                    rKind = Delays(i).delaySelection.getRuleKind(controlName)
+                    rKind = Delays(i).delaySelection.getRuleKind(attribName)
                     If rKind = RuleClass.Rulekind.outSequence Then
                         mc = False
                         If Delays(i).delaySelection.isSingleSequence Then
