@@ -591,7 +591,7 @@ Friend Module ReadWrite
         Dim msg As String
         Dim I As Integer
         Dim dispars() As String
-        Dim controlValue As Integer
+        Dim attribName As String
         Dim remarkSuffix As String
         Dim j, il As Integer
         Dim RKD As String
@@ -599,7 +599,7 @@ Friend Module ReadWrite
         For I = 0 To Ndelays - 1
             If Delays(I).delaySelection IsNot Nothing AndAlso Not isRuleFaulty(Delays(I).delaySelection, -1, dispars, msg, Delays(I)) Then
                 RKD = space1 & Delays(I).properName(encoded) & ":" & Delays(I).delaySelection.description
-                rKind = Delays(I).delaySelection.getRuleKind(controlValue)
+                rKind = Delays(I).delaySelection.getRuleKind(attribName)
                 If rKind = RuleClass.Rulekind.outFunction Then
                     RKD = RKD & outPrinTxt(40)
                 ElseIf rKind = RuleClass.Rulekind.outSequence And Delays(I).delaySelection.isSingleSequence Then
