@@ -226,7 +226,7 @@ Friend Module ReadWrite
                 End If
             End If
             ' Priority 2 is the default and is omitted; other values index PriorityText.
-            If DD.Priority <> 2 Then PrintLineS(fn, space1 & DD.properName(encoded) & outPrinTxt(11) & PriorityText(CInt(DD.Priority)))
+            If DD.Priority <> 2 Then PrintLineS(fn, space1 & DD.properName(encoded) & outPrinTxt(11) & PriorityText(DD.Priority))
         Next j
         Print(fn, vbCrLf)
     End Sub
