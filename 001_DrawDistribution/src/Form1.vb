@@ -110,7 +110,7 @@ Public Class Form1
     'Called by  :   No one
     '****************************************************************************************************
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim t, mean, stdev As Double
+        Dim t, xStart, xEnd As Double
         Dim p1, p2, p3 As Double
         Dim [step] As Double
         Dim iter As Integer
@@ -146,14 +146,14 @@ Public Class Form1
                 drawHi = 1.0
                 ' The sampled span stays inside 0 and 1, because the beta density can be infinite
                 ' there when a parameter is below 1. The labels still show 0 to 1.
-                mean = 0.005
-                stdev = 0.995
+                xStart = 0.005
+                xEnd = 0.995
                 ' The tiny extra share makes the step a little larger than a twentieth, so the
                 ' last point lands just past the upper end. For a range of 1, step is 0.05 + 1E-10
                 ' and point 20 is 1 + 2E-9.
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     temp = betaPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
@@ -175,18 +175,18 @@ Public Class Form1
                 ' square root of shape. For the defaults 1 and 3 these are 3 and about 1.732.
                 erlMean = p1 * p2
                 erlStdev = p1 * System.Math.Sqrt(p2)
-                mean = 0.0
-                stdev = invF(4, erlMean, erlStdev, 0.0, 1.0, 0.995, error2)
+                xStart = 0.0
+                xEnd = invF(4, erlMean, erlStdev, 0.0, 1.0, 0.995, error2)
                 ' Any error2 above zero from invF is reported as a numerical error.
                 If error2 > 0 Then
                     Label1.Visible = True
                     Label1.Text = pdfErrString(0) & pdfErrString(3)
                     Exit Sub
                 End If
-                drawHi = stdev
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                drawHi = xEnd
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     ' Gamma shares this branch, so CInt rounds its shape to a whole number here.
                     temp = erlangPDF(CSng(p1), CInt(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
@@ -201,14 +201,14 @@ Public Class Form1
                 drawLo = 0.0
                 drawMi = drawLo - 2.0
                 ' Ends the range where exp(-x/mean) falls to 1/200, leaving 0.5% of the
-                ' probability beyond it. For mean 1 the end is about 5.298. mean is still 0 from
+                ' probability beyond it. For mean 1 the end is about 5.298. xStart is still 0 from
                 ' its declaration, so points start at 0.
-                stdev = p1 * (System.Math.Log(200))
-                drawHi = stdev
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                xEnd = p1 * (System.Math.Log(200))
+                drawHi = xEnd
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     XY(iter, 0) = t
                     XY(iter, 1) = p1 * System.Math.Exp(-t / p1)
                 Next iter
@@ -218,24 +218,24 @@ Public Class Form1
                 ' invF works on the underlying normal, so its 0.5% and 97% points are turned back
                 ' to the lognormal scale with Exp. This also keeps every t above zero for
                 ' lognormalPDF below.
-                mean = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
+                xStart = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
                     Label1.Text = pdfErrString(0) & pdfErrString(3)
                     Exit Sub
                 End If
-                mean = System.Math.Exp(mean)
-                stdev = invF(6, p1, p2, 0.0, 1.0, 0.97, error2)
+                xStart = System.Math.Exp(xStart)
+                xEnd = invF(6, p1, p2, 0.0, 1.0, 0.97, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
                     Label1.Text = pdfErrString(0) & pdfErrString(3)
                     Exit Sub
                 End If
-                stdev = System.Math.Exp(stdev)
-                drawHi = stdev
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                xEnd = System.Math.Exp(xEnd)
+                drawHi = xEnd
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     temp = lognormalPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
@@ -246,13 +246,13 @@ Public Class Form1
                     XY(iter, 1) = temp
                 Next iter
             Case 5
-                mean = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
+                xStart = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
                     Label1.Text = pdfErrString(0) & pdfErrString(3)
                     Exit Sub
                 End If
-                stdev = invF(6, p1, p2, 0.0, 1.0, 0.995, error2)
+                xEnd = invF(6, p1, p2, 0.0, 1.0, 0.995, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
                     Label1.Text = pdfErrString(0) & pdfErrString(3)
@@ -260,12 +260,12 @@ Public Class Form1
                 End If
                 ' The normal curve is sampled between its 0.5% and 99.5% points. The defaults 0
                 ' and 1 give about -2.58 to 2.58.
-                drawLo = mean
-                drawHi = stdev
+                drawLo = xStart
+                drawHi = xEnd
                 drawMi = drawLo - 2.0
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     temp = normalPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
@@ -297,17 +297,17 @@ Public Class Form1
                 ' With shape below 1 the density is infinite at 0, so the first point is moved
                 ' just off it.
                 If p2 < 1 Then
-                    mean = 0.000001
+                    xStart = 0.000001
                 Else
-                    mean = 0.0
+                    xStart = 0.0
                 End If
                 ' Upper end where the Weibull survival exp(-(x/scale)^shape) drops to 1/200. For
                 ' scale 1 and shape 3 it is about 1.743.
-                stdev = p1 * Math.Pow(Math.Log(200), 1.0 / p2)
-                drawHi = stdev
-                [step] = (stdev - mean) / 20.0 + (stdev - mean) * 1E-10
+                xEnd = p1 * Math.Pow(Math.Log(200), 1.0 / p2)
+                drawHi = xEnd
+                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
-                    t = mean + iter * [step]
+                    t = xStart + iter * [step]
                     temp = weibullPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
