@@ -206,7 +206,6 @@ Public Class Form1
                 xEnd = p1 * (System.Math.Log(200))
                 drawHi = xEnd
                 [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
-                [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
                     t = xStart + iter * [step]
                     XY(iter, 0) = t
