@@ -168,7 +168,7 @@ Public Class Form1
                 drawMi = drawLo - 2.0
                 If p1 <= 0.0 Or p2 <= 0.0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(1)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.wrongParams)
                     Exit Sub
                 End If
                 ' Gamma mean is scale times shape and its standard deviation is scale times the
@@ -180,7 +180,7 @@ Public Class Form1
                 ' Any error2 above zero from invF is reported as a numerical error.
                 If error2 > 0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(3)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.numericError)
                     Exit Sub
                 End If
                 drawHi = xEnd
@@ -220,14 +220,14 @@ Public Class Form1
                 xStart = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(3)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.numericError)
                     Exit Sub
                 End If
                 xStart = System.Math.Exp(xStart)
                 xEnd = invF(6, p1, p2, 0.0, 1.0, 0.97, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(3)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.numericError)
                     Exit Sub
                 End If
                 xEnd = System.Math.Exp(xEnd)
@@ -248,13 +248,13 @@ Public Class Form1
                 xStart = invF(6, p1, p2, 0.0, 1.0, 0.005, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(3)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.numericError)
                     Exit Sub
                 End If
                 xEnd = invF(6, p1, p2, 0.0, 1.0, 0.995, error2)
                 If error2 > 0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(3)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.numericError)
                     Exit Sub
                 End If
                 ' The normal curve is sampled between its 0.5% and 99.5% points. The defaults 0
@@ -279,7 +279,7 @@ Public Class Form1
                 ' sampled, and DrawFunc draws two straight lines from these three values.
                 If (p1 >= p3) Or (p1 > p2 Or p3 < p2) Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(1)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.wrongParams)
                     Exit Sub
                 End If
                 drawLo = p1
@@ -290,7 +290,7 @@ Public Class Form1
                 drawMi = -2.0
                 If p1 <= 0.0 Or p2 <= 0.0 Then
                     Label1.Visible = True
-                    Label1.Text = pdfErrString(0) & pdfErrString(1)
+                    Label1.Text = pdfErrString(0) & pdfErrString(PDFmodule.errorKind.wrongParams)
                     Exit Sub
                 End If
                 ' With shape below 1 the density is infinite at 0, so the first point is moved
