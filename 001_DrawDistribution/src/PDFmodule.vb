@@ -147,10 +147,10 @@ errLabel:
         ' or max - mode. Example: min 0, mode 1, max 4 and x 2 give 4 / 12 = 1/3.
         err = errorKind.OK
         If x < mode Then
-            triangularPDF = CSng((2 * (x - min)) / ((max - min) * (mode - min)))
+            triangularPDF = (2 * (x - min)) / ((max - min) * (mode - min))
         ElseIf x > mode Then
-            triangularPDF = CSng((2 * (max - x)) / ((max - min) * (max - mode)))
-        Else : triangularPDF = CSng(2 / (max - min))
+            triangularPDF = (2 * (max - x)) / ((max - min) * (max - mode))
+        Else : triangularPDF = 2 / (max - min)
         End If
     End Function
 
