@@ -2,7 +2,7 @@ Imports System.IO
 Imports SimWiz
 Imports SimWiz.Tests.RunTests
 
-''' <summary>A duration file read back, Entity Parameters re-applied and a design after Simulate (issue 13, items 4-6).</summary>
+''' <summary>A duration file read back, Entity Parameters re-applied and a design after Simulate.</summary>
 Public Class ExperimentSlipTests
     ''' <summary>Arrivals every 5, durations 4 from a one-line file reread at its end: the clerk is 80% busy.</summary>
     <Fact>

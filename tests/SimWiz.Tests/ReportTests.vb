@@ -2,7 +2,7 @@ Imports System.IO
 Imports SimWiz
 Imports SimWiz.Tests.RunTests
 
-''' <summary>The HTML report written by File > Save with an .htm name (issue 12).</summary>
+''' <summary>The HTML report written by File > Save with an .htm name.</summary>
 Public Class ReportTests
     ''' <summary>A model whose last move line names no delay is opened (its read error shown), then reported whole.</summary>
     <Fact>

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.IO
 Imports SimWiz
 
-''' <summary>Slips of a run seen by a new user (issue 13): a hang, an empty animation, a locked window.</summary>
+''' <summary>Slips of a run seen by a new user: a hang, an empty animation, a locked window.</summary>
 Public Class RunSlipTests
     ''' <summary>
     ''' Data of Entities > Apply > Entity Parameters > Expression Builder: Apply on "(2 + 3" shows
@@ -56,7 +56,7 @@ Public Class RunSlipTests
 
     ''' <summary>
     ''' Run > Animate and Go on the one-server model: between moves, the Service box shows the
-    ''' customer's square while it is served (issue 20).
+    ''' customer's square while it is served.
     ''' </summary>
     <Fact>
     Public Sub GoHoldsTheCustomerInService()
@@ -71,7 +71,7 @@ Public Class RunSlipTests
 
     ''' <summary>
     ''' Run > Animate on the one-server model, then Step and Fast forward: the run goes on by itself
-    ''' to the fast-forward limit, where simulate freezes it with the clock at the run length (issue 23).
+    ''' to the fast-forward limit, where simulate freezes it with the clock at the run length.
     ''' </summary>
     <Fact>
     Public Sub FastForwardAfterStepReachesTheLimit()
@@ -119,7 +119,7 @@ Public Class RunSlipTests
 
     ''' <summary>
     ''' Times and Resources: Service reads its durations from a file. Quantities and Times > Apply
-    ''' with 2 Clerks takes that file with no message, and Service needs 2 Clerks (issue 17).
+    ''' with 2 Clerks takes that file with no message, and Service needs 2 Clerks.
     ''' </summary>
     <Fact>
     Public Sub QuantitiesAndTimesTakesTheDelaysOwnFile()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports SimWiz
 
-''' <summary>The wizard pages, the list buttons and the File menu of the main window (issue 5).</summary>
+''' <summary>The wizard pages, the list buttons and the File menu of the main window.</summary>
 Public Class WizardTests
     Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "wizard" & Guid.NewGuid().ToString("N"))).FullName
 
