@@ -978,13 +978,13 @@ Module Globals
             Case 8
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 Dim graphDelays() As DelayClass = Nothing
-                Dim kapp() As DelayClass = Nothing
+                Dim manyEntryDelays() As DelayClass = Nothing
                 checkModelGraph(graphDelays)
-                nn = delaysWithManyEntries(kapp)  'kapp - index of delays with shoing E, k - size of kapp
+                nn = delaysWithManyEntries(manyEntryDelays)  'manyEntryDelays - delays with several entries, nn - their count
                 ' nn is the count that delaysWithManyEntries returns; only the first nn entries of
-                ' kapp are read.
-                For k = 0 To nn - 1  'k - size of kapp 
-                    ListBx.Items.Add(kapp(k).getName)  'list of titles
+                ' manyEntryDelays are read.
+                For k = 0 To nn - 1  'nn - size of manyEntryDelays 
+                    ListBx.Items.Add(manyEntryDelays(k).getName)  'list of titles
                 Next
                 For kres = 0 To UBound(queueuSelectRule)
                     listbx2.Items.Add(queueuSelectRule(kres))
@@ -993,11 +993,11 @@ Module Globals
             Case 9
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 Dim graphDelays() As DelayClass = Nothing
-                Dim kapp() As DelayClass = Nothing
+                Dim manyExitDelays() As DelayClass = Nothing
                 checkModelGraph(graphDelays)
-                nn = delaysWithManyExits(kapp)  ' delays with more than one copnsequatn
-                For k = 0 To nn - 1  'k - size of kapp 
-                    ListBx.Items.Add(kapp(k).getName)   's
+                nn = delaysWithManyExits(manyExitDelays)  ' delays with more than one copnsequatn
+                For k = 0 To nn - 1  'nn - size of manyExitDelays 
+                    ListBx.Items.Add(manyExitDelays(k).getName)   's
                 Next
                 KeywordIndexString = "Rules of Leaving Step"
             Case 11
