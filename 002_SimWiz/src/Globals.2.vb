@@ -449,8 +449,8 @@ Module Functions
                     P = b / (C + b)
                     ' Standard deviation from the two shape values. With 2 and 2 it is
                     ' sqrt(4/(16*5)), about 0.224, around a mean of 0.5.
-                    Dim GcFn As Double = System.Math.Sqrt(b * C / ((b + C) ^ 2 * (b + C + 1)))
-                    Ex.Stack(SP - 1) = invF(0, P, GcFn, 0, 1, Ex.MyRnd(IP), eRR)
+                    Dim stdDev As Double = System.Math.Sqrt(b * C / ((b + C) ^ 2 * (b + C + 1)))
+                    Ex.Stack(SP - 1) = invF(0, P, stdDev, 0, 1, Ex.MyRnd(IP), eRR)
                     genError(eRR)
                     ' On an invF error the result falls back to the mean passed to invF, so the
                     ' expression still yields a number after the message.
