@@ -288,15 +288,15 @@ Partial Public Class LayoutFrm
 
         Dim j As Integer, ans As String, whold As Integer, isPre As Boolean
         Dim InfoF As New frmInfo
-        Dim noInfo As Boolean = False
+        Dim infoFound As Boolean = False
         Dim aholdarray(,) As String = Nothing
         Dim jarr() As Integer = Nothing
 
-        ' Edge task lists take priority over node details, and node details over links. noInfo
+        ' Edge task lists take priority over node details, and node details over links. infoFound
         ' becomes True once something is found.
         Dim TD As DelayClass = chosenTasks(presentX, presentY, isPre)
         If Not TD Is Nothing Then
-            noInfo = True
+            infoFound = True
             Dim items() As String = New String() {""}
             Dim len As Integer = -1
             listAdds(isPre, len, TD, items)
@@ -308,9 +308,9 @@ Partial Public Class LayoutFrm
             For j = 0 To UBound(jarr) : jarr(j) = 11 : Next
         End If
         TD = chosenDelay(presentX, presentY)
-        If Not TD Is Nothing AndAlso Not noInfo Then
+        If Not TD Is Nothing AndAlso Not infoFound Then
 
-            noInfo = True
+            infoFound = True
             If TD.getReason() = DelayClass.DelayCause.process Then
 
                 aholdarray = TD.procInfo(jarr)
@@ -324,8 +324,8 @@ Partial Public Class LayoutFrm
         End If
         If Not Connections Is Nothing Then
             whold = chosenConnect(presentX, presentY)
-            If whold >= 0 And whold <= UBound(Connections) AndAlso Not noInfo Then
-                noInfo = True
+            If whold >= 0 And whold <= UBound(Connections) AndAlso Not infoFound Then
+                infoFound = True
                 aholdarray = Connections(whold).ExitRuleText(jarr)
                 ans = HTMLwrite.HTMLtext(51) & Connections(whold).getFromNode.getName
             End If
