@@ -175,7 +175,7 @@ Public Class ListingFrm
 
     Private Sub BtnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnEdit.Click
         Dim sInd As Integer = Me.LegallySelectedIndex
-        Dim intpnBefore As Boolean
+        Dim isBefore As Boolean
         Dim T As TaskClass
 
         If sInd < 0 Then Exit Sub
@@ -187,10 +187,10 @@ Public Class ListingFrm
             Exit Sub
         End If
         'define the global variable
-        intpnBefore = Me.standsBefore(sInd, ListingModule.indexInOwnerD) 'global variable
-        ListingModule.isPreInOwnerD = intpnBefore 'global
+        isBefore = Me.standsBefore(sInd, ListingModule.indexInOwnerD) 'global variable
+        ListingModule.isPreInOwnerD = isBefore 'global
         'constructing T
-        T = ListingModule.recontructT(CStr(Me.ListBox1.Items.Item(sInd)), intpnBefore)
+        T = ListingModule.recontructT(CStr(Me.ListBox1.Items.Item(sInd)), isBefore)
         'calling form1 module buttom
         ListingModule.listState = ListingModule.listStates.inEdit
         Call Form1ApplyButton.AdditionalTasksEdit(T, Me.ownerDelay)
