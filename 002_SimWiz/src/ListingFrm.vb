@@ -233,7 +233,7 @@ Public Class ListingFrm
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         Dim sInd As Integer
-        Dim isPreInOwnerD As Integer
+        Dim ownerIndex As Integer
         ' During a delete the selection check is skipped and sInd stays 0.
         If ListingModule.listState <> ListingModule.listStates.midDelete Then
             sInd = Me.LegallySelectedIndex
@@ -241,7 +241,7 @@ Public Class ListingFrm
         End If
         ListingModule.listState = ListingModule.listStates.lingering
         ' The radio button on the main form follows the section of the selected row.
-        If Me.standsBefore(sInd, isPreInOwnerD) Then
+        If Me.standsBefore(sInd, ownerIndex) Then
             Globals.moveR.Checked = True
         Else
             Globals.delConnR.Checked = True 'del/connct
