@@ -90,7 +90,7 @@ Module ListingModule
         End If
         Dim ThisType As TaskClass.taskKind
         Dim extremestr As String
-        Dim oddLogicExpr As String
+        Dim remarkSuffix As String
         For j = 0 To UBound(runon)
             todo = runon(j)
             ThisType = todo.getKind
@@ -136,15 +136,15 @@ Module ListingModule
                     ' The " // " marker is added only for a non-empty remark, so the parser finds
                     ' no remark to split off.
                     If Trim(todo.remName) = "" Then
-                        oddLogicExpr = ""                   'in this case, the presence of " //" will not be conducive
+                        remarkSuffix = ""                   'in this case, the presence of " //" will not be conducive
                     Else
-                        oddLogicExpr = " // " & Trim(todo.remName)
+                        remarkSuffix = " // " & Trim(todo.remName)
                     End If
                     S(N) = addTaskOption(ThisType, 9) _
                          & todo.firstLine _
                          & addTaskOption(ThisType, 10) _
                          & todo.secondLine _
-                         & oddLogicExpr
+                         & remarkSuffix
                 Else
                     ' A space separates secondLine from the label only when secondLine is
                     ' non-empty.
