@@ -67,18 +67,18 @@ Public Class MatchFrm
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         'synchronize leaving of an entity in this delay with similar entities from all delaynames in lstMatch
         Dim exitVar As String
-        Dim theName As String
+        Dim errorText As String
         Dim D2sync() As DelayClass
 
         If lstMatch.Items.Count < 2 Then
             CannotProcessMsg(cannitReqs.rightMust2D)
             Exit Sub
         End If
-        theName = ""
+        errorText = ""
         If chbxIsSync.Checked Then
-            isNewNameOK(txtAttrib.Text, varKinds.attribute, theName, True, True)
-            If theName <> "" Then
-                MsgBox(theName, MsgBoxStyle.Exclamation, MsgBoxHeads(3))
+            isNewNameOK(txtAttrib.Text, varKinds.attribute, errorText, True, True)
+            If errorText <> "" Then
+                MsgBox(errorText, MsgBoxStyle.Exclamation, MsgBoxHeads(3))
                 txtAttrib.Text = ""
                 Exit Sub
             End If
