@@ -21,11 +21,11 @@ Partial Public Class InterArrFile
 
     Private Sub Bapply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bapply.Click
         Dim tmpFileNameString As String = Tattrval.Text
-        Dim letter As Integer = 10
+        Dim fileKind As varKinds = varKinds.inFile
         Dim tmpLongName As String = ""
         ' A rejected file name ends here before any entity field is written, so the entity keeps
         ' all its earlier settings.
-        If isNewNameOK(tmpFileNameString, letter, tmpLongName, False, False) = False And tmpLongName <> "" Then
+        If isNewNameOK(tmpFileNameString, fileKind, tmpLongName, False, False) = False And tmpLongName <> "" Then
             MsgBox(shortMsg(17), 48, MsgBoxHeads(3))
             Exit Sub
         End If
