@@ -26,12 +26,12 @@ Module modANOVA
 
         i -= 1
         Dim responseRootLast As String, responseFuncLast As String
-        Dim uname As Boolean
+        Dim isErased As Boolean
         responseRootLast = modelnames(i).respRoot : responseFuncLast = modelnames(i).respFunc
-        iModelResponse = nameIndexByName(responseRootLast, uname)
+        iModelResponse = nameIndexByName(responseRootLast, isErased)
         ' When the response root is not a single defined name, the answer depends only on whether
         ' it matches edHeadLines(6).
-        If iModelResponse < 0 Or uname Then
+        If iModelResponse < 0 Or isErased Then
             ' if response does not exist
             If Trim(ExperimentDesign.edHeadLines(6)) = responseRootLast Then
                 Return True ' the common good
