@@ -832,7 +832,7 @@ Module PrintSimResults
 
         If SimulionEngine.LastTime <= WarmUp Then Exit Sub
 
-        Dim AveProcTime, AveWaitTime As Double
+        Dim aveValue, AveWaitTime As Double
         Dim D As DelayClass
         Dim E As EntityClass
         Dim eName As String
@@ -862,11 +862,11 @@ Module PrintSimResults
             E = Entities(J)
 
             nout = E.OurSojournTime.SampleSize()
-            ' AveProcTime holds the sojourn average here. When nout is zero, the values from an
+            ' aveValue holds the sojourn average here. When nout is zero, the values from an
             ' earlier row remain but are not printed.
             If nout > 0 Then 'statistics have been collected
 
-                AveProcTime = E.OurSojournTime.Average(flag1)
+                aveValue = E.OurSojournTime.Average(flag1)
                 AveWaitTime = E.OurWitingTime.Average(flag1)
 
             End If
@@ -881,7 +881,7 @@ Module PrintSimResults
 
                 If nout > 0 Then 'statistics have been collected
 
-                    ReportText &= StringPlus.MyFormat(AveProcTime, ColWidthTime, decPlacesTime) & _
+                    ReportText &= StringPlus.MyFormat(aveValue, ColWidthTime, decPlacesTime) & _
                         "  " & StringPlus.MyFormat(AveWaitTime, ColWidthTime, decPlacesTime) & vbNewLine
                 Else
 
@@ -906,7 +906,7 @@ Module PrintSimResults
 
                 If D.isQueueType() Then
 
-                    AveProcTime = D.OurQlevel.TimeAverage(LastTime, flag1)
+                    aveValue = D.OurQlevel.TimeAverage(LastTime, flag1)
 
                     ' Without a time average, minimum and maximum are replaced by the
                     ' ReportHead(1) placeholder.
@@ -914,14 +914,14 @@ Module PrintSimResults
                         ReportText &= StringPlus.MyFormat(D.getName(), ColWidthTime, StringPlus.Justify.Left) & _
                                 "  " & ReportHead(1) & _
                                 "  " & ReportHead(1) & _
-                                "  " & StringPlus.MyFormat(AveProcTime, ColWidthTime, decPlacesTime) & vbNewLine
+                                "  " & StringPlus.MyFormat(aveValue, ColWidthTime, decPlacesTime) & vbNewLine
 
                     Else
 
                         ReportText &= StringPlus.MyFormat(D.getName(), ColWidthTime, StringPlus.Justify.Left) & _
                               "  " & StringPlus.MyFormat(D.OurQlevel.Minimum(flag1), ColWidthTime, 0) & _
                               "  " & StringPlus.MyFormat(D.OurQlevel.Maximum(flag1), ColWidthTime, 0) & _
-                              "  " & StringPlus.MyFormat(AveProcTime, ColWidthTime, decPlacesTime) & vbNewLine
+                              "  " & StringPlus.MyFormat(aveValue, ColWidthTime, decPlacesTime) & vbNewLine
                     End If
 
 
@@ -946,7 +946,7 @@ Module PrintSimResults
                 If D.getReason = DelayClass.DelayCause.process Then
 
                     ' The idle fraction is shown as a percentage to one decimal place.
-                    AveProcTime = 100.0 * D.OurStarvTime.TimeAverage(LastTime, flag1)
+                    aveValue = 100.0 * D.OurStarvTime.TimeAverage(LastTime, flag1)
 
                     If flag1 Then
                         ReportText &= StringPlus.MyFormat(D.getName(), ColWidthTime, StringPlus.Justify.Left) & _
@@ -955,7 +955,7 @@ Module PrintSimResults
                     Else
 
                         ReportText &= StringPlus.MyFormat(D.getName(), ColWidthTime, StringPlus.Justify.Left) & _
-                              "  " & StringPlus.MyFormat(AveProcTime, ColWidthTime, 1) & vbNewLine
+                              "  " & StringPlus.MyFormat(aveValue, ColWidthTime, 1) & vbNewLine
 
                     End If
 
@@ -975,7 +975,7 @@ Module PrintSimResults
 
             For J = 1 To Nresources - 1
 
-                AveProcTime = Resources(J).OurPCused.TimeAverage(LastTime, flag1)
+                aveValue = Resources(J).OurPCused.TimeAverage(LastTime, flag1)
 
                 If flag1 Then
                     ReportText &= StringPlus.MyFormat(Resources(J).Name, ColWidthTime, StringPlus.Justify.Left) & _
@@ -984,7 +984,7 @@ Module PrintSimResults
                 Else
 
                     ReportText &= StringPlus.MyFormat(Resources(J).Name, ColWidthTime, StringPlus.Justify.Left) & _
-                        "  " & StringPlus.MyFormat(AveProcTime, ColWidthTime, 1) & vbNewLine
+                        "  " & StringPlus.MyFormat(aveValue, ColWidthTime, 1) & vbNewLine
                 End If
 
             Next
@@ -1021,11 +1021,11 @@ Module PrintSimResults
                                 "  " & StringPlus.MyFormat(CDbl(EDstats(JJ, nin).exits), ColWidthTime, 0) & "  "
                             ' An average delay exists only for entities that have left the queue.
                             If EDstats(JJ, nin).exits > 0 Then
-                                AveProcTime = EDstats(JJ, nin).AccDelay.Average(flag1)
+                                aveValue = EDstats(JJ, nin).AccDelay.Average(flag1)
                                 If flag1 Then
                                     ReportText &= ReportHead(1) & vbNewLine
                                 Else
-                                    ReportText &= StringPlus.MyFormat(AveProcTime, ColWidthTime, decPlacesTime) & vbNewLine
+                                    ReportText &= StringPlus.MyFormat(aveValue, ColWidthTime, decPlacesTime) & vbNewLine
                                 End If
                             Else
 
@@ -1055,7 +1055,7 @@ Module PrintSimResults
                 If intTasks(J).kind = TaskClass.taskKind.Record Then
 
 
-                    AveProcTime = intTasks(J).OurStatistic.Average(flag2)
+                    aveValue = intTasks(J).OurStatistic.Average(flag2)
                     If flag2 Then
                         ReportText &= StringPlus.MyFormat(intTasks(J).name, ColWidthTime, StringPlus.Justify.Left) & _
                         "  " & StringPlus.MyFormat(intTasks(J).OurStatistic.SampleSize(), ColWidthTime, 0) & _
@@ -1067,7 +1067,7 @@ Module PrintSimResults
                         "  " & StringPlus.MyFormat(intTasks(J).OurStatistic.SampleSize(), ColWidthTime, 0) & _
                          "  " & StringPlus.MyFormat(intTasks(J).OurStatistic.Minimum(flag2), ColWidthTime, decPlacesTime) & _
                          "  " & StringPlus.MyFormat(intTasks(J).OurStatistic.Maximum(flag2), ColWidthTime, decPlacesTime) & _
-                         "  " & StringPlus.MyFormat(AveProcTime, ColWidthTime, decPlacesTime) & vbNewLine
+                         "  " & StringPlus.MyFormat(aveValue, ColWidthTime, decPlacesTime) & vbNewLine
 
                     End If
 
