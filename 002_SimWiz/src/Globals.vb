@@ -145,16 +145,16 @@ Module Globals
         Public loc As Point
     End Structure
     ''' <summary>
-    ''' Per-page layout tables indexed from 0 to studentNdelays, which gives 15 entries because VB
+    ''' Per-page layout tables indexed from 0 to maxStepKind, which gives 15 entries because VB
     ''' bounds include the upper index.
     ''' </summary>
-    Public allStepExp(studentNdelays) As expMetrics
-    Public allButtons(studentNdelays) As expMetrics
-    Public allLists(studentNdelays) As expMetrics
-    Public allList2(studentNdelays) As expMetrics
-    Public allDelButtons(studentNdelays) As expMetrics
-    Public allApplyButtons(studentNdelays) As expMetrics
-    Public allTextBox(studentNdelays) As expMetrics
+    Public allStepExp(maxStepKind) As expMetrics
+    Public allButtons(maxStepKind) As expMetrics
+    Public allLists(maxStepKind) As expMetrics
+    Public allList2(maxStepKind) As expMetrics
+    Public allDelButtons(maxStepKind) As expMetrics
+    Public allApplyButtons(maxStepKind) As expMetrics
+    Public allTextBox(maxStepKind) As expMetrics
     'plan global variables, even when being reset in the compiler:
     '=================================================
     Public Stage As StepKind = StepKind.Introduction  'current stage
@@ -281,19 +281,19 @@ Module Globals
         Dim k As Integer
         Dim ic As Integer
         For k = 0 To maxExtraConts
-            ' Each control gets one flag per page, from 0 to studentNdelays. All flags are cleared
+            ' Each control gets one flag per page, from 0 to maxStepKind. All flags are cleared
             ' first, so a control shows only on the pages set below.
-            ReDim allControls(k).stepVis(studentNdelays)
-            For ic = 0 To studentNdelays
+            ReDim allControls(k).stepVis(maxStepKind)
+            For ic = 0 To maxStepKind
                 allControls(k).stepVis(ic) = False
             Next
         Next
-        ' Next shows on pages 0 to 13 and Back on pages 1 to studentNdelays, so the first page has
+        ' Next shows on pages 0 to 13 and Back on pages 1 to maxStepKind, so the first page has
         ' no Back and the last page has no Next.
         For ic = 0 To 13
             allControls(0).stepVis(ic) = True 'next
         Next
-        For ic = 1 To studentNdelays
+        For ic = 1 To maxStepKind
             allControls(1).stepVis(ic) = True 'back
         Next
         ' The slot index follows exConts and the second index is the page.
@@ -407,8 +407,8 @@ Module Globals
         allStepExp(10).loc = New Point(8, 144)
         allStepExp(10).siz = New Size(304, 88)
         'explanation = replace rule page
-        allStepExp(studentNdelays).loc = New Point(8, 8)
-        allStepExp(studentNdelays).siz = New Size(304, 224)
+        allStepExp(maxStepKind).loc = New Point(8, 8)
+        allStepExp(maxStepKind).siz = New Size(304, 224)
 
         'button = Add - entitiy delay and resource
         allButtons(0).loc = New Point(8, 32)
