@@ -141,9 +141,9 @@ Module GlobalStepping
         WarmUp = 0.0
     End Sub
     Public Function RemindSave() As MsgBoxResult
-        ' 7 is MsgBoxResult.No, so an unchanged model is treated as if the user declined to save.
-        If Not modelChanged Then Return 7
-        RemindSave = MsgBox(MsgBoxTexts.twoParts(30, 0) & vbCrLf & vbCrLf & MsgBoxTexts.twoParts(30, 1), MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, MsgBoxTexts.MsgBoxHeads(0))
+        ' An unchanged model is treated as if the user declined to save.
+        If Not modelChanged Then Return MsgBoxResult.No
+        RemindSave = MsgBox(MsgBoxTexts.twoParts(MsgBoxTexts.twoPartsKind.beforeExit, 0) & vbCrLf & vbCrLf & MsgBoxTexts.twoParts(MsgBoxTexts.twoPartsKind.beforeExit, 1), MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, MsgBoxTexts.MsgBoxHeads(MsgBoxTexts.MsgBoxHeadTypes.aboutExit))
         ' Only Yes writes the file; No and Cancel return before it.
         If RemindSave <> MsgBoxResult.Yes Then Exit Function
         If Not canProcessIt(canProcessKinds.canPrint) Then
