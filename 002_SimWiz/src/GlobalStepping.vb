@@ -21,13 +21,10 @@ Module GlobalStepping
         Epilogue  'chart, replications, warm up, report
     End Enum
     ''' <summary>
-    ''' Must equal the last StepKind value, because showGoToStep and goTo2realIndex loop up to it.
+    ''' Must equal the last StepKind value, because showGoToStep and goTo2realIndex loop up to it
+    ''' and nextStep stops at it, at Epilogue.
     ''' </summary>
     Public Const maxStepKind As Integer = 14
-    ''' <summary>
-    ''' Upper limit for nextStep, so the wizard stops at Epilogue.
-    ''' </summary>
-    Const Hi As Integer = 14
 
     ''' <summary>
     ''' Indexed by StepKind, with entries only for steps 0 to 9; an empty entry means that step
@@ -342,7 +339,7 @@ Module GlobalStepping
         While GlobalStepping.canBeSkipped(stageIndex + 1)
             stageIndex += 1
         End While
-        If stageIndex < Hi Then stageIndex += 1
+        If stageIndex < maxStepKind Then stageIndex += 1
         goToStageNo(stageIndex)
     End Sub
     Public Sub prevStep()
