@@ -175,8 +175,7 @@ Module Parser
         If R1 = 0 Then R1 = 1
 
         ParseErrorType = -1 '  No error.
-        Parse = -R1 ' Return -(stack size) if no error.
-        Return Parse
+        Return -R1 ' Return -(stack size) if no error.
     End Function
 
     ''' <summary>
@@ -194,14 +193,13 @@ Module Parser
     End Sub
 
     Function RealIndexPos(ByVal S As String, ByVal Pos As Integer) As Integer
-        Dim i, cnt, RIP As Integer
+        Dim i, cnt As Integer
         For i = 1 To Pos
             cnt = cnt + 1   '** cnt goes from 1 to Pos
             While Mid(S, cnt, 1) = " " : cnt = cnt + 1 : End While      '** Ignore the spaces in S
         Next
         While Mid(S, cnt, 1) = " " : cnt = cnt + 1 : End While
-        RIP = cnt   '*** This is the 'real' index of Pos
-        RealIndexPos = RIP
+        RealIndexPos = cnt   '*** This is the 'real' index of Pos
     End Function
 
     Private Function IsOperator(ByVal C As String) As Boolean
@@ -616,7 +614,7 @@ Module Parser
     Private Function FindEndOfFunction(ByVal F As String, ByVal B As Integer) As Integer
         ' In string F find the end of the previously processed function  or variable with indexes. F(B-1) is the beginning.
         '** B points to the beginning of the function arguments
-        Dim Level, i, E As Integer
+        Dim Level, i As Integer
 
         i = B
         ' Get the end of Function name
@@ -636,8 +634,7 @@ Module Parser
             End If
             i = i + 1
         Loop
-        E = i - 1
-        FindEndOfFunction = E
+        FindEndOfFunction = i - 1
     End Function
 
     ''' <summary>
@@ -925,7 +922,6 @@ Module Parser
         Dim idim As Integer
         ' For entity attributes
         Dim V As String, ent As Integer
-        Dim ret As Double
         iInmd = 0 : Sptr = -1 : iOpCode = 0
         EvalErrorType = evalErrnum.OK
         '** Evaluate the bytecode
@@ -1059,7 +1055,6 @@ Module Parser
         EvalErrorType = 0
         ' The result is the bottom stack slot. Ex.Stack must hold at least the size Parse
         ' reported.
-        ret = Ex.Stack(0)
-        Eval = ret
+        Eval = Ex.Stack(0)
     End Function
 End Module
