@@ -568,7 +568,7 @@ Module Parser
         '** It is a variable, or an unknown string
         Dim value As Double, good_value As Boolean
         ' Real variables also return 0 here. compileSubstr then looks them up as names.
-        Dim length As Integer = isVariable(F, good_value, value)
+        isVariable(F, good_value, value)
         If good_value Then                      ' simple variable, currently an entity name
             If ImmedSize = 0 Then ReDim Immed(1) Else ReDim Preserve Immed(ImmedSize + 1)
             Immed(ImmedSize) = value
