@@ -901,7 +901,7 @@ Module Parser
             ElseIf p = cImmed Then
                 s = s & "[" & Immediate(nImm) & "]"
                 nImm = nImm + 1
-            ElseIf p <= -1024 Then
+            ElseIf p <= -FuncOffset Then
                 s = s & "/" & (-p - FuncOffset) & " arguments/"
             Else
                 s = s & " " & Chr(p) & " "
@@ -929,7 +929,7 @@ Module Parser
         Do While Ex.ByteCode(iOpCode) <> 0
             ' The argument-count prefix is consumed here, so the next opcode is the function
             ' itself, with p set.
-            If Ex.ByteCode(iOpCode) <= -1024 Then
+            If Ex.ByteCode(iOpCode) <= -FuncOffset Then
                 p = -Ex.ByteCode(iOpCode) - FuncOffset  'p = numbe of arguments for variable function or number of commas
                 iOpCode += 1
             End If
