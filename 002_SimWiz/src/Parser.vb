@@ -1052,7 +1052,7 @@ Module Parser
             iOpCode += 1
         Loop
         ' Reset only on normal completion. The early returns above leave the error state set.
-        EvalErrorType = 0
+        EvalErrorType = evalErrnum.OK
         ' The result is the bottom stack slot. Ex.Stack must hold at least the size Parse
         ' reported.
         Eval = Ex.Stack(0)
