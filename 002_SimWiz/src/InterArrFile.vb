@@ -145,8 +145,7 @@ Partial Public Class InterArrFile
     End Sub 'InterArrFile_Load
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-        Dim HelpURL As String = DirectoryOfExe & "\SimWizHelp.chm"
-        Help.ShowHelp(btnHelp, HelpURL, HelpNavigator.KeywordIndex, "Entity Parameters Popup")
+        Help.ShowHelp(btnHelp, DirectoryOfExe & "\SimWizHelp.chm", HelpNavigator.KeywordIndex, "Entity Parameters Popup")
     End Sub 'btnHelp_Click
 
 End Class 'InterArrFile

@@ -257,8 +257,7 @@ Partial Public Class LayoutFrm
     Private Sub LayoutFrm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Load
 
         Dim loc As Drawing.Point
-        Dim btnSize As Drawing.Size = btnSave.Size
-        loc = New Drawing.Point(Me.ClientSize.Width - btnSize.Width, 0)
+        loc = New Drawing.Point(Me.ClientSize.Width - btnSave.Width, 0)
         If loc.X < 0 Then loc.X = 0
         btnSave.Location = loc
 

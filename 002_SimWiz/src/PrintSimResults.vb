@@ -429,8 +429,7 @@ Module PrintSimResults
 
                 ' This is the accumulated busy time for the run, not an average. Units consumed
                 ' and number of uses are also added as raw run totals.
-                Ave = Resources(J).OurTimeUsed.accomulated
-                Resources(J).OurComTimeUsed.addObservation(Ave)
+                Resources(J).OurComTimeUsed.addObservation(Resources(J).OurTimeUsed.accomulated)
                 Resources(J).OurComUnitsConsumed.addObservation(Resources(J).OurUnitsConsumed)
                 Resources(J).OurComNumberOfUses.addObservation(Resources(J).OurNumberOfUses)
 

@@ -65,9 +65,7 @@ Partial Public Class ProbForm
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-        Dim appPath As String
-        appPath = DirectoryOfExe & "\SimWizHelp.chm"
-        Help.ShowHelp(Me.btnHelp, appPath, HelpNavigator.KeywordIndex, "Probabilities Popup")
+        Help.ShowHelp(Me.btnHelp, DirectoryOfExe & "\SimWizHelp.chm", HelpNavigator.KeywordIndex, "Probabilities Popup")
     End Sub
 
 End Class

@@ -160,8 +160,7 @@ Module modANOVA
             ' count rather than from repls.
             If Nreplications < 2 Then Nreplications = 2
 
-            Dim design1 As Integer = designI
-            ReDim modelnames(design1).result(Nreplications - 1)
+            ReDim modelnames(designI).result(Nreplications - 1)
             replicI = 0
 
             'put specific input
