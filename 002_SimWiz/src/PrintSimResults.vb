@@ -875,8 +875,8 @@ Module PrintSimResults
             If nout > 0 Or Not (E.Name = "*batch*") Then
 
                 ReportText &= StringPlus.MyFormat(E.Name, ColWidthTime, StringPlus.Justify.Left) & _
-                       "  " & StringPlus.MyFormat(CDbl(E.OurNumberEbtries), ColWidthTime, 0) & _
-                       "  " & StringPlus.MyFormat(CDbl(nout), ColWidthTime, 0) & "  "
+                       "  " & StringPlus.MyFormat(E.OurNumberEbtries, ColWidthTime, 0) & _
+                       "  " & StringPlus.MyFormat(nout, ColWidthTime, 0) & "  "
 
                 If nout > 0 Then 'statistics have been collected
 
@@ -1016,8 +1016,8 @@ Module PrintSimResults
                         If EDstats(JJ, nin).entries + EDstats(JJ, nin).exits > 0 Then
                             ReportText &= StringPlus.MyFormat(Delays(J).getName(), ColWidthTime, StringPlus.Justify.Left) & _
                                 "  " & StringPlus.MyFormat(eName, ColWidthTime, StringPlus.Justify.Left) & _
-                                "  " & StringPlus.MyFormat(CDbl(EDstats(JJ, nin).entries), ColWidthTime, 0) & _
-                                "  " & StringPlus.MyFormat(CDbl(EDstats(JJ, nin).exits), ColWidthTime, 0) & "  "
+                                "  " & StringPlus.MyFormat(EDstats(JJ, nin).entries, ColWidthTime, 0) & _
+                                "  " & StringPlus.MyFormat(EDstats(JJ, nin).exits, ColWidthTime, 0) & "  "
                             ' An average delay exists only for entities that have left the queue.
                             If EDstats(JJ, nin).exits > 0 Then
                                 aveValue = EDstats(JJ, nin).AccDelay.Average(flag1)
