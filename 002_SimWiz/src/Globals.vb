@@ -291,76 +291,76 @@ Module Globals
         ' Next shows on pages 0 to 13 and Back on pages 1 to maxStepKind, so the first page has
         ' no Back and the last page has no Next.
         For ic = 0 To 13
-            allControls(0).stepVis(ic) = True 'next
+            allControls(exConts.Cnext).stepVis(ic) = True 'next
         Next
         For ic = 1 To maxStepKind
-            allControls(1).stepVis(ic) = True 'back
+            allControls(exConts.Cback).stepVis(ic) = True 'back
         Next
         ' The slot index follows exConts and the second index is the page.
-        allControls(maxExtraConts).stepVis(1) = True  '2 --entitiesl
-        allControls(maxExtraConts).stepVis(2) = True  '3 --delay
-        allControls(maxExtraConts).stepVis(maxExtraConts) = True  '12 -- picture of delay
-        allControls(maxExtraConts).stepVis(5) = True  '13 -- resource's run times
-        allControls(maxExtraConts).stepVis(maxExtraConts) = True  '12 -- picture of resource
-        allControls(5).stepVis(1) = True   '2
-        allControls(5).stepVis(2) = True   '3
-        allControls(5).stepVis(4) = True   '5
-        allControls(5).stepVis(5) = True  '6
-        allControls(5).stepVis(maxExtraConts) = True    '12
-        allControls(5).stepVis(10) = True
-        allControls(6).stepVis(1) = True   '2
-        allControls(6).stepVis(2) = True   '3
-        allControls(6).stepVis(4) = True  '5
-        allControls(6).stepVis(5) = True   '6
-        allControls(6).stepVis(6) = True   '7
-        allControls(6).stepVis(7) = True   '8
-        allControls(6).stepVis(8) = True   '9
-        allControls(6).stepVis(9) = True   '10
-        allControls(6).stepVis(11) = True   '12
-        allControls(6).stepVis(maxExtraConts) = True   '13
-        allControls(6).stepVis(10) = True
-        allControls(7).stepVis(1) = True   '2
-        allControls(7).stepVis(2) = True   '3
-        allControls(7).stepVis(5) = True   '6
-        allControls(7).stepVis(maxExtraConts) = True   '13
-        allControls(8).stepVis(4) = True ' was 5 - oor
-        allControls(8).stepVis(5) = True ' was 6 - oor
-        allControls(8).stepVis(6) = True ' was 7 - oor
-        allControls(8).stepVis(7) = True ' was 8 - oor
-        allControls(8).stepVis(11) = True ' was 12 - oor
-        allControls(8).stepVis(maxExtraConts) = True ' was 13 - oor
-        allControls(8).stepVis(13) = True
-        allControls(8).stepVis(8) = True
-        allControls(8).stepVis(10) = True ' for all features descr in step 11
-        allControls(9).stepVis(5) = True     'was 6
-        allControls(9).stepVis(6) = True     'was 7
-        allControls(9).stepVis(7) = True     'was 8
-        allControls(9).stepVis(8) = True     'was 9
-        allControls(9).stepVis(9) = True     'was 10
-        allControls(9).stepVis(11) = True    'was 12
-        allControls(9).stepVis(maxExtraConts) = True    'was 13
-        allControls(9).stepVis(13) = True
-        allControls(9).stepVis(10) = True
-        allControls(2).stepVis(3) = True ' was 4 - oor
-        allControls(2).stepVis(9) = True ' was 10 - oor
-        allControls(3).stepVis(4) = True 'was 5 - oor
-        allControls(4).stepVis(4) = True 'was 5 - oor
-        allControls(10).stepVis(6) = True
-        allControls(11).stepVis(6) = True
-        allControls(10).stepVis(7) = True
-        allControls(11).stepVis(7) = True
-        allControls(11).stepVis(8) = True
-        allControls(2).stepVis(7) = True
-        allControls(10).stepVis(8) = True
-        allControls(10).stepVis(9) = True
-        allControls(10).stepVis(7) = True
-        allControls(11).stepVis(7) = True
-        allControls(2).stepVis(7) = True
-        allControls(10).stepVis(maxExtraConts) = True
-        allControls(11).stepVis(maxExtraConts) = True
-        allControls(11).stepVis(13) = True
-        allControls(10).stepVis(10) = True
-        allControls(11).stepVis(10) = True
+        allControls(exConts.Tbox).stepVis(1) = True  '2 --entitiesl
+        allControls(exConts.Tbox).stepVis(2) = True  '3 --delay
+        allControls(exConts.Tbox).stepVis(maxExtraConts) = True  '12 -- picture of delay
+        allControls(exConts.Tbox).stepVis(5) = True  '13 -- resource's run times
+        allControls(exConts.Tbox).stepVis(maxExtraConts) = True  '12 -- picture of resource
+        allControls(exConts.Cbutton).stepVis(1) = True   '2
+        allControls(exConts.Cbutton).stepVis(2) = True   '3
+        allControls(exConts.Cbutton).stepVis(4) = True   '5
+        allControls(exConts.Cbutton).stepVis(5) = True  '6
+        allControls(exConts.Cbutton).stepVis(maxExtraConts) = True    '12
+        allControls(exConts.Cbutton).stepVis(10) = True
+        allControls(exConts.Clist).stepVis(1) = True   '2
+        allControls(exConts.Clist).stepVis(2) = True   '3
+        allControls(exConts.Clist).stepVis(4) = True  '5
+        allControls(exConts.Clist).stepVis(5) = True   '6
+        allControls(exConts.Clist).stepVis(6) = True   '7
+        allControls(exConts.Clist).stepVis(7) = True   '8
+        allControls(exConts.Clist).stepVis(8) = True   '9
+        allControls(exConts.Clist).stepVis(9) = True   '10
+        allControls(exConts.Clist).stepVis(11) = True   '12
+        allControls(exConts.Clist).stepVis(maxExtraConts) = True   '13
+        allControls(exConts.Clist).stepVis(10) = True
+        allControls(exConts.CbuttonDel).stepVis(1) = True   '2
+        allControls(exConts.CbuttonDel).stepVis(2) = True   '3
+        allControls(exConts.CbuttonDel).stepVis(5) = True   '6
+        allControls(exConts.CbuttonDel).stepVis(maxExtraConts) = True   '13
+        allControls(exConts.Clist2).stepVis(4) = True ' was 5 - oor
+        allControls(exConts.Clist2).stepVis(5) = True ' was 6 - oor
+        allControls(exConts.Clist2).stepVis(6) = True ' was 7 - oor
+        allControls(exConts.Clist2).stepVis(7) = True ' was 8 - oor
+        allControls(exConts.Clist2).stepVis(11) = True ' was 12 - oor
+        allControls(exConts.Clist2).stepVis(maxExtraConts) = True ' was 13 - oor
+        allControls(exConts.Clist2).stepVis(13) = True
+        allControls(exConts.Clist2).stepVis(8) = True
+        allControls(exConts.Clist2).stepVis(10) = True ' for all features descr in step 11
+        allControls(exConts.CbuttonApply).stepVis(5) = True     'was 6
+        allControls(exConts.CbuttonApply).stepVis(6) = True     'was 7
+        allControls(exConts.CbuttonApply).stepVis(7) = True     'was 8
+        allControls(exConts.CbuttonApply).stepVis(8) = True     'was 9
+        allControls(exConts.CbuttonApply).stepVis(9) = True     'was 10
+        allControls(exConts.CbuttonApply).stepVis(11) = True    'was 12
+        allControls(exConts.CbuttonApply).stepVis(maxExtraConts) = True    'was 13
+        allControls(exConts.CbuttonApply).stepVis(13) = True
+        allControls(exConts.CbuttonApply).stepVis(10) = True
+        allControls(exConts.CgroupMb).stepVis(3) = True ' was 4 - oor
+        allControls(exConts.CgroupMb).stepVis(9) = True ' was 10 - oor
+        allControls(exConts.DRfor).stepVis(4) = True 'was 5 - oor
+        allControls(exConts.DRis).stepVis(4) = True 'was 5 - oor
+        allControls(exConts.S06rec).stepVis(6) = True
+        allControls(exConts.S06has).stepVis(6) = True
+        allControls(exConts.S06rec).stepVis(7) = True
+        allControls(exConts.S06has).stepVis(7) = True
+        allControls(exConts.S06has).stepVis(8) = True
+        allControls(exConts.CgroupMb).stepVis(7) = True
+        allControls(exConts.S06rec).stepVis(8) = True
+        allControls(exConts.S06rec).stepVis(9) = True
+        allControls(exConts.S06rec).stepVis(7) = True
+        allControls(exConts.S06has).stepVis(7) = True
+        allControls(exConts.CgroupMb).stepVis(7) = True
+        allControls(exConts.S06rec).stepVis(maxExtraConts) = True
+        allControls(exConts.S06has).stepVis(maxExtraConts) = True
+        allControls(exConts.S06has).stepVis(13) = True
+        allControls(exConts.S06rec).stepVis(10) = True
+        allControls(exConts.S06has).stepVis(10) = True
     End Sub
     Public Sub explanPlacing()
         '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
@@ -578,7 +578,7 @@ Module Globals
         ' Each slot index here must match the exConts member of the same meaning, for example 2
         ' for CgroupMb and 12 for Tbox. prepareStageNo reaches these controls only through this
         ' table.
-        allControls(2).Cont = GroupMove
+        allControls(exConts.CgroupMb).Cont = GroupMove
         moveR = New RadioButton
         connectR = New RadioButton
         delConnR = New RadioButton
@@ -601,20 +601,20 @@ Module Globals
         reverseR.Size = New Drawing.Size(64, 16)
         GroupMove.Controls.Add(reverseR)
         '
-        allControls(6).Cont = ListBx
+        allControls(exConts.Clist).Cont = ListBx
         DRlab1 = New Label
         DRlab1.Text = additionalContrlTxt(5)
         DRlab1.Location = New Drawing.Point(16, 8)
         DRlab1.Size = New Drawing.Size(80, 32)
-        allControls(3).Cont = DRlab1
+        allControls(exConts.DRfor).Cont = DRlab1
         '
         DRlab2 = New Label
         DRlab2.Text = additionalContrlTxt(6)
         DRlab2.Location = New Drawing.Point(153, 22)
         DRlab2.Size = New Drawing.Size(100, 16)
-        allControls(4).Cont = DRlab2
+        allControls(exConts.DRis).Cont = DRlab2
         '
-        allControls(5).Cont = theButton
+        allControls(exConts.Cbutton).Cont = theButton
         theForm.Controls.AddRange(New System.Windows.Forms.Control() {DRlab1, DRlab2})
         St06res = New Label()
         St06has = New Label
@@ -624,15 +624,15 @@ Module Globals
         St06res.Size = New Size(56, 16)
         St06has.Location = New Point(176, 0)
         St06has.Size = New Size(128, 16)
-        allControls(11).Cont = St06has
-        allControls(10).Cont = St06res          'label for 2nd lolumn
+        allControls(exConts.S06has).Cont = St06has
+        allControls(exConts.S06rec).Cont = St06res          'label for 2nd lolumn
         theForm.Controls.AddRange(New System.Windows.Forms.Control() {St06has, St06res})
         '
         '
-        allControls(8).Cont = listbx2
-        allControls(7).Cont = delButton
-        allControls(9).Cont = applyButton
-        allControls(maxExtraConts).Cont = theTextBox
+        allControls(exConts.Clist2).Cont = listbx2
+        allControls(exConts.CbuttonDel).Cont = delButton
+        allControls(exConts.CbuttonApply).Cont = applyButton
+        allControls(exConts.Tbox).Cont = theTextBox
     End Sub
     ''' <summary>
     ''' set the title, explanation, placing and visibility of the controls of the requested stage
