@@ -299,14 +299,14 @@ Module Globals
         ' The slot index follows exConts and the second index is the page.
         allControls(exConts.Tbox).stepVis(1) = True  '2 --entitiesl
         allControls(exConts.Tbox).stepVis(2) = True  '3 --delay
-        allControls(exConts.Tbox).stepVis(maxExtraConts) = True  '12 -- picture of delay
+        allControls(exConts.Tbox).stepVis(StepKind.IdentifySymbols) = True  '12 -- picture of delay
         allControls(exConts.Tbox).stepVis(5) = True  '13 -- resource's run times
-        allControls(exConts.Tbox).stepVis(maxExtraConts) = True  '12 -- picture of resource
+        allControls(exConts.Tbox).stepVis(StepKind.IdentifySymbols) = True  '12 -- picture of resource
         allControls(exConts.Cbutton).stepVis(1) = True   '2
         allControls(exConts.Cbutton).stepVis(2) = True   '3
         allControls(exConts.Cbutton).stepVis(4) = True   '5
         allControls(exConts.Cbutton).stepVis(5) = True  '6
-        allControls(exConts.Cbutton).stepVis(maxExtraConts) = True    '12
+        allControls(exConts.Cbutton).stepVis(StepKind.IdentifySymbols) = True    '12
         allControls(exConts.Cbutton).stepVis(10) = True
         allControls(exConts.Clist).stepVis(1) = True   '2
         allControls(exConts.Clist).stepVis(2) = True   '3
@@ -317,18 +317,18 @@ Module Globals
         allControls(exConts.Clist).stepVis(8) = True   '9
         allControls(exConts.Clist).stepVis(9) = True   '10
         allControls(exConts.Clist).stepVis(11) = True   '12
-        allControls(exConts.Clist).stepVis(maxExtraConts) = True   '13
+        allControls(exConts.Clist).stepVis(StepKind.IdentifySymbols) = True   '13
         allControls(exConts.Clist).stepVis(10) = True
         allControls(exConts.CbuttonDel).stepVis(1) = True   '2
         allControls(exConts.CbuttonDel).stepVis(2) = True   '3
         allControls(exConts.CbuttonDel).stepVis(5) = True   '6
-        allControls(exConts.CbuttonDel).stepVis(maxExtraConts) = True   '13
+        allControls(exConts.CbuttonDel).stepVis(StepKind.IdentifySymbols) = True   '13
         allControls(exConts.Clist2).stepVis(4) = True ' was 5 - oor
         allControls(exConts.Clist2).stepVis(5) = True ' was 6 - oor
         allControls(exConts.Clist2).stepVis(6) = True ' was 7 - oor
         allControls(exConts.Clist2).stepVis(7) = True ' was 8 - oor
         allControls(exConts.Clist2).stepVis(11) = True ' was 12 - oor
-        allControls(exConts.Clist2).stepVis(maxExtraConts) = True ' was 13 - oor
+        allControls(exConts.Clist2).stepVis(StepKind.IdentifySymbols) = True ' was 13 - oor
         allControls(exConts.Clist2).stepVis(13) = True
         allControls(exConts.Clist2).stepVis(8) = True
         allControls(exConts.Clist2).stepVis(10) = True ' for all features descr in step 11
@@ -338,7 +338,7 @@ Module Globals
         allControls(exConts.CbuttonApply).stepVis(8) = True     'was 9
         allControls(exConts.CbuttonApply).stepVis(9) = True     'was 10
         allControls(exConts.CbuttonApply).stepVis(11) = True    'was 12
-        allControls(exConts.CbuttonApply).stepVis(maxExtraConts) = True    'was 13
+        allControls(exConts.CbuttonApply).stepVis(StepKind.IdentifySymbols) = True    'was 13
         allControls(exConts.CbuttonApply).stepVis(13) = True
         allControls(exConts.CbuttonApply).stepVis(10) = True
         allControls(exConts.CgroupMb).stepVis(3) = True ' was 4 - oor
@@ -356,8 +356,8 @@ Module Globals
         allControls(exConts.S06rec).stepVis(7) = True
         allControls(exConts.S06has).stepVis(7) = True
         allControls(exConts.CgroupMb).stepVis(7) = True
-        allControls(exConts.S06rec).stepVis(maxExtraConts) = True
-        allControls(exConts.S06has).stepVis(maxExtraConts) = True
+        allControls(exConts.S06rec).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.S06has).stepVis(StepKind.IdentifySymbols) = True
         allControls(exConts.S06has).stepVis(13) = True
         allControls(exConts.S06rec).stepVis(10) = True
         allControls(exConts.S06has).stepVis(10) = True
@@ -398,8 +398,8 @@ Module Globals
         allStepExp(11).loc = New Point(8, 176)
         allStepExp(11).siz = New Size(304, 64)
         'explanation = picture page
-        allStepExp(maxExtraConts).loc = New Point(8, 176)
-        allStepExp(maxExtraConts).siz = New Size(312, 64)
+        allStepExp(StepKind.IdentifySymbols).loc = New Point(8, 176)
+        allStepExp(StepKind.IdentifySymbols).siz = New Size(312, 64)
         'explanation = statistic page
         allStepExp(13).loc = New Point(176, 16)
         allStepExp(13).siz = New Size(136, 192)
@@ -429,8 +429,8 @@ Module Globals
         allButtons(5).loc = New Point(8, 32)
         allButtons(5).siz = New Size(40, 24)
         'button = Add transport time
-        allButtons(maxExtraConts).loc = New Point(8, 32)
-        allButtons(maxExtraConts).siz = New Size(40, 24)
+        allButtons(StepKind.IdentifySymbols).loc = New Point(8, 32)
+        allButtons(StepKind.IdentifySymbols).siz = New Size(40, 24)
         'button = Add display var
         allButtons(10).loc = New Point(168, 112)
         allButtons(10).siz = New Size(144, 24)
@@ -465,8 +465,8 @@ Module Globals
         allLists(11).loc = New Point(8, 16)
         allLists(11).siz = New Size(152, 120)
         'list = delays listor pictures
-        allLists(maxExtraConts).loc = New Point(8, 72)
-        allLists(maxExtraConts).siz = New Size(112, 98)
+        allLists(StepKind.IdentifySymbols).loc = New Point(8, 72)
+        allLists(StepKind.IdentifySymbols).siz = New Size(112, 98)
         'list = controled events that need special setting
         allLists(10).loc = New Point(8, 16)
         allLists(10).siz = New Size(144, 95) 'was 104; 165 after inputs
@@ -480,8 +480,8 @@ Module Globals
         allDelButtons(5).loc = New Point(48, 32)
         allDelButtons(5).siz = New Size(48, 24)
         'size of delete button for resource times
-        allDelButtons(maxExtraConts).loc = New Point(48, 32)
-        allDelButtons(maxExtraConts).siz = New Size(48, 24)
+        allDelButtons(StepKind.IdentifySymbols).loc = New Point(48, 32)
+        allDelButtons(StepKind.IdentifySymbols).siz = New Size(48, 24)
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'list2 = resourcse times' list
         allList2(5).loc = New Point(8, 64)
@@ -502,8 +502,8 @@ Module Globals
         allList2(11).loc = New Point(168, 16)
         allList2(11).siz = New Size(144, 98)
         'list2 = delay of transport
-        allList2(maxExtraConts).loc = New Point(120, 72)
-        allList2(maxExtraConts).siz = New Size(120, 98)
+        allList2(StepKind.IdentifySymbols).loc = New Point(120, 72)
+        allList2(StepKind.IdentifySymbols).siz = New Size(120, 98)
         'list2 = symbolic name
         allList2(13).loc = New Point(8, 16)
         allList2(13).siz = New Size(160, 134)
@@ -529,8 +529,8 @@ Module Globals
         allApplyButtons(11).loc = New Point(168, 112)
         allApplyButtons(11).siz = New Size(144, 24)
         'aplay button = picz
-        allApplyButtons(maxExtraConts).loc = New Point(240, 72)
-        allApplyButtons(maxExtraConts).siz = New Size(64, 96)
+        allApplyButtons(StepKind.IdentifySymbols).loc = New Point(240, 72)
+        allApplyButtons(StepKind.IdentifySymbols).siz = New Size(64, 96)
         'apply button = symbolic name
         allApplyButtons(13).loc = New Point(8, 168)
         allApplyButtons(13).siz = New Size(160, 32)
@@ -547,8 +547,8 @@ Module Globals
         allTextBox(5).loc = New Point(176, 8)
         allTextBox(5).siz = New Size(136, 20)
         'textbox = picz
-        allTextBox(maxExtraConts).loc = New Point(176, 8)
-        allTextBox(maxExtraConts).siz = New Size(136, 20)
+        allTextBox(StepKind.IdentifySymbols).loc = New Point(176, 8)
+        allTextBox(StepKind.IdentifySymbols).siz = New Size(136, 20)
     End Sub
     Private Sub step1Visable()
         Dim ctl As Control
@@ -679,7 +679,7 @@ Module Globals
         ' Pages 1, 2, 5 and 12 first show every control on the form; all other pages hide
         ' everything except the explanation label. Any control not registered in allControls keeps
         ' this blanket state.
-        If I = 1 Or I = 2 Or I = 5 Or I = maxExtraConts Then
+        If I = 1 Or I = 2 Or I = 5 Or I = StepKind.IdentifySymbols Then
             step1Visable()
         Else
             step1Invis()
