@@ -1017,7 +1017,7 @@ Module Globals
                         ' Row 0 of AllNames holds the kind text and row 1 holds the name. Only
                         ' names whose kind matches entries 1, 2, 3, 7 or 8 of varKindVerbose are
                         ' offered.
-                        If AllNames(0, k) = varKindVerbose(1) Or AllNames(0, k) = varKindVerbose(3) Or AllNames(0, k) = varKindVerbose(2) Or AllNames(0, k) = varKindVerbose(7) Or AllNames(0, k) = varKindVerbose(8) Then
+                        If AllNames(0, k) = varKindVerbose(varKinds.varOrAttr) Or AllNames(0, k) = varKindVerbose(varKinds.attribute) Or AllNames(0, k) = varKindVerbose(varKinds.variable) Or AllNames(0, k) = varKindVerbose(varKinds.timeFunc) Or AllNames(0, k) = varKindVerbose(varKinds.stochastic) Then
                             ListBx.Items.Add(AllNames(1, k))
                         End If
                     Next

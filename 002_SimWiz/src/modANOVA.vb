@@ -45,14 +45,14 @@ Module modANOVA
         Dim resKind As String = AllNames(0, iModelResponse)
 
         Select Case resKind
-            Case varKindVerbose(5) 'Queue
+            Case varKindVerbose(varKinds.delay) 'Queue or process
                 If isMember(responseFuncLast, ExperimentDesign.edQueueSub) Or _
                    isMember(responseFuncLast, ExperimentDesign.edProcSub) Then Return True ' the common good
-            Case varKindVerbose(4) 'Entity
+            Case varKindVerbose(varKinds.entity) 'Entity
                 If isMember(responseFuncLast, ExperimentDesign.edEntitySub) Then Return True ' the common good
-            Case varKindVerbose(6) 'Resource
+            Case varKindVerbose(varKinds.resource) 'Resource
                 If isMember(responseFuncLast, ExperimentDesign.edResSub) Then Return True ' the common good
-            Case varKindVerbose(9), varKindVerbose(8), varKindVerbose(12) 'SysIdle, SysTime, SysTally
+            Case varKindVerbose(varKinds.statistic), varKindVerbose(varKinds.stochastic), varKindVerbose(varKinds.sumCount)
                 If responseFuncLast = "" Then Return True
         End Select
         Return False
