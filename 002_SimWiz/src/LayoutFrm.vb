@@ -42,7 +42,7 @@ Partial Public Class LayoutFrm
 
     Private Sub LayoutFrm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
 
-        If stageIndex <> 3 Then Exit Sub
+        If stageIndex <> StepKind.DelayChart Then Exit Sub
         If Not thisDelay Is Nothing And inMove And moveR.Checked Then
             ' Adding the drag offset to the start position keeps the grab point under the pointer.
             thisDelay.setX(origX + e.X - fromX)
@@ -142,7 +142,7 @@ Partial Public Class LayoutFrm
         ' reuses it.
         presentX = e.X
         presentY = e.Y
-        If stageIndex <> 3 Then Exit Sub
+        If stageIndex <> StepKind.DelayChart Then Exit Sub
         If moveR.Checked Or connectR.Checked Then
 
             thisDelay = chosenDelay(e.X, e.Y)
@@ -203,7 +203,7 @@ Partial Public Class LayoutFrm
 
     Private Sub LayoutFrm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
 
-        If stageIndex <> 3 Then Exit Sub
+        If stageIndex <> StepKind.DelayChart Then Exit Sub
         inMove = False
 
         If connectR.Checked Then
@@ -304,7 +304,7 @@ Partial Public Class LayoutFrm
             For j = 0 To UBound(items) : aholdarray(0, j) = "" : aholdarray(1, j) = items(j) : Next
             ans = TD.Name & " "
             ans &= If(isPre, HTMLwrite.HTMLtext(50), HTMLwrite.HTMLtext(49))
-            For j = 0 To UBound(jarr) : jarr(j) = 11 : Next
+            For j = 0 To UBound(jarr) : jarr(j) = StepKind.AddionalTasks : Next
         End If
         TD = chosenDelay(presentX, presentY)
         If Not TD Is Nothing AndAlso Not infoFound Then
