@@ -186,9 +186,9 @@ Module ListingModule
             k = InStr(S, "=")
             m = InStr(S, "==")
             ' The "=" test does not depend on j, so any line with a single "=" before any "==" is
-            ' read as kind 5 whatever its prefix, ahead of every prefix match.
+            ' read as Assign whatever its prefix, ahead of every prefix match.
             If k > 0 And (m = 0 Or k < m) Then
-                whichone = 5
+                whichone = TaskClass.taskKind.Assign
                 Exit For
             ElseIf InStr(S, addTaskOption(j, 9)) = 1 And addTaskOption(j, 9) <> "" Then
                 whichone = j
@@ -197,7 +197,7 @@ Module ListingModule
         Next
         If whichone = -1 Then
             Return Nothing
-        ElseIf whichone = 4 Then
+        ElseIf whichone = TaskClass.taskKind.Remove Then
             cached1 = Trim(PickSubText(S, 1, addTaskOption(whichone, 9), " ", _
                                        NotFoundResponse.ReturnEmpty, "Incorrect line", pos, False))
             I = pos
@@ -232,11 +232,11 @@ Module ListingModule
             I = pos
             cached3 = PickSubText(S, I, addTaskOption(whichone, 11), "", _
                                   NotFoundResponse.ReturnEmpty, "Incorrect line", pos, False)
-        ElseIf whichone = 3 Then ' default values
+        ElseIf whichone = TaskClass.taskKind.Separate Then ' default values
             cached2 = ""
             cached3 = ""
             cached1 = ""
-        ElseIf whichone = 0 Or whichone = 7 Then
+        ElseIf whichone = TaskClass.taskKind.Record Or whichone = TaskClass.taskKind.Count Then
             cached2 = PickSubText(S, 1, addTaskOption(whichone, 9), addTaskOption(whichone, 10), _
                                   NotFoundResponse.ReturnEmpty, "Incorrect line", pos, False)
             I = pos
@@ -270,7 +270,7 @@ Module ListingModule
         End If
 
         Dim addedTask As TaskClass
-        If whichone = 6 Then
+        If whichone = TaskClass.taskKind.Free Then
             ' The two parsed parts are passed in swapped order for this kind, mirroring its listed
             ' layout.
             addedTask = New TaskClass(isBefore, _
@@ -284,7 +284,7 @@ Module ListingModule
                                       cached2, _
                                       cached3, _
                                       cached1)
-            If whichone = 5 Or whichone = 8 Then
+            If whichone = TaskClass.taskKind.Assign Or whichone = TaskClass.taskKind.Plot Then
                 addedTask.remName = remarks
             End If
         End If
