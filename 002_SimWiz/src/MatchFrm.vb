@@ -78,7 +78,7 @@ Public Class MatchFrm
         If chbxIsSync.Checked Then
             isNewNameOK(txtAttrib.Text, varKinds.attribute, errorText, True, True)
             If errorText <> "" Then
-                MsgBox(errorText, MsgBoxStyle.Exclamation, MsgBoxHeads(3))
+                MsgBox(errorText, MsgBoxStyle.Exclamation, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
                 txtAttrib.Text = ""
                 Exit Sub
             End If

@@ -24,7 +24,7 @@ Public Class OutputOptionsForm
         Else
             ' Only lengths above 20 are kept, e.g. 21; anything lower keeps the form open.
             If CType(txtMaxLen.Text, Integer) <= 20 Then
-                MsgBox(extraMsgTxt(2), MsgBoxStyle.Critical, MsgBoxHeads(3))
+                MsgBox(extraMsgTxt(2), MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
             Else
                 IntenetMaxLineLen = CType(txtMaxLen.Text, Integer)
                 Me.Close()
