@@ -26,7 +26,7 @@ Partial Public Class InterArrFile
         ' A rejected file name ends here before any entity field is written, so the entity keeps
         ' all its earlier settings.
         If isNewNameOK(tmpFileNameString, fileKind, tmpLongName, False, False) = False And tmpLongName <> "" Then
-            MsgBox(shortMsg(17), 48, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
+            MsgBox(shortMsg(17), MsgBoxStyle.Exclamation, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
             Exit Sub
         End If
         ' Stop is the default choice, so rewind is saved only when the rewind option is checked.

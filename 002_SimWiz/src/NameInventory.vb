@@ -730,7 +730,7 @@ Friend Module NameInventory
                 '--------- next variable stored in V and it is not numeric: if numeric, it could be an enumerator
                 '('1' in 'Exp(1)' and well, it is better be a number
                 If isNewNameOK(V, NameInventory.varKinds.varOrAttr, errorString, canBeMultiple, False) Then counter = counter + 1
-                If errorString <> "" Then MsgBox(errorString, 16, nameErrorStr(nameErrorKinds.ErrorHeadSymbol))
+                If errorString <> "" Then MsgBox(errorString, MsgBoxStyle.Critical, nameErrorStr(nameErrorKinds.ErrorHeadSymbol))
             End If
         Loop Until V = ""
         Return counter
@@ -768,7 +768,7 @@ Friend Module NameInventory
                 '--------- next variable stored in V and it is not numeric: if numeric, it could be an enumerator
                 '('1' in 'Exp(1)' and well, it is better be a number
                 isNewNameOK(V, NameInventory.varKinds.varOrAttr, errorString, True, False)
-                If errorString <> "" Then MsgBox(errorString, 16, nameErrorStr(nameErrorKinds.ErrorHeadSymbol)) : ok = False
+                If errorString <> "" Then MsgBox(errorString, MsgBoxStyle.Critical, nameErrorStr(nameErrorKinds.ErrorHeadSymbol)) : ok = False
             End If
         Loop Until V = ""
         Return ok
@@ -782,7 +782,7 @@ Friend Module NameInventory
             If canBeEmpty Then
                 Return True
             Else
-                MsgBox(nameErrorStr(nameErrorKinds.noEmpty), 16, nameErrorStr(nameErrorKinds.ErrorHead))
+                MsgBox(nameErrorStr(nameErrorKinds.noEmpty), MsgBoxStyle.Critical, nameErrorStr(nameErrorKinds.ErrorHead))
                 Return False
             End If
         Else
