@@ -100,15 +100,15 @@ Module ExperimentDesign
             Print(1, "  " & MyFormat(controlV(i).name, ColWidthTime, Justify.Middle))
         Next
         Print(1, vbNewLine)
-        Dim j, zeroJ As Integer
+        Dim j, col As Integer
         ' Prints the limitBest top-ranked rows, with discrete controls shown without decimals.
         For i As Integer = 1 To limitBest
             j = Order(i)
-            For zeroJ = 1 To 1 + UBound(controlV)
-                If controlV(zeroJ - 1).isDiscrete Then
-                    Print(1, MyFormat(Xpoints(j, zeroJ), ColWidthTime, 0) & "  ")
+            For col = 1 To 1 + UBound(controlV)
+                If controlV(col - 1).isDiscrete Then
+                    Print(1, MyFormat(Xpoints(j, col), ColWidthTime, 0) & "  ")
                 Else
-                    Print(1, MyFormat(Xpoints(j, zeroJ), ColWidthTime, decPlacesTime) & "  ")
+                    Print(1, MyFormat(Xpoints(j, col), ColWidthTime, decPlacesTime) & "  ")
                 End If
             Next
             Print(1, vbNewLine)
@@ -118,7 +118,7 @@ Module ExperimentDesign
     End Sub
     Private Sub printXY()
         Dim first, second, last As Integer
-        Dim i, j, zeroJ, k As Integer
+        Dim i, j, col, k As Integer
 
         ' Number of response columns, one per replication. It is kept at least 1 so each row
         ' prints once even without responses.
@@ -136,8 +136,8 @@ Module ExperimentDesign
             s = ResponseFunc
         End If
         Print(1, MyFormat(s, ColWidthTime, Justify.Left))
-        For zeroJ = 0 To UBound(controlV)
-            Print(1, "  " & MyFormat(controlV(zeroJ).name, ColWidthTime, Justify.Middle))
+        For col = 0 To UBound(controlV)
+            Print(1, "  " & MyFormat(controlV(col).name, ColWidthTime, Justify.Middle))
         Next
         Print(1, vbNewLine)
         For i = 1 To UBound(Xpoints)
@@ -147,11 +147,11 @@ Module ExperimentDesign
                 If UBound(Xpoints, 2) >= k Then
                     Print(1, MyFormat(Xpoints(i, k), ColWidthTime, decPlacesTime))
                 End If
-                For zeroJ = 1 To first
-                    If controlV(zeroJ - 1).isDiscrete Then
-                        Print(1, MyFormat(Xpoints(i, zeroJ), ColWidthTime, 0) & "  ")
+                For col = 1 To first
+                    If controlV(col - 1).isDiscrete Then
+                        Print(1, MyFormat(Xpoints(i, col), ColWidthTime, 0) & "  ")
                     Else
-                        Print(1, MyFormat(Xpoints(i, zeroJ), ColWidthTime, decPlacesTime) & "  ")
+                        Print(1, MyFormat(Xpoints(i, col), ColWidthTime, decPlacesTime) & "  ")
                     End If
                 Next
                 k = k + 1
@@ -254,7 +254,7 @@ Module ExperimentDesign
         LQ = Nothing
         LinReg = Nothing
         QuadReg = Nothing
-        Dim i, j, zeroJ, k, yI, lastCol As Integer
+        Dim i, j, col, k, yI, lastCol As Integer
         Dim nPoints As Integer = UBound(Xpoints)
         Dim nQuad As Integer = nPoints * replic
         Dim mexpQuad(,) As Double
@@ -271,12 +271,12 @@ Module ExperimentDesign
         ' myYvec(k).
         For i = 1 To nPoints
             For j = 1 To replic
-                For zeroJ = 1 To N1stCol
+                For col = 1 To N1stCol
                     ' Codes each control so Lo maps to -1 and TrueMidl to 0. With Lo = 2 and
                     ' TrueMidl = 6, a level of 10 codes to +1 and 8 to 0.5.
-                    mexpQuad(k, zeroJ - 1) = _
-                        (Xpoints(i, zeroJ) - controlV(zeroJ - 1).TrueMidl) / _
-                        (controlV(zeroJ - 1).TrueMidl - controlV(zeroJ - 1).Lo)
+                    mexpQuad(k, col - 1) = _
+                        (Xpoints(i, col) - controlV(col - 1).TrueMidl) / _
+                        (controlV(col - 1).TrueMidl - controlV(col - 1).Lo)
                 Next
                 k += 1
             Next
@@ -309,20 +309,20 @@ Module ExperimentDesign
         ' can only grow the last dimension, which is the one grown here.
         ReDim Preserve mexpQuad(nQuad - 1, CInt(N1stCol + NmidControls + N1stCol * (N1stCol - 1) / 2 - 1))
         For i = 0 To nQuad - 1
-            zeroJ = N1stCol
+            col = N1stCol
             ' Column order is linear terms, then cross products for j < k, then squares of middle
             ' controls in control order. theQuadIs and findBestQuad read QuadReg.Beta in exactly
             ' this order, after the intercept at Beta(0).
             For j = 0 To N1stCol - 1
                 For k = j + 1 To N1stCol - 1
-                    mexpQuad(i, zeroJ) = mexpQuad(i, j) * mexpQuad(i, k)
-                    zeroJ += 1
+                    mexpQuad(i, col) = mexpQuad(i, j) * mexpQuad(i, k)
+                    col += 1
                 Next
             Next
             For k = 1 To N1stCol
                 If controlV(k - 1).isMiddle Then
-                    mexpQuad(i, zeroJ) = mexpQuad(i, k - 1) ^ 2
-                    zeroJ += 1
+                    mexpQuad(i, col) = mexpQuad(i, k - 1) ^ 2
+                    col += 1
                 End If
             Next
         Next
@@ -424,26 +424,26 @@ Module ExperimentDesign
             End If
         Next
         Dim tStar As Double
-        Dim zeroNU As Integer
+        Dim errorDf As Integer
         ' The error term comes from the linear residual when there is no quadratic ANOVA or its
         ' quadratic part is not significant. Otherwise it comes from the quadratic residual.
         If LQ Is Nothing Then
             If LinReg Is Nothing Then Exit Sub
             tStar = LinReg.ANOVA(1).MS * Math.Sqrt(2 / second)
-            zeroNU = LinReg.ANOVA(1).df
+            errorDf = LinReg.ANOVA(1).df
         ElseIf LQ(1).pValue > pValue Then
             tStar = LinReg.ANOVA(1).MS * Math.Sqrt(2 / second)
-            zeroNU = LinReg.ANOVA(1).df
+            errorDf = LinReg.ANOVA(1).df
         Else
             tStar = LQ(2).MS * Math.Sqrt(2 / second)
-            zeroNU = LQ(2).df
+            errorDf = LQ(2).df
         End If
         ' Walks down the ranking and stops at the first point whose standardized distance from the
-        ' best is significant at pValue on an F(1, zeroNU) test. limitBest is the count of points
+        ' best is significant at pValue on an F(1, errorDf) test. limitBest is the count of points
         ' before it; if none differs, limitBest keeps its previous value.
         For i = 2 To maxI
             j = Order(i)
-            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, zeroNU) < _
+            If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, errorDf) < _
                         pValue Then
                 limitBest = i - 1
                 Exit For
@@ -454,7 +454,7 @@ Module ExperimentDesign
                                 ByVal Xst() As Double)
         Dim i As Integer
         ' Declared As Object, so X is resolved by late binding at run time.
-        Dim zeroQinBox As Object = New ClassMinQinBox(Q, b, Xst)
+        Dim minimizer As Object = New ClassMinQinBox(Q, b, Xst)
         PrintLine(1, "")
         PrintLine(1, ANOVAhead(21))
         For i = 0 To UBound(controlV)
@@ -465,7 +465,7 @@ Module ExperimentDesign
             ' Reverses the coding in isQuadraticJustified. A coded x of 1 with Lo = 2 and TrueMidl
             ' = 6 prints as 10.
             Print(1, _
-                MyFormat(CDbl(zeroQinBox.X(i) * _
+                MyFormat(CDbl(minimizer.X(i) * _
                                 (controlV(i).TrueMidl - _
                                     controlV(i).Lo) + _
                                 controlV(i).TrueMidl), _
@@ -475,12 +475,12 @@ Module ExperimentDesign
     End Sub
     Private Function theQuadIs() As String
         Dim str As String
-        Dim j, i, zeroJ, zeroI As Integer
+        Dim j, i, betaIdx, nControls As Integer
         str = vbNewLine & edErrMasg(13) & vbNewLine & edErrMasg(14) & vbNewLine & _
                 vbNewLine & finalResponse() & " = " & _
                 Trim(MyFormat(QuadReg.Beta(0), ColWidthTime, decPlacesTime))
-        zeroI = 1 + UBound(controlV)
-        For i = 1 To zeroI
+        nControls = 1 + UBound(controlV)
+        For i = 1 To nControls
             ' Coefficients within 0.0005 of zero are left out. The sign is written as an operator
             ' and the magnitude with three decimals.
             If QuadReg.Beta(i) > 0.0005 Then
@@ -493,35 +493,35 @@ Module ExperimentDesign
                         " " & controlV(i - 1).name
             End If
         Next
-        zeroJ = 1 + zeroI
-        For j = 0 To zeroI - 1
-            For i = j + 1 To zeroI - 1
-                If QuadReg.Beta(zeroJ) > 0.0005 Then
+        betaIdx = 1 + nControls
+        For j = 0 To nControls - 1
+            For i = j + 1 To nControls - 1
+                If QuadReg.Beta(betaIdx) > 0.0005 Then
                     str = str & " + " & _
-                            Trim(MyFormat(QuadReg.Beta(zeroJ), 10, 3)) & _
+                            Trim(MyFormat(QuadReg.Beta(betaIdx), 10, 3)) & _
                             " " & controlV(j).name & _
                             " * " & controlV(i).name
-                ElseIf QuadReg.Beta(zeroJ) < -0.0005 Then
+                ElseIf QuadReg.Beta(betaIdx) < -0.0005 Then
                     str = str & " - " & _
-                            Trim(MyFormat(Math.Abs(QuadReg.Beta(zeroJ)), 10, 3)) & _
+                            Trim(MyFormat(Math.Abs(QuadReg.Beta(betaIdx)), 10, 3)) & _
                             " " & controlV(j).name & _
                             " * " & controlV(i).name
                 End If
-                zeroJ += 1
+                betaIdx += 1
             Next
         Next
-        For i = 0 To zeroI - 1
+        For i = 0 To nControls - 1
             If controlV(i).isMiddle Then
-                If QuadReg.Beta(zeroJ) > 0.0005 Then
+                If QuadReg.Beta(betaIdx) > 0.0005 Then
                     str = str & " + " & _
-                            Trim(MyFormat(QuadReg.Beta(zeroJ), 10, 3)) & _
+                            Trim(MyFormat(QuadReg.Beta(betaIdx), 10, 3)) & _
                             " " & controlV(i).name & "^2"
-                ElseIf QuadReg.Beta(zeroJ) < -0.0005 Then
+                ElseIf QuadReg.Beta(betaIdx) < -0.0005 Then
                     str = str & " - " & _
-                            Trim(MyFormat(Math.Abs(QuadReg.Beta(zeroJ)), 10, 3)) & _
+                            Trim(MyFormat(Math.Abs(QuadReg.Beta(betaIdx)), 10, 3)) & _
                             " " & controlV(i).name & "^2"
                 End If
-                zeroJ += 1
+                betaIdx += 1
             End If
         Next
         Return str
@@ -592,7 +592,7 @@ Module ExperimentDesign
 
         Dim i As Integer
         Dim ind As Integer
-        Dim zeroVarL, betaT, betaSt, sig As Double
+        Dim halfRange, betaT, betaSt, sig As Double
         PrintLine(1, _
                 MyFormat(ANOVAhead(10), 10, Justify.Left) & _
                 "  " & _
@@ -609,7 +609,7 @@ Module ExperimentDesign
             ' Standard error comes from the diagonal, skipping the intercept at index 0.
             betaSt = Math.Sqrt(LinReg.Correlation(i + 1, i + 1))
             betaT = LinReg.Beta(i + 1) / betaSt
-            zeroVarL = controlV(i).TrueMidl - controlV(i).Lo
+            halfRange = controlV(i).TrueMidl - controlV(i).Lo
             ' F(1, df) of t squared is the two-sided t test.
             sig = pValueF(betaT ^ 2, 1, LinReg.ANOVA(1).df)
             ' A non-significant result prints "any value is fine". Otherwise the coefficient sign
@@ -632,9 +632,9 @@ Module ExperimentDesign
             PrintLine(1, _
                 MyFormat(controlV(i).name, 10, Justify.Left) & _
                 "  " & _
-                MyFormat(LinReg.Beta(i + 1) * zeroVarL, 8, 2) & _
+                MyFormat(LinReg.Beta(i + 1) * halfRange, 8, 2) & _
                 "  " & _
-                MyFormat(betaSt * zeroVarL, 7, 2) & _
+                MyFormat(betaSt * halfRange, 7, 2) & _
                 "  " & _
                 MyFormat(betaT, 7, 2) & _
                 "  " & _
