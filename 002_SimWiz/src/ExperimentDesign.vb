@@ -684,13 +684,13 @@ Module ExperimentDesign
         printedBest = False
         Dim nphantom, N, nmiddle, nquad As Integer
         Dim NumberG As Integer
-        Dim ortoI, allBitsSet() As Integer
+        Dim ortoI, bitMasks() As Integer
         Dim i, j As Integer
         Dim k As Integer
         NumberG = 1 + UBound(controlV)
         ' One bit mask per control; six entries match the six-control limit and the six slots on
         ' the levels form.
-        allBitsSet = {1, 2, 4, 8, 16, 32}
+        bitMasks = {1, 2, 4, 8, 16, 32}
         N = CInt(2 ^ NumberG) 'orthogonal up to this number
         nmiddle = 0
         For i = 0 To NumberG - 1
@@ -729,7 +729,7 @@ Module ExperimentDesign
             For j = 0 To NumberG - 1
                 ' Bit j of the row number picks Hi for control j. With three controls, i = 5
                 ' (binary 101) sets controls 0 and 2 to Hi and control 1 to Lo.
-                If (i And allBitsSet(j)) = allBitsSet(j) Then
+                If (i And bitMasks(j)) = bitMasks(j) Then
                     Xpoints(i + 1, j + 1) = controlV(j).Hi
                 Else
                     Xpoints(i + 1, j + 1) = controlV(j).Lo
