@@ -550,7 +550,7 @@ ErrHand:
                     Else
                         Dim nam1(), nam2() As String
                         Dim commaNum, NN As Integer
-                        Dim nam, NNstring As String, zeroVar As AttribClass, movedSystem As Boolean
+                        Dim nam, NNstring As String, targetVar As AttribClass, movedSystem As Boolean
                         brakeToSubs(Ghost(I).firstLine, "|", nam1)
                         brakeToSubs(Ghost(I).secondLine, "|", nam2)
                         For J = 0 To UBound(nam1)
@@ -558,21 +558,21 @@ ErrHand:
                             ' with "(" gives 1 and is skipped.
                             commaNum = InStr(nam1(J), "(")
                             If commaNum = 0 Then
-                                zeroVar = Find.attribClassByName(nam1(J), True, False, NameInventory.varKinds.varOrAttr)
+                                targetVar = Find.attribClassByName(nam1(J), True, False, NameInventory.varKinds.varOrAttr)
                                 nam = nam1(J)
                             ElseIf commaNum > 1 Then
                                 nam = Mid(nam1(J), 1, commaNum - 1)
-                                zeroVar = Find.attribClassByName(nam, True, False, NameInventory.varKinds.varOrAttr)
+                                targetVar = Find.attribClassByName(nam, True, False, NameInventory.varKinds.varOrAttr)
                             Else
-                                zeroVar = Nothing
+                                targetVar = Nothing
                             End If
-                            If Not zeroVar Is Nothing Then
-                                If zeroVar.VarNotAttrib Then
+                            If Not targetVar Is Nothing Then
+                                If targetVar.VarNotAttrib Then
                                     ' A variable with no rows or columns is a scalar. One with
                                     ' rows but no columns is 1D, and any other is 2D.
-                                    If zeroVar.maxColN + zeroVar.maxRowN = 0 Then
+                                    If targetVar.maxColN + targetVar.maxRowN = 0 Then
                                         ModuleObject.set_Data("Type(" & CStr(J + 1) & ")", "Variable")
-                                    ElseIf zeroVar.maxColN = 0 Then
+                                    ElseIf targetVar.maxColN = 0 Then
                                         ModuleObject.set_Data("Type(" & CStr(J + 1) & ")", "Variable Array (1D)")
                                         ' This takes the text between "(" and the last character
                                         ' as the row; for "X(3)", commaNum is 2 and the row is
@@ -671,8 +671,8 @@ ErrHand:
                     ' A Decide not tied to a task comes from the delay's selection rule. A task's
                     ' Decide tests whether that task's queue is empty.
                     If Ghost(I).preIndex < 0 And Ghost(I).postIndex < 0 Then
-                        Dim javar As String
-                        If Ghost(I).relativeDelay.delaySelection.getRuleKind(javar) = _
+                        Dim ruleAttrName As String
+                        If Ghost(I).relativeDelay.delaySelection.getRuleKind(ruleAttrName) = _
                         RuleClass.Rulekind.outEntity Then
                             ModuleObject.set_Data("Type", "2-way by Condition")
                             ModuleObject.set_Data("If", "Entity Type")
@@ -680,20 +680,20 @@ ErrHand:
                             brakeToSubs(Ghost(I).relativeDelay.delaySelection.ExRuleText.Expression, ",", S)
                             ' The rule's first item is a 1-based entity number.
                             ModuleObject.set_Data("TypeNamed", Entities(CInt(S(0)) - 1).Name)
-                        ElseIf Ghost(I).relativeDelay.delaySelection.getRuleKind(javar) = _
+                        ElseIf Ghost(I).relativeDelay.delaySelection.getRuleKind(ruleAttrName) = _
                         RuleClass.Rulekind.outRandom Then
                             Dim S() As String
                             brakeToSubs(Ghost(I).relativeDelay.delaySelection.ExRuleText.Expression, ",", S)
                             ModuleObject.set_Data("Percent True", S(0))
-                        ElseIf Ghost(I).relativeDelay.delaySelection.getRuleKind(javar) = _
+                        ElseIf Ghost(I).relativeDelay.delaySelection.getRuleKind(ruleAttrName) = _
                         RuleClass.Rulekind.outFunction Then
-                            Dim S() As String, filand As String, III() As Integer
-                            isIfOK(Ghost(I).relativeDelay.delaySelection.ArenaRuleText, S, III, filand)
-                            If Not filand = "" Then
-                                MsgBox(filand, MsgBoxStyle.Exclamation, MsgBoxHeads(1))
+                            Dim S() As String, ruleErr As String, III() As Integer
+                            isIfOK(Ghost(I).relativeDelay.delaySelection.ArenaRuleText, S, III, ruleErr)
+                            If Not ruleErr = "" Then
+                                MsgBox(ruleErr, MsgBoxStyle.Exclamation, MsgBoxHeads(1))
                             Else
                             End If
-                            If filand = "" Then
+                            If ruleErr = "" Then
                                 ModuleObject.set_Data("If", "Expression")
                                 ModuleObject.set_Data("Type", "2-way by Condition")
                                 ModuleObject.set_Data("Value", S(0))

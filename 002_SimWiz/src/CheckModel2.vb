@@ -448,12 +448,12 @@ foundNoRes:
     '************************************************************************************************
     Sub uponEntityErase()
 
-        Dim i As Integer, minisec As String
+        Dim i As Integer, ruleAttrName As String
         For i = 0 To Ndelays - 1
             If Not Delays(i).delaySelection Is Nothing Then
                 ' Every outEntity exit rule is dropped, since no entity is passed in to compare
                 ' against.
-                If Delays(i).delaySelection.getRuleKind(minisec) = RuleClass.Rulekind.outEntity Then
+                If Delays(i).delaySelection.getRuleKind(ruleAttrName) = RuleClass.Rulekind.outEntity Then
                     Delays(i).delaySelection = Nothing
                 End If
             End If
@@ -468,7 +468,7 @@ foundNoRes:
         'correct syntax which must be Reverse Polish notation
         'During this part the variablles in byteCode are replased by their memory address so it is important
         ' the we use Parse tree only once before any iteration
-        Dim result As Integer, minisec As String
+        Dim result As Integer, ruleAttrName As String
         Dim nextIndex2 As Boolean
 
         ' StackSize is rebuilt as the largest depth over all formulas parsed below, so it must
@@ -530,7 +530,7 @@ foundNoRes:
 
         For i = 0 To Ndelays - 1 ' all formulas of transition rules DelayExitR() and DalayEntryR() 
             If Not Delays(i).delaySelection Is Nothing Then
-                If Delays(i).delaySelection.getRuleKind(minisec) = RuleClass.Rulekind.outFunction Then
+                If Delays(i).delaySelection.getRuleKind(ruleAttrName) = RuleClass.Rulekind.outFunction Then
                     result = Delays(i).delaySelection.ExRuleText.ParseMe(nextIndex2)
                     If nextIndex2 And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).delaySelection.ExRuleText.expression, result, _
@@ -546,7 +546,7 @@ foundNoRes:
                 End If
             End If
             If Not Delays(i).queueSelection Is Nothing Then
-                If Delays(i).queueSelection.getRuleKind(minisec) = RuleClass.Rulekind.inFunction Then
+                If Delays(i).queueSelection.getRuleKind(ruleAttrName) = RuleClass.Rulekind.inFunction Then
                     result = Delays(i).queueSelection.ExRuleText.ParseMe(nextIndex2)
                     If nextIndex2 And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).queueSelection.ExRuleText.expression, result, _
