@@ -217,16 +217,16 @@ Module Form1ApplyButton
         ' Called before R.delalyUsing is read below; keep this order.
         R.numberDelaysUsing()
         Dim Rres As AdjacencyClass = CalculateDelayReachable()
-        Dim MinusDS As DelayClass() = (QueuesDownStreamOf(R.delalyUsing, DelayCause.resource, Rres.Reachable))
+        Dim downstreamQs As DelayClass() = (QueuesDownStreamOf(R.delalyUsing, DelayCause.resource, Rres.Reachable))
         ' No downstream queue still opens the dialog, after the message, with no associated queues
         ' and no waiting choice.
-        If MinusDS Is Nothing Then '06/09/06 check the seize !
+        If downstreamQs Is Nothing Then '06/09/06 check the seize !
             twoPartsMsg(MsgBoxTexts.twoPartsKind.NoSeizeD, R.Name, MsgBoxTexts.MsgBoxHeadTypes.InvalidModel)
             RD.Qassoc = Nothing : RD.NoNeed4Rwating = True
-        ElseIf UBound(R.delalyUsing) = 0 And UBound(MinusDS) = 0 Then
-            RD.Qassoc = MinusDS : RD.NoNeed4Rwating = True
+        ElseIf UBound(R.delalyUsing) = 0 And UBound(downstreamQs) = 0 Then
+            RD.Qassoc = downstreamQs : RD.NoNeed4Rwating = True
         Else
-            RD.Qassoc = MinusDS : RD.NoNeed4Rwating = False
+            RD.Qassoc = downstreamQs : RD.NoNeed4Rwating = False
         End If
         RD.ResInst = R
         RD.ShowDialog()
@@ -489,13 +489,13 @@ Module Form1ApplyButton
     ''' has the same description, and only then is the saved text loaded back into the dialog.
     ''' </summary>
     Public Sub DelayEntryRuleApply(ByVal ListBox1 As ListBox, ByVal ListBox2 As ListBox)
-        Dim Iamp1 As Integer = ListBox1.SelectedIndex, I2 As Integer = ListBox2.SelectedIndex
-        If Iamp1 < 0 Or I2 < 0 Then
+        Dim delayIdx As Integer = ListBox1.SelectedIndex, I2 As Integer = ListBox2.SelectedIndex
+        If delayIdx < 0 Or I2 < 0 Then
             CannotProcessMsg(MsgBoxTexts.cannitReqs.both) : Exit Sub
         End If
         'isEntryRule variable matters to disciplines parsing
         isEntryRule = True
-        Dim D As DelayClass = delayClassByName(ListBox1.Items(Iamp1), False, "")
+        Dim D As DelayClass = delayClassByName(ListBox1.Items(delayIdx), False, "")
 
         Dim R As RuleClass
         Dim bWasRule As Boolean '07/06/05 if same rule, carry over 
@@ -529,7 +529,7 @@ Module Form1ApplyButton
                 MD.Label1.Text = ApplyTexts(11)
                 MD.Text = ApplyTexts(12)
                 MD.Label3.Text = helpWithIndex
-                MD.Label2.Text = titleStr(Iamp1)
+                MD.Label2.Text = titleStr(delayIdx)
                 MD.Button3.Visible = False  ' and add the proper text
                 MD.Location = location4corner(MD.Size, FourCorners.SE)
                 Dim ri As Integer
@@ -538,18 +538,18 @@ Module Form1ApplyButton
                 For ri = 0 To D.queueEntries - 1
                     MD.ListBox1.Items.Add(CStr(ri + 1) & ". " & D.queueEntryDelays(ri).getName())
                 Next
-                Dim A40 As String 'if there done before apply it
+                Dim orderText As String 'if there done before apply it
                 If bWasRule And Not R.ExRuleText Is Nothing Then
-                    A40 = R.ExRuleText.Expression
+                    orderText = R.ExRuleText.Expression
                 Else
                     ' The default order is the entries in sequence: three entries give "1, 2, 3",
                     ' and one entry gives "1".
-                    A40 = "1"
+                    orderText = "1"
                     For ri = 2 To D.queueEntries
-                        A40 &= ", " & Trim(CStr(ri))
+                        orderText &= ", " & Trim(CStr(ri))
                     Next
                 End If
-                MD.TextBox1.Text = A40
+                MD.TextBox1.Text = orderText
                 MD.presentRule = R
                 MD.ShowDialog()
             Case 3 '07/08/05
