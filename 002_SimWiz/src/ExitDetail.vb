@@ -43,7 +43,7 @@ Public Class ExitDetail
     End Sub
     Public Function makebatch(ByVal fromQ As Integer, ByVal lastSSSentityJoined As Integer, ByVal presentDelayN As Integer) As Integer
         Dim batchAttrValue As Double, batchAttrNo As Integer = -1,
-        batchAttribih As Find.attribErr = Find.attribErr.OK, batchSome() As Double, Nattributes As Integer,
+        batchAttrErr As Find.attribErr = Find.attribErr.OK, batchSome() As Double, Nattributes As Integer,
         K, N, batchedList() As Integer, I, batched As Integer, sameAttr As Boolean, batchSize As Integer
 
         ' Returns -1 when no batch forms, -48 on abort, a negative Create result as is, or else
@@ -58,11 +58,11 @@ Public Class ExitDetail
         sameAttr = Me.isSameAttr
         ' Exits before matching when the queue holds fewer entities than the batch size.
         If BasicEntityNet.getNumberInQueue(fromQ) < batchSize Then Return -1
-        batchAttrNo = Find.SSSattribNoFromName(batchAttrName, batchAttribih)
+        batchAttrNo = Find.SSSattribNoFromName(batchAttrName, batchAttrErr)
         ' An unknown attribute name turns off same-value matching instead of failing.
-        If batchAttribih <> Find.attribErr.OK Then sameAttr = False
-        If isSameAttr Then batchAttrValue = Find.SSSattribValueFromName(batchAttrName, lastSSSentityJoined, batchAttribih)
-        If batchAttribih <> Find.attribErr.OK Then sameAttr = False
+        If batchAttrErr <> Find.attribErr.OK Then sameAttr = False
+        If isSameAttr Then batchAttrValue = Find.SSSattribValueFromName(batchAttrName, lastSSSentityJoined, batchAttrErr)
+        If batchAttrErr <> Find.attribErr.OK Then sameAttr = False
         ' Product must start from 1; the other modes start from the zeros ReDim gives.
         If attrComesFrom = batchAttribute.Product Then
             For j = 1 To Nattributes
