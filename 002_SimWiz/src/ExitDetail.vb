@@ -33,11 +33,11 @@ Public Class ExitDetail
             Select Case attrComesFrom
                 ' ExText is evaluated again here, so Last copies from the candidate whose position
                 ' equals the batch size.
-                Case batchAttribute.Last : If K = Parser.Eval(ExText) Then batchArray(j) = BasicEntityNet.getAttribute(I, j + 9)
+                Case batchAttribute.Last : If K = Parser.Eval(ExText) Then batchArray(j) = BasicEntityNet.getAttribute(I, j + SimulionEngine.sysAttribN)
                 ' With batch size 3 and values 2, 4, 5, Sum gives 11 and Product gives 40.
-                Case batchAttribute.Sum : batchArray(j) += BasicEntityNet.getAttribute(I, j + 9)
-                Case batchAttribute.Product : batchArray(j) *= BasicEntityNet.getAttribute(I, j + 9)
-                Case batchAttribute.First : If K = 1 Then batchArray(j) = BasicEntityNet.getAttribute(I, j + 9)
+                Case batchAttribute.Sum : batchArray(j) += BasicEntityNet.getAttribute(I, j + SimulionEngine.sysAttribN)
+                Case batchAttribute.Product : batchArray(j) *= BasicEntityNet.getAttribute(I, j + SimulionEngine.sysAttribN)
+                Case batchAttribute.First : If K = 1 Then batchArray(j) = BasicEntityNet.getAttribute(I, j + SimulionEngine.sysAttribN)
             End Select
         Next
     End Sub
@@ -88,12 +88,12 @@ Public Class ExitDetail
             Dim Y As Double : Y = BasicEntityNet.getTime()
             For J = 1 To N
                 batched = batchedList(J)
-                SimulionEngine.EDtraceDentry(BasicEntityNet.getAttribute(batched, 1), "=> #" & Trim(SimulionEngine.SerialN))
+                SimulionEngine.EDtraceDentry(BasicEntityNet.getAttribute(batched, SimulionEngine.sysAttrib.SerialNumber), "=> #" & Trim(SimulionEngine.SerialN))
                 BasicEntityNet.removeFromThisState(batched)
                 ' Temporary members keep the batch serial in attribute 7 and wait in batchQ; the
                 ' others finish their stats and are disposed.
                 If isTemporary Then
-                    BasicEntityNet.setAttribute(batched, 7, SimulionEngine.batchSerialN) ' .. as tag 
+                    BasicEntityNet.setAttribute(batched, SimulionEngine.sysAttrib.SerialOfBatch, SimulionEngine.batchSerialN) ' .. as tag 
                     BasicEntityNet.Queue(batched, SimulionEngine.batchQ, 0)
                 Else
                     SimulationHelper.finishEDstats(fromQ, batched)
@@ -104,15 +104,15 @@ Public Class ExitDetail
             ' The members have already left fromQ by this point.
             If I < 0 Then Return I
             SimulionEngine.EDtraceStart(SimulionEngine.SerialN, "*batch*")
-            BasicEntityNet.setAttribute(I, 1, SimulionEngine.SerialN)
+            BasicEntityNet.setAttribute(I, SimulionEngine.sysAttrib.SerialNumber, SimulionEngine.SerialN)
             If isTemporary Then
-                BasicEntityNet.setAttribute(I, 7, SimulionEngine.batchSerialN)
+                BasicEntityNet.setAttribute(I, SimulionEngine.sysAttrib.SerialOfBatch, SimulionEngine.batchSerialN)
             Else
-                BasicEntityNet.setAttribute(I, 7, -1.0)
+                BasicEntityNet.setAttribute(I, SimulionEngine.sysAttrib.SerialOfBatch, -1.0)
             End If
             ' Attributes 3 and 4 both get the batch creation time.
-            BasicEntityNet.setAttribute(I, 3, Y) : BasicEntityNet.setAttribute(I, 4, Y)
-            For J = 1 To Nattributes : BasicEntityNet.setAttribute(I, J + 9, batchSome(J)) : Next
+            BasicEntityNet.setAttribute(I, SimulionEngine.sysAttrib.TimeCreated, Y) : BasicEntityNet.setAttribute(I, SimulionEngine.sysAttrib.TimeEntrance, Y)
+            For J = 1 To Nattributes : BasicEntityNet.setAttribute(I, J + SimulionEngine.sysAttribN, batchSome(J)) : Next
             ' The new entity is returned detached from any state for the caller to place.
             BasicEntityNet.removeFromThisState(I)
             Return I
