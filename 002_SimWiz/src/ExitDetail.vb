@@ -52,7 +52,7 @@ Public Class ExitDetail
         Nattributes = Counting.countAttribs()
         ReDim batchSome(Nattributes) : N = 0
         batchSize = CInt(ExText.EvalMe())
-        If SimulionEngine.abortSimulation Then Return -48
+        If SimulionEngine.abortSimulation Then Return SimulionEngine.runTooLong
         ReDim batchedList(batchSize)
 
         sameAttr = Me.isSameAttr
@@ -100,7 +100,7 @@ Public Class ExitDetail
                     SimulionEngine.Disposing(batched, BasicEntityNet.getMainType(batched))
                 End If
             Next
-            I = BasicEntityNet.Create(1, 0, Globals.Nentities, presentDelayN)
+            I = BasicEntityNet.Create(SimulionEngine.eventTypes.ARRIVAL, 0, Globals.Nentities, presentDelayN)
             ' The members have already left fromQ by this point.
             If I < 0 Then Return I
             SimulionEngine.EDtraceStart(SimulionEngine.SerialN, "*batch*")
