@@ -530,7 +530,7 @@ failure:
             ByVal B() As String _
             ) As String()
 
-        Dim Ages As Integer, Ager As Integer
+        Dim i As Integer
         Dim C() As String
 
         If A Is Nothing And B Is Nothing Then Return Nothing
@@ -538,11 +538,11 @@ failure:
         If A Is Nothing Then Return B
         If B Is Nothing Then Return A
         ReDim C(UBound(A) + UBound(B) + 1)
-        For Ages = 0 To UBound(A)
-            C(Ages) = A(Ages)
+        For i = 0 To UBound(A)
+            C(i) = A(i)
         Next
-        For Ages = 0 To UBound(B)
-            C(UBound(A) + 1 + Ages) = B(Ages)
+        For i = 0 To UBound(B)
+            C(UBound(A) + 1 + i) = B(i)
         Next
         Return C
     End Function
