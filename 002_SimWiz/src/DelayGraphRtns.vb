@@ -75,7 +75,7 @@ Module DelayGraphRtns
     ''' Builds a fresh matrix on each call. modelAdj is left untouched.
     ''' </summary>
     Public Function CalculateDelayReachable() As AdjacencyClass
-        Dim i, ND As Integer, cf, ct As DelayClass
+        Dim i As Integer, cf, ct As DelayClass
         Dim A As New AdjacencyClass(Ndelays)
 
         For i = 0 To Nconnections - 1
@@ -84,8 +84,7 @@ Module DelayGraphRtns
             A.SetAdjacency(indexOfDelay(cf), indexOfDelay(ct), False)
         Next
 
-        ND = Ndelays
-        A.CalculateReachability(ND)
+        A.CalculateReachability(Ndelays)
 
         Return A
     End Function
