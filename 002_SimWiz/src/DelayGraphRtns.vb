@@ -110,7 +110,7 @@ Module DelayGraphRtns
         Dim Dadj As AdjacencyClass = CalculateDelayReachable()
 
         'Now index which entities can reach queues
-        Dim i, ip, cny, callDelayCalled As Integer
+        Dim i, ip, cny, firstDelayIdx As Integer
         Dim e As DelayClass
 
         cny = indexOfDelay(D)
@@ -118,9 +118,9 @@ Module DelayGraphRtns
             e = Entities(i).firstDelay
             ' Any entity without an indexed first delay discards all matches and returns Nothing.
             If e Is Nothing Then Return Nothing
-            callDelayCalled = indexOfDelay(e)
-            If callDelayCalled < 0 Then Return Nothing
-            If Dadj.Reachable(callDelayCalled, cny) > 0 Then
+            firstDelayIdx = indexOfDelay(e)
+            If firstDelayIdx < 0 Then Return Nothing
+            If Dadj.Reachable(firstDelayIdx, cny) > 0 Then
                 If ret Is Nothing Then
                     ip = 0
                     ReDim ret(ip)
