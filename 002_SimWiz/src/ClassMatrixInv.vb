@@ -13,7 +13,7 @@ Public Class ClassMatrixInv
     Public Inverse(,) As Double, Solution() As Double
     Private XtX(,) As Single, XtY(,) As Single
     Private Sub SolveRegession(ByRef XtX(,) As Single, ByRef XtY(,) As Single)
-        Dim I, J, L, M, Recepticle As Integer, BIGA, Y As Single
+        Dim I, J, L, M, col As Integer, BIGA, Y As Single
         Dim IROW, JCOL, NN As Integer
         Dim INDXR() As Integer, INDXC() As Integer, K() As Integer
         NN = UBound(XtX, 1)
@@ -50,16 +50,16 @@ Public Class ClassMatrixInv
             If IROW = JCOL Then
                 GoTo 38
             End If
-            For Recepticle = 1 To NN
-                Y = XtX(IROW, Recepticle)
-                XtX(IROW, Recepticle) = XtX(JCOL, Recepticle)
-                XtX(JCOL, Recepticle) = Y
-            Next Recepticle
-            For Recepticle = 1 To M
-                Y = XtY(IROW, Recepticle)
-                XtY(IROW, Recepticle) = XtY(JCOL, Recepticle)
-                XtY(JCOL, Recepticle) = Y
-            Next Recepticle
+            For col = 1 To NN
+                Y = XtX(IROW, col)
+                XtX(IROW, col) = XtX(JCOL, col)
+                XtX(JCOL, col) = Y
+            Next col
+            For col = 1 To M
+                Y = XtY(IROW, col)
+                XtY(IROW, col) = XtY(JCOL, col)
+                XtY(JCOL, col) = Y
+            Next col
 38:         INDXR(L) = IROW
             INDXC(L) = JCOL
 
@@ -73,39 +73,39 @@ Public Class ClassMatrixInv
             ' Setting the pivot to 1 before scaling, and the column entry to 0 before elimination,
             ' builds the inverse in the same array.
             XtX(JCOL, JCOL) = 1.0
-            For Recepticle = 1 To NN
-                XtX(JCOL, Recepticle) = XtX(JCOL, Recepticle) * BIGA
-            Next Recepticle
-            For Recepticle = 1 To M
-                XtY(JCOL, Recepticle) = XtY(JCOL, Recepticle) * BIGA
-            Next Recepticle
+            For col = 1 To NN
+                XtX(JCOL, col) = XtX(JCOL, col) * BIGA
+            Next col
+            For col = 1 To M
+                XtY(JCOL, col) = XtY(JCOL, col) * BIGA
+            Next col
             For I = 1 To NN
                 If I = JCOL Then
                     GoTo 28
                 Else
                     Y = XtX(I, JCOL)
                     XtX(I, JCOL) = 0.0
-                    For Recepticle = 1 To NN
-                        XtX(I, Recepticle) = XtX(I, Recepticle) - XtX(JCOL, Recepticle) * Y
-                    Next Recepticle
-                    For Recepticle = 1 To M
-                        XtY(I, Recepticle) = XtY(I, Recepticle) - XtY(JCOL, Recepticle) * Y
-                    Next Recepticle
+                    For col = 1 To NN
+                        XtX(I, col) = XtX(I, col) - XtX(JCOL, col) * Y
+                    Next col
+                    For col = 1 To M
+                        XtY(I, col) = XtY(I, col) - XtY(JCOL, col) * Y
+                    Next col
                 End If
 28:         Next I
         Next L
         ' Pivots were brought to the diagonal by row swaps; swapping columns back in reverse order
         ' undoes this on the inverse. The solution needs no unswap.
-        For Recepticle = NN To 1 Step -1
-            If INDXR(Recepticle) = INDXC(Recepticle) Then
+        For L = NN To 1 Step -1
+            If INDXR(L) = INDXC(L) Then
                 GoTo 58
             End If
             For J = 1 To NN
-                Y = XtX(J, INDXR(Recepticle))
-                XtX(J, INDXR(Recepticle)) = XtX(J, INDXC(Recepticle))
-                XtX(J, INDXC(Recepticle)) = Y
+                Y = XtX(J, INDXR(L))
+                XtX(J, INDXR(L)) = XtX(J, INDXC(L))
+                XtX(J, INDXC(L)) = Y
             Next J
-58:     Next Recepticle
+58:     Next L
         isSolved = True
     End Sub
 
