@@ -331,21 +331,21 @@ Public Class ExpressionBuilder
 
     Private Function substitute(ByVal Subs As String) As Integer
         'to substitute or insert new symbol or substring into Edit box
-        Dim cure As Integer = TextBox1.SelectionStart()
+        Dim caretPos As Integer = TextBox1.SelectionStart()
         ' Mid is 1-based, so +1 skips exactly the selected text. Example: start 5, length 3 keeps
         ' the first 5 characters and resumes at character 9.
-        Dim after As Integer = cure + TextBox1.SelectionLength() + 1
-        Dim before As String = Microsoft.VisualBasic.Left(TextBox1.Text, cure)
+        Dim after As Integer = caretPos + TextBox1.SelectionLength() + 1
+        Dim before As String = Microsoft.VisualBasic.Left(TextBox1.Text, caretPos)
         Dim rest As String = Microsoft.VisualBasic.Mid(TextBox1.Text, after)
         TextBox1.Text = before & Subs & rest
         ' The caller gets the 0-based selection start plus one, whatever the length of Subs.
-        substitute = cure + 1
+        substitute = caretPos + 1
 
     End Function
     Private Sub BinsertFunction_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BinsertFunction.Click
         ' substitute an existing symbol in the drop-down list
         ' with relevant attribute, variable or expression, statistical value etc.
-        Dim cure As Integer
+        Dim caretPos As Integer
         ' When the list is shown, an entry must be selected before anything can be inserted.
         If ListBox1.Visible And ListBox1.SelectedIndex < 0 Then
             CannotProcessMsg(cannitReqs.right)
@@ -353,41 +353,41 @@ Public Class ExpressionBuilder
         End If
         If funcNum = -1 Then
             If ListBox1.SelectedIndex >= 0 Then
-                cure = substitute(ListBox1.Items(ListBox1.SelectedIndex))
+                caretPos = substitute(ListBox1.Items(ListBox1.SelectedIndex))
             End If
         ElseIf funcNum >= 0 Then
             If AllFunctions(funcNum, 0) = "writeFunc" Then
-                cure = substitute(attrT1.Text)
-                cure += InStr(attrT1.Text, "(")
-                TextBox1.SelectionStart = cure
+                caretPos = substitute(attrT1.Text)
+                caretPos += InStr(attrT1.Text, "(")
+                TextBox1.SelectionStart = caretPos
             ElseIf AllFunctions(funcNum, 0) = "random" Then
-                ' cure depend on number of arguments given in parameter list
+                ' caretPos depend on number of arguments given in parameter list
                 Dim D As String = AllFunctions(funcNum, 2) & "(" & attrT1.Text
                 ' The visible fields follow Lf, so two arguments of 1 and 0 give "name(1, 0)".
                 If attrT2.Visible Then D = D & ", " & attrT2.Text
                 If attrT3.Visible Then D = D & ", " & attrT3.Text
                 D = D + ")"
-                cure = substitute(D)
+                caretPos = substitute(D)
             Else
                 ' For rows of kind "D"/"R", attrT1 holds the call built when the list entry was
                 ' selected.
-                cure = substitute(attrT1.Text)
+                caretPos = substitute(attrT1.Text)
             End If
         End If
     End Sub
 
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-        Dim cure As Integer = ListBox1.SelectedIndex
+        Dim selIdx As Integer = ListBox1.SelectedIndex
         ' Clearing the list raises this event with index -1.
-        If cure < 0 Then Exit Sub
+        If selIdx < 0 Then Exit Sub
         If funcNum < 0 Then
-            attrT1.Text = ListBox1.Items(cure)
+            attrT1.Text = ListBox1.Items(selIdx)
         ElseIf AllFunctions(funcNum, 0) = "simulative" Then
-            attrT1.Text = AllFunctions(funcNum, 2) & "(" & ListBox1.Items(cure) & ")"
+            attrT1.Text = AllFunctions(funcNum, 2) & "(" & ListBox1.Items(selIdx) & ")"
         ElseIf AllFunctions(funcNum, 0) = "argMnMx" Then
             ' The second argument is left empty for the user to fill in.
-            attrT1.Text = AllFunctions(funcNum, 2) & "(" & ListBox1.Items(cure) & ",)"
+            attrT1.Text = AllFunctions(funcNum, 2) & "(" & ListBox1.Items(selIdx) & ",)"
         End If
     End Sub
 
