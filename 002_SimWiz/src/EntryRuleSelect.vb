@@ -167,10 +167,10 @@ Public Class EntryRuleSelect
     ''' Repeats until no "0" is left. For example, {"0","3","0"} becomes {"3"}.
     ''' </summary>
     Private Sub dropZero(ByRef V() As String)
-        Dim Rverify As Boolean
+        Dim foundZero As Boolean
         Do
-            V = drop1stZero(V, Rverify)
-        Loop While Rverify
+            V = drop1stZero(V, foundZero)
+        Loop While foundZero
     End Sub
 
     Private Sub applyOurRuleSelect()
