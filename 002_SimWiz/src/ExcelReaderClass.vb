@@ -67,11 +67,11 @@ Public Class ExcelReaderClass
         getOK = False
         ' Pumps messages until getOK becomes True again while the form, holding Me as caller, lets
         ' the user select a range.
-        Dim Flik As New ToDoFrm : Flik.caller = Me : Flik.Show()
+        Dim pickerForm As New ToDoFrm : pickerForm.caller = Me : pickerForm.Show()
         While getOK = False
             Application.DoEvents()
         End While
-        getOK = False : Flik.Close()
+        getOK = False : pickerForm.Close()
 
         ' now the area in the Excel sheet is selected; get the content in the array:
         Dim XL As Excel.Application : XL = MyXL.Application
