@@ -156,14 +156,14 @@ Partial Public Class BoxDiagram
         If indexDelay < 0 Then Exit Sub
         Dim nm As String = boxNames(indexDelay)
         size1 = e.Graphics.MeasureString(nm, drawFont)
-        Dim Ln As Single = size1.Width
-        Dim Wd As Single = size1.Height
-        boxSizes(indexDelay).Height = Wd
-        boxSizes(indexDelay).Width = Ln
+        Dim textW As Single = size1.Width
+        Dim textH As Single = size1.Height
+        boxSizes(indexDelay).Height = textH
+        boxSizes(indexDelay).Width = textW
         ' The centre is the top-left corner plus half the measured text size. For example, text 40
         ' x 12 at (100, 50) gives a centre of (120, 56).
-        centerXY(indexDelay).X = XY(indexDelay).X + Ln / 2
-        centerXY(indexDelay).Y = XY(indexDelay).Y + Wd / 2
+        centerXY(indexDelay).X = XY(indexDelay).X + textW / 2
+        centerXY(indexDelay).Y = XY(indexDelay).Y + textH / 2
 
 
     End Sub
@@ -181,7 +181,7 @@ Partial Public Class BoxDiagram
 
     Private Sub drawArrow(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal I As Integer, ByVal J As Integer)
 
-        Dim Theta, margin5X, margin5Y As Single
+        Dim Theta, midX, midY As Single
         Dim X1, X2, Y1, Y2 As Single
         Dim points(2) As Point
 
@@ -197,16 +197,16 @@ Partial Public Class BoxDiagram
 
         Theta = Atan2(Y2 - Y1, X1 - X2)
 
-        margin5X = (X1 + X2) / 2
-        margin5Y = (Y1 + Y2) / 2
+        midX = (X1 + X2) / 2
+        midY = (Y1 + Y2) / 2
         ' The arrowhead is a triangle at the line's midpoint. Its tip lies 15 px along the line,
         ' and its 10 px wide base lies across the line.
-        points(0).X = margin5X + 15 * Cos(Theta)
-        points(0).Y = margin5Y - 15 * Sin(Theta)
-        points(1).X = margin5X + 5 * Sin(Theta)
-        points(1).Y = margin5Y + 5 * Cos(Theta)
-        points(2).X = margin5X - 5 * Sin(Theta)
-        points(2).Y = margin5Y - 5 * Cos(Theta)
+        points(0).X = midX + 15 * Cos(Theta)
+        points(0).Y = midY - 15 * Sin(Theta)
+        points(1).X = midX + 5 * Sin(Theta)
+        points(1).Y = midY + 5 * Cos(Theta)
+        points(2).X = midX - 5 * Sin(Theta)
+        points(2).Y = midY - 5 * Cos(Theta)
 
         e.Graphics.FillPolygon(Brushes.Black, points)
 
