@@ -78,48 +78,48 @@ Public Class classPlot
     End With
   End Sub
   Public Sub drawPlot(ByVal g As System.Drawing.Graphics, ByVal siz As Size, ByVal withButton As Boolean)
-    Dim I, ymin, xmin As Integer, drawPen As System.Drawing.Pen, fx, fy As Single
+    Dim I, plotLeft, bottomBand As Integer, drawPen As System.Drawing.Pen, fx, fy As Single
     Dim J, K, xmax, ymax, ytop As Integer, strFormat As System.Drawing.StringFormat
     Dim px, py As Single
     Dim Size1, Size2 As SizeF : Size1 = New SizeF : Size2 = New SizeF
     Size1 = g.MeasureString(Xname, capsFont) : Size2 = g.MeasureString(Yname, capsFont)
-    ' ymin is the left pixel edge of the plot area (Y caption plus widest Y label). xmin is the
+    ' plotLeft is the left pixel edge of the plot area (Y caption plus widest Y label). bottomBand is the
     ' height kept below it for the X caption and labels.
-    ymin = Size2.Height + widthHeightOfGridNo(g, False, gridY) + 2 : xmin = Size1.Height + widthHeightOfGridNo(g, True, gridX) + 2
+    plotLeft = Size2.Height + widthHeightOfGridNo(g, False, gridY) + 2 : bottomBand = Size1.Height + widthHeightOfGridNo(g, True, gridX) + 2
     strFormat = New System.Drawing.StringFormat
-    'Draw width wise grid, defines xmin etc...
+    'Draw width wise grid, defines xmax etc...
     xmax = siz.Width - (3 + widthHeightOfGridNo(g, False, gridX) / 2)
     ' 24 pixels are reserved at the top when withButton is set, otherwise at the bottom.
     If withButton Then
-      ymax = siz.Height - xmin : ytop = 27 + widthHeightOfGridNo(g, True, gridY) / 2
+      ymax = siz.Height - bottomBand : ytop = 27 + widthHeightOfGridNo(g, True, gridY) / 2
     Else
-      ymax = siz.Height - (xmin + 24) : ytop = 3 + widthHeightOfGridNo(g, True, gridY) / 2
+      ymax = siz.Height - (bottomBand + 24) : ytop = 3 + widthHeightOfGridNo(g, True, gridY) / 2
     End If
     strFormat.Alignment = StringAlignment.Center
     py = siz.Height - (1 + Size1.Height) : If Not withButton Then py -= 24
-    g.DrawString(Xname, capsFont, Brushes.Black, (ymin + xmax) / 2, py, strFormat)
+    g.DrawString(Xname, capsFont, Brushes.Black, (plotLeft + xmax) / 2, py, strFormat)
     K = UBound(gridX, 1)
     For I = 0 To K
-      J = ymin + I / K * (xmax - ymin)
+      J = plotLeft + I / K * (xmax - plotLeft)
       g.DrawLine(Pens.Black, J, ymax, J, ytop)
       g.DrawString(gridX(I).Xs, drawFont, Brushes.Black, J, ymax + 1, strFormat)
     Next
-    K = UBound(gridY, 1) : fx = ymin - 1 : fy = widthHeightOfGridNo(g, True, gridY) / 2
+    K = UBound(gridY, 1) : fx = plotLeft - 1 : fy = widthHeightOfGridNo(g, True, gridY) / 2
     strFormat.Alignment = StringAlignment.Far
     For I = 0 To K
       J = ymax - I / K * (ymax - ytop)
-      g.DrawLine(Pens.Black, ymin, J, xmax, J)
+      g.DrawLine(Pens.Black, plotLeft, J, xmax, J)
       g.DrawString(gridY(I).Xs, drawFont, Brushes.Black, fx, J - fy, strFormat)
     Next
     strFormat.Alignment = StringAlignment.Center : strFormat.FormatFlags = StringFormatFlags.DirectionVertical
     g.DrawString(Yname, capsFont, Brushes.Black, 1, 1 + (ymax + ytop) / 2, strFormat)
 
     'Plot points
-    fx = (xmax - ymin) / (maxX - minX) : fy = (ytop - ymax) / (maxY - minY)
+    fx = (xmax - plotLeft) / (maxX - minX) : fy = (ytop - ymax) / (maxY - minY)
     drawPen = New System.Drawing.Pen(Color.DarkBlue, 3)
     For I = 0 To N
       ' The -2 centres the 4-pixel circle on the point.
-      px = ymin + (X(I) - minX) * fx - 2 : py = ymax + ((Y(I) - minY) * fy - 2)
+      px = plotLeft + (X(I) - minX) * fx - 2 : py = ymax + ((Y(I) - minY) * fy - 2)
       g.DrawEllipse(drawPen, px, py, 4, 4)
     Next
 
