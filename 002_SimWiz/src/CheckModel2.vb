@@ -281,7 +281,7 @@ foundNoRes:
     '***********************************************************************************
     Private Function badSyntaxInTask(ByVal T As TaskClass, ByRef Result As Integer, ByRef S As String) As Boolean
         Dim ind As Integer, pos As Integer
-        Dim A As AttribClass, nextIndex As Boolean, maxParsed As Integer
+        Dim A As AttribClass, parseError As Boolean, maxParsed As Integer
         maxParsed = 2
         ' Reset on every call, so the caller must read it right after this call and before the
         ' next task is checked.
@@ -293,8 +293,8 @@ foundNoRes:
                 'indexes relating to T.firstline are handled later on by checking variables 
                 'within ibnexesANDdurations and times as part of handleBracketsForScreen
                 'indices in  T.secondLine are part of T.ExLine
-                If T.ExIndex1 IsNot Nothing Then T.ExIndex1.ParseMe(nextIndex)
-                If T.ExIndex2 IsNot Nothing Then T.ExIndex2.ParseMe(nextIndex)
+                If T.ExIndex1 IsNot Nothing Then T.ExIndex1.ParseMe(parseError)
+                If T.ExIndex2 IsNot Nothing Then T.ExIndex2.ParseMe(parseError)
 
                 pos = InStr(1, T.firstLine, "(")
                 If pos = 0 Then
@@ -316,7 +316,7 @@ foundNoRes:
                     If A.Ex Is Nothing Then
                         ReDim A.Ex(0, 0)
                         A.Ex(0, 0) = New ExpressionClass(S)
-                        Result = A.Ex(0, 0).ParseMe(nextIndex)
+                        Result = A.Ex(0, 0).ParseMe(parseError)
                         If Result >= 0 Then Return True
                     End If
                 ElseIf T.ExIndex2 IsNot Nothing Then
@@ -349,7 +349,7 @@ foundNoRes:
         T.ExLine = New ExpressionClass(S) ' Remark that S = T.secondLine in real assignment
         ' Here a Result >= 0 is an error position and makes the task bad. A negative Result is the
         ' stack depth the formula needs.
-        Result = T.ExLine.ParseMe(nextIndex)
+        Result = T.ExLine.ParseMe(parseError)
         If Result >= 0 Then Return True
         ' A Plot task has two formulas. Once X parses, its depth is kept in ind, and Y is parsed
         ' from the second line. StackSize must cover the deeper of the two.
@@ -357,7 +357,7 @@ foundNoRes:
             ind = -Result
             S = T.secondLine
             T.ExLineOfY = New ExpressionClass(S)
-            Result = T.ExLineOfY.ParseMe(nextIndex)
+            Result = T.ExLineOfY.ParseMe(parseError)
             If Result >= 0 Then Return True
             If StackSize < ind Then StackSize = ind
         End If
@@ -469,7 +469,7 @@ foundNoRes:
         'During this part the variablles in byteCode are replased by their memory address so it is important
         ' the we use Parse tree only once before any iteration
         Dim result As Integer, ruleAttrName As String
-        Dim nextIndex2 As Boolean
+        Dim parseError As Boolean
 
         ' StackSize is rebuilt as the largest depth over all formulas parsed below, so it must
         ' start at zero.
@@ -499,17 +499,17 @@ foundNoRes:
                 nVarElements = 0 'counts the elements that are given by a variable name
                 For Xsize = 0 To Attributes(i).maxRowN
                     For Ysize = 0 To Attributes(i).maxColN
-                        result = Attributes(i).Ex(Xsize, Ysize).ParseMe(nextIndex2)
-                        ' Here an error is nextIndex2 together with Result >= 0. Not nextIndex2 is
+                        result = Attributes(i).Ex(Xsize, Ysize).ParseMe(parseError)
+                        ' Here an error is parseError together with Result >= 0. Not parseError is
                         ' success, and -result is the depth that formula needs.
-                        If nextIndex2 And result >= 0 Then
+                        If parseError And result >= 0 Then
                             retStepKind = SyntaxErrRet(Attributes(i).Ex(Xsize, Ysize).expression, result, _
                                             GlobalStepping.StepKind.IdentifySymbols, Attributes(i).name, onScreen, formaA)
                             If onScreen Then
                                 Return retStepKind
                             Else : retTxt &= formaA
                             End If
-                        ElseIf Not nextIndex2 Then
+                        ElseIf Not parseError Then
                             ' In this byte-code form the formula is a bare variable name. Its text
                             ' is stored as Value so the element can be resolved by name.
                             If Attributes(i).Ex(Xsize, Ysize).ByteCode(0) = 32 And _
@@ -531,8 +531,8 @@ foundNoRes:
         For i = 0 To Ndelays - 1 ' all formulas of transition rules DelayExitR() and DalayEntryR() 
             If Not Delays(i).delaySelection Is Nothing Then
                 If Delays(i).delaySelection.getRuleKind(ruleAttrName) = RuleClass.Rulekind.outFunction Then
-                    result = Delays(i).delaySelection.ExRuleText.ParseMe(nextIndex2)
-                    If nextIndex2 And result >= 0 Then
+                    result = Delays(i).delaySelection.ExRuleText.ParseMe(parseError)
+                    If parseError And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).delaySelection.ExRuleText.expression, result, _
                                                     GlobalStepping.StepKind.DelayExitRule, "rules of leaving " & Delays(i).getName, _
                                                     onScreen, formaA)
@@ -540,15 +540,15 @@ foundNoRes:
                             Return retStepKind
                         Else : retTxt &= formaA
                         End If
-                    ElseIf Not nextIndex2 Then
+                    ElseIf Not parseError Then
                         If StackSize < -result Then StackSize = -result
                     End If
                 End If
             End If
             If Not Delays(i).queueSelection Is Nothing Then
                 If Delays(i).queueSelection.getRuleKind(ruleAttrName) = RuleClass.Rulekind.inFunction Then
-                    result = Delays(i).queueSelection.ExRuleText.ParseMe(nextIndex2)
-                    If nextIndex2 And result >= 0 Then
+                    result = Delays(i).queueSelection.ExRuleText.ParseMe(parseError)
+                    If parseError And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).queueSelection.ExRuleText.expression, result, _
                                                     GlobalStepping.StepKind.DelayEntryRule, "rules of entry to " & Delays(i).getName, _
                                                     onScreen, formaA)
@@ -556,7 +556,7 @@ foundNoRes:
                             Return retStepKind
                         Else : retTxt &= formaA
                         End If
-                    ElseIf Not nextIndex2 Then
+                    ElseIf Not parseError Then
                         If StackSize < -result Then StackSize = -result
                     End If
                 End If
@@ -574,8 +574,8 @@ foundNoRes:
                         Return GlobalStepping.StepKind.Epilogue
                     End If
                 Else
-                    result = Delays(i).ExDuration.ParseMe(nextIndex2)
-                    If nextIndex2 And result >= 0 Then
+                    result = Delays(i).ExDuration.ParseMe(parseError)
+                    If parseError And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).ExDuration.expression, result, _
                                                      GlobalStepping.StepKind.ResourceDef, " duration of stay in " & Delays(i).getName, _
                                                      onScreen, formaA)
@@ -583,7 +583,7 @@ foundNoRes:
                             Return retStepKind
                         Else : retTxt &= formaA
                         End If
-                    ElseIf Not nextIndex2 Then
+                    ElseIf Not parseError Then
                         If StackSize < -result Then StackSize = -result
                     End If
                 End If
@@ -592,8 +592,8 @@ foundNoRes:
             If Not Delays(i).exitCondition Is Nothing Then
                 If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.condition _
                         Or Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.batch Then
-                    result = Delays(i).exitCondition.ExText.ParseMe(nextIndex2)
-                    If nextIndex2 And result >= 0 Then
+                    result = Delays(i).exitCondition.ExText.ParseMe(parseError)
+                    If parseError And result >= 0 Then
                         retStepKind = SyntaxErrRet(Delays(i).exitCondition.ExText.expression, result, _
                                                     GlobalStepping.StepKind.Qcharcteristics, _
                                                     " details of " & Delays(i).getName, onScreen, formaA)
@@ -601,7 +601,7 @@ foundNoRes:
                             Return retStepKind
                         Else : retTxt &= formaA
                         End If
-                    ElseIf Not nextIndex2 Then
+                    ElseIf Not parseError Then
                         If StackSize < -result Then StackSize = -result
                     End If
                 End If
@@ -656,8 +656,8 @@ foundNoRes:
         Next i
 
         For i = 0 To Nentities - 1
-            result = Entities(i).ExEntPerArr.ParseMe(nextIndex2)
-            If nextIndex2 And result >= 0 Then
+            result = Entities(i).ExEntPerArr.ParseMe(parseError)
+            If parseError And result >= 0 Then
                 retStepKind = SyntaxErrRet(Entities(i).ExEntPerArr.expression, result, _
                                             GlobalStepping.StepKind.EntitiesData, " data of " & Entities(i).Name, _
                                             onScreen, formaA)
@@ -665,11 +665,11 @@ foundNoRes:
                     Return retStepKind
                 Else : retTxt &= formaA
                 End If
-            ElseIf Not nextIndex2 Then
+            ElseIf Not parseError Then
                 If StackSize < -result Then StackSize = -result
             End If
-            result = Entities(i).ExFirstArr.ParseMe(nextIndex2)
-            If nextIndex2 And result >= 0 Then
+            result = Entities(i).ExFirstArr.ParseMe(parseError)
+            If parseError And result >= 0 Then
                 retStepKind = SyntaxErrRet(Entities(i).ExFirstArr.expression, result, _
                                             GlobalStepping.StepKind.EntitiesData, " data of " & Entities(i).Name, _
                                             onScreen, formaA)
@@ -677,14 +677,14 @@ foundNoRes:
                     Return retStepKind
                 Else : retTxt &= formaA
                 End If
-            ElseIf Not nextIndex2 Then
+            ElseIf Not parseError Then
                 If StackSize < -result Then StackSize = -result
             End If
             ' Inter-arrival is a formula only for internally generated entities without a
             ' schedule. Other unscheduled entities hold a file name there.
             If Entities(i).innerGener And Entities(i).Scedule Is Nothing Then
-                result = Entities(i).ExInterArrival.ParseMe(nextIndex2)
-                If nextIndex2 And result >= 0 Then
+                result = Entities(i).ExInterArrival.ParseMe(parseError)
+                If parseError And result >= 0 Then
                     retStepKind = SyntaxErrRet(Entities(i).ExInterArrival.expression, result, _
                                                 GlobalStepping.StepKind.EntitiesData, " data of " & Entities(i).Name, _
                                                 onScreen, formaA)
@@ -692,7 +692,7 @@ foundNoRes:
                         Return retStepKind
                     Else : retTxt &= formaA
                     End If
-                ElseIf Not nextIndex2 Then
+                ElseIf Not parseError Then
                     If StackSize < -result Then StackSize = -result
                 End If
             ElseIf Entities(i).Scedule Is Nothing Then
@@ -707,8 +707,8 @@ foundNoRes:
             ' Maximum arrivals is optional. An empty expression, which eraseItemsReferring2 may
             ' leave, is not parsed.
             If Not Entities(i).ExMaxArr.expression = "" Then
-                result = Entities(i).ExMaxArr.ParseMe(nextIndex2)
-                If nextIndex2 And result >= 0 Then
+                result = Entities(i).ExMaxArr.ParseMe(parseError)
+                If parseError And result >= 0 Then
                     retStepKind = SyntaxErrRet(Entities(i).ExMaxArr.expression, result, _
                                                 GlobalStepping.StepKind.EntitiesData, " data of " & Entities(i).Name, _
                                                 onScreen, formaA)
@@ -716,7 +716,7 @@ foundNoRes:
                         Return retStepKind
                     Else : retTxt &= formaA
                     End If
-                ElseIf Not nextIndex2 Then
+                ElseIf Not parseError Then
                     If StackSize < -result Then StackSize = -result
                 End If
             End If
@@ -726,8 +726,8 @@ foundNoRes:
         For i = 1 To Nresources - 1
             ' Down and up times are parsed only for resources that can fail.
             If Resources(i).canFail Then
-                result = Resources(i).ExFailDownTime.ParseMe(nextIndex2)
-                If nextIndex2 And result >= 0 Then
+                result = Resources(i).ExFailDownTime.ParseMe(parseError)
+                If parseError And result >= 0 Then
                     retStepKind = SyntaxErrRet(Resources(i).ExFailDownTime.expression, result, _
                                                 GlobalStepping.StepKind.ResourceDef, " failure of " & Resources(i).Name, _
                                                 onScreen, formaA)
@@ -735,11 +735,11 @@ foundNoRes:
                         Return retStepKind
                     Else : retTxt &= formaA
                     End If
-                ElseIf Not nextIndex2 Then
+                ElseIf Not parseError Then
                     If StackSize < -result Then StackSize = -result
                 End If
-                result = Resources(i).ExFailUpTime.ParseMe(nextIndex2)
-                If nextIndex2 And result >= 0 Then
+                result = Resources(i).ExFailUpTime.ParseMe(parseError)
+                If parseError And result >= 0 Then
                     retStepKind = SyntaxErrRet(Resources(i).ExFailUpTime.expression, result, _
                                                 GlobalStepping.StepKind.ResourceDef, " failure of " & Resources(i).Name, _
                                                 onScreen, formaA)
@@ -747,7 +747,7 @@ foundNoRes:
                         Return retStepKind
                     Else : retTxt &= formaA
                     End If
-                ElseIf Not nextIndex2 Then
+                ElseIf Not parseError Then
                     If StackSize < -result Then StackSize = -result
                 End If
             End If
