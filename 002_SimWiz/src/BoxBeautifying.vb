@@ -15,12 +15,12 @@ Module BoxBeautifying
         Globals.ResizeBoxesFrm1.Show()
     End Sub
     ''' <summary>
-    ''' Align and same-size share BoxAlignFrm. localLang selects the text column in
+    ''' Align and same-size share BoxAlignFrm. textColumn selects the text column in
     ''' Texts.BoxAlignFrmTxt, and IsAlign and GroupBox1 visibility tell the two uses apart.
     ''' </summary>
     Public Sub subsetUpAlign()
 
-        Dim localLang As Integer
+        Dim textColumn As Integer
         If Globals.BoxAlignFrm1 IsNot Nothing Then Globals.BoxAlignFrm1.Close() : Globals.BoxAlignFrm1 = Nothing
         Globals.BoxAlignFrm1 = New BoxAlignFrm()
 
@@ -32,11 +32,11 @@ Module BoxBeautifying
         Globals.BoxAlignFrm1.Location = Utility.location4corner(Globals.BoxAlignFrm1.Size, Utility.FourCorners.NE)
         GlobalStepping.goToStageNo(3)
         ' Column 0 holds the align wording. setUpSameSize uses column 1.
-        localLang = 0
-        Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, localLang)
-        Globals.BoxAlignFrm1.lblAlign.Text = Texts.BoxAlignFrmTxt(1, localLang)
-        Globals.BoxAlignFrm1.Label2.Text = Texts.BoxAlignFrmTxt(2, localLang)
-        Globals.BoxAlignFrm1.btnResize.Text = Texts.BoxAlignFrmTxt(3, localLang)
+        textColumn = 0
+        Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, textColumn)
+        Globals.BoxAlignFrm1.lblAlign.Text = Texts.BoxAlignFrmTxt(1, textColumn)
+        Globals.BoxAlignFrm1.Label2.Text = Texts.BoxAlignFrmTxt(2, textColumn)
+        Globals.BoxAlignFrm1.btnResize.Text = Texts.BoxAlignFrmTxt(3, textColumn)
         Globals.BoxAlignFrm1.GroupBox1.Visible = True
 
         Globals.BoxAlignFrm1.IsAlign = True
@@ -44,7 +44,7 @@ Module BoxBeautifying
     End Sub
 
     Public Sub setUpSameSize()
-        Dim localLang As Integer
+        Dim textColumn As Integer
         ' Closing the open BoxAlignFrm also closes one opened for aligning, since both uses share
         ' Globals.BoxAlignFrm1.
         If Globals.BoxAlignFrm1 IsNot Nothing Then Globals.BoxAlignFrm1.Close() : Globals.BoxAlignFrm1 = Nothing
@@ -57,11 +57,11 @@ Module BoxBeautifying
 
         Globals.BoxAlignFrm1.Location = Utility.location4corner(Globals.BoxAlignFrm1.Size, Utility.FourCorners.NE)
         GlobalStepping.goToStageNo(3)
-        localLang = 1
-        Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, localLang)
-        Globals.BoxAlignFrm1.lblAlign.Text = Texts.BoxAlignFrmTxt(1, localLang)
-        Globals.BoxAlignFrm1.Label2.Text = Texts.BoxAlignFrmTxt(2, localLang)
-        Globals.BoxAlignFrm1.btnResize.Text = Texts.BoxAlignFrmTxt(3, localLang)
+        textColumn = 1
+        Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, textColumn)
+        Globals.BoxAlignFrm1.lblAlign.Text = Texts.BoxAlignFrmTxt(1, textColumn)
+        Globals.BoxAlignFrm1.Label2.Text = Texts.BoxAlignFrmTxt(2, textColumn)
+        Globals.BoxAlignFrm1.btnResize.Text = Texts.BoxAlignFrmTxt(3, textColumn)
 
         Globals.BoxAlignFrm1.GroupBox1.Visible = False
 
