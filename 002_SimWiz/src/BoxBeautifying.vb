@@ -18,7 +18,7 @@ Module BoxBeautifying
     ''' Align and same-size share BoxAlignFrm. textColumn selects the text column in
     ''' Texts.BoxAlignFrmTxt, and IsAlign and GroupBox1 visibility tell the two uses apart.
     ''' </summary>
-    Public Sub subsetUpAlign()
+    Public Sub setUpAlign()
 
         Dim textColumn As Integer
         If Globals.BoxAlignFrm1 IsNot Nothing Then Globals.BoxAlignFrm1.Close() : Globals.BoxAlignFrm1 = Nothing
