@@ -2,16 +2,16 @@ Module Counting
     ''' <summary>
     ''' An array that is Nothing counts as 0.
     ''' </summary>
-    Private Function TaskIsRecord(ByVal Ta() As TaskClass) As Integer
+    Private Function countRecordTasks(ByVal Ta() As TaskClass) As Integer
         'returns the number of record tasks in Ta()
-        TaskIsRecord = 0
+        countRecordTasks = 0
         If Ta Is Nothing Then Exit Function
         Dim I, Nc As Integer
         Nc = 0
         For I = 0 To UBound(Ta)
             If Ta(I).getKind() = TaskClass.taskKind.Record Then Nc = Nc + 1
         Next
-        TaskIsRecord = Nc
+        countRecordTasks = Nc
     End Function
 
     Function UserStatisticCount() As Integer
@@ -21,22 +21,22 @@ Module Counting
         Nc = 0
         For Ic = 0 To Ndelays - 1
             ' Record tasks before and after each delay both count.
-            Nc = Nc + TaskIsRecord(Delays(Ic).PreTasks)
-            Nc = Nc + TaskIsRecord(Delays(Ic).PostTasks)
+            Nc = Nc + countRecordTasks(Delays(Ic).PreTasks)
+            Nc = Nc + countRecordTasks(Delays(Ic).PostTasks)
         Next
         UserStatisticCount = Nc
     End Function
 
-    Private Function TaskIsCount(ByVal Ta() As TaskClass) As Integer
+    Private Function countCountTasks(ByVal Ta() As TaskClass) As Integer
         'returns the number of counters in Ta()
-        TaskIsCount = 0
+        countCountTasks = 0
         If Ta Is Nothing Then Exit Function
         Dim I, Nc As Integer
         Nc = 0
         For I = 0 To UBound(Ta)
             If Ta(I).getKind() = TaskClass.taskKind.Count Then Nc = Nc + 1
         Next
-        TaskIsCount = Nc
+        countCountTasks = Nc
     End Function
     Function EntityCostCount() As Integer
         Dim I, Nc As Integer
@@ -70,8 +70,8 @@ Module Counting
         Dim Ic, Nc As Integer
         Nc = 0
         For Ic = 0 To Ndelays - 1
-            Nc = Nc + TaskIsCount(Delays(Ic).PreTasks)
-            Nc = Nc + TaskIsCount(Delays(Ic).PostTasks)
+            Nc = Nc + countCountTasks(Delays(Ic).PreTasks)
+            Nc = Nc + countCountTasks(Delays(Ic).PostTasks)
         Next
         UserCounterCount = Nc
     End Function
