@@ -66,7 +66,7 @@ Public Class ExpressionClass
         If Nrandomizations > 0 Then
             ReDim r(Nrandomizations - 1)
             For i = 0 To Nrandomizations - 1
-                r(i) = New MyRandomClass(CLng(679887723))
+                r(i) = New MyRandomClass(679887723)
                 ' Each stream gets its own seed index from the global count; with the count at 7
                 ' after three terms, seeds are 7, 6 and 5.
                 r(i).resetSeed(NradomVariates - i)
