@@ -82,12 +82,11 @@ Public Class ExpressionClass
     ''' </summary>
     Private Function mineR(ByVal IP As Integer) As Integer
         Dim i As Integer
-        Dim j As Integer = -1
-        If IP4random Is Nothing Then Return j
+        If IP4random Is Nothing Then Return -1
         For i = 0 To UBound(IP4random)
             If IP4random(i) = IP Then Return i
         Next
-        Return j
+        Return -1
     End Function
 
     ''' <summary>
