@@ -96,8 +96,8 @@ Module Counting
         Dim I, Nc As Integer
         Nc = 0
         For I = 0 To UBound(ByteCode)
-            If ByteCode(I) - 1024 > 12 And _
-                    ByteCode(I) - 1024 < 25 Then Nc = Nc + 1
+            If ByteCode(I) - FuncOffset > 12 And _
+                    ByteCode(I) - FuncOffset < 25 Then Nc = Nc + 1
         Next
         numberRndVariateIn = Nc
     End Function

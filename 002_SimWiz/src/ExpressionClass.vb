@@ -48,7 +48,7 @@ Public Class ExpressionClass
                 For i = 0 To UBound(ByteCode)
                     ' Opcodes 1037 to 1048 count as random terms; their ByteCode position is
                     ' stored, so MyRnd must be called with that same position.
-                    If ByteCode(i) > 12 + 1024 And ByteCode(i) < 25 + 1024 Then
+                    If ByteCode(i) > 12 + FuncOffset And ByteCode(i) < 25 + FuncOffset Then
                         If Nrandomizations = 0 Then
                             ' The first match redims without Preserve, dropping positions from an
                             ' earlier parse.
