@@ -39,7 +39,7 @@ Public Class ClassRegression
     'Assume XtX(,) is p*p, XtY(,) is p*q, where q >0.
     '
     Dim I, J, K As Integer, Big, Save As Single
-    Dim Swap As Single, IP, JP, P, Q As Integer
+    Dim pivotInv As Single, IP, JP, P, Q As Integer
     Dim IPVT(), IPL(), JPL() As Integer
     P = UBound(XtX, 1)
     Q = 1
@@ -76,10 +76,10 @@ Public Class ClassRegression
       IPL(I) = IP : JPL(I) = JP 'For later use.
       ' A zero pivot leaves isSolved False, so solve stops before Beta is set.
       If XtX(JP, JP) = 0.0 Then problemIsSingular = True : Return
-      Swap = 1 / XtX(JP, JP)
+      pivotInv = 1 / XtX(JP, JP)
       XtX(JP, JP) = 1
-      For K = 1 To P : XtX(JP, K) = XtX(JP, K) * Swap : Next
-      For K = 1 To Q : XtY(JP, K) = XtY(JP, K) * Swap : Next
+      For K = 1 To P : XtX(JP, K) = XtX(JP, K) * pivotInv : Next
+      For K = 1 To Q : XtY(JP, K) = XtY(JP, K) * pivotInv : Next
       For J = 1 To P
         If J <> JP Then
           Save = XtX(J, JP) : XtX(J, JP) = 0.0
