@@ -360,15 +360,15 @@ Module FindCheck
         Dim einit As Boolean
         Dim isEach() As Boolean
         Dim A As String
-        Dim fs, bs As Boolean
+        Dim fs, isFaulty As Boolean
         Dim rr, tt As Integer
 
         x1 = 1
         Nifs = 0
         fs = False
-        ' bs stays True on every early exit, so any message-box path reports a fault; only the end
+        ' isFaulty stays True on every early exit, so any message-box path reports a fault; only the end
         ' returns False.
-        bs = True
+        isFaulty = True
 
         ' The scan runs left to right. When no further "If(" is found, the remaining number up to
         ' ")" is the closing index and ends the loop.
@@ -386,7 +386,7 @@ Module FindCheck
                     Exit While
                 Else
                     MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.If23)
-                    Return bs
+                    Return isFaulty
                 End If
             End If
             If Nifs = 0 Then
@@ -401,18 +401,18 @@ Module FindCheck
             A = PickSubText(IfFunction, x1, "", ",", NotFoundResponse.ReturnEmpty, "", tt, False)
             If A = "" Then
                 MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.IfHave)
-                Return bs
+                Return isFaulty
             End If
             If Not IsNumeric(A) Then
                 MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.If23)
-                Return bs
+                Return isFaulty
             End If
             Indexes(Nifs) = CInt(Fix(A)) - 1
             x1 = tt + 1
             Nifs = Nifs + 1
             If x1 >= Len(IfFunction) Then
                 MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.IfEnd)
-                Return bs
+                Return isFaulty
             End If
         End While
 
@@ -425,16 +425,16 @@ Module FindCheck
         For i = 0 To Nifs - 1
             If Indexes(i) < 0 Or Indexes(i) > Nifs - 1 Then
                 MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.InErrIf1N, CStr(Nifs), MsgBoxTexts.MsgBoxHeadTypes.IfErr)
-                Return bs
+                Return isFaulty
             ElseIf isEach(Indexes(i)) Then
                 MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.IfDifferent)
-                Return bs
+                Return isFaulty
             Else
                 isEach(Indexes(i)) = True
             End If
         Next i
-        bs = False
-        Return bs
+        isFaulty = False
+        Return isFaulty
     End Function
 
     Private Enum ListWBkind
