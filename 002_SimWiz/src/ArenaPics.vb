@@ -12,7 +12,6 @@ Public Class ArenaPics
 
     Shared Function nameArena(ByVal fileName As String) As String
         Dim N As Integer
-        Dim Ret As String
         fileName = Mid(fileName, 2)
         N = InStr(fileName, ".")
         ' The name needs a "." here; with none, N is 0, Left gets -1 and throws. Example:
@@ -26,8 +25,7 @@ Public Class ArenaPics
         If N > 0 Then
             fileName = Microsoft.VisualBasic.Left(fileName, N - 1) & " " & Mid(fileName, N)
         End If
-        Ret = fileName
-        Return Ret
+        Return fileName
     End Function
     Sub New()
         MyBase.new()
