@@ -133,10 +133,9 @@ Public Class AdvEntity
     Private Sub btnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColor.Click
 
         ColorDialog1.ShowDialog()
-        Dim aColor As Color = ColorDialog1.Color
         ' The colour stays in theColor and reaches the entity only through Apply; Close discards
         ' it.
-        theColor = aColor
+        theColor = ColorDialog1.Color
 
         'square
         Me.Invalidate()
