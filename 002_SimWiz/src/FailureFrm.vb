@@ -76,10 +76,8 @@ Public Class FailureFrm
 	End Sub
 	
 	Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-		Dim msg As String
 		' The help file is expected next to the executable.
-		msg = DirectoryOfExe & "\SimWizHelp.chm"
-		Help.ShowHelp(btnHelp, msg, HelpNavigator.KeywordIndex, "Failures Popup")
+		Help.ShowHelp(btnHelp, DirectoryOfExe & "\SimWizHelp.chm", HelpNavigator.KeywordIndex, "Failures Popup")
 	End Sub
 
 End Class
