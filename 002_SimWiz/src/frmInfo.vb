@@ -67,11 +67,8 @@ Public Class frmInfo
     End Sub
 
     Private Sub frmInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
-        Dim [goTo] As StepKind
-
         ' Stage needs one entry per Info row.
-        [goTo] = Stage(row)
-        goToStageNo([goTo])
+        goToStageNo(Stage(row))
     End Sub
 
     Private Sub frmInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
