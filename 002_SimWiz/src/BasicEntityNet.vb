@@ -243,7 +243,6 @@ Module BasicEntityNet
                 ElseIf nPos >= queueSize(jQ) Then
                     enter2Q = enter2queFL(Hndl, jQ, 70)
                 Else
-                    nPos = CInt(Pri)
                     For nextHandle = 1 To nPos
                         bHandle = AHandle
                         AHandle = nextPos(AHandle)
