@@ -358,7 +358,6 @@ Public Class ConnectionClass
         Dim I As Integer
         If Arrow Is Nothing Then Return ""
 
-        Dim vertical As Boolean = (Math.Abs(Arrow(0).Y - Arrow(1).Y) > Math.Abs(Arrow(0).X - Arrow(1).X))
         HTMLconnectShape = "<area shape=""polygon"" coords="""
         If Math.Abs(Arrow(0).Y - Arrow(1).Y) > Math.Abs(Arrow(0).X - Arrow(1).X) Then
             HTMLconnectShape += Trim(CStr(Arrow(0).X - 2)) + "," + Trim(CStr(Arrow(0).Y)) + ","
