@@ -112,7 +112,7 @@ Module BasicEntityNet
             oH = -1
             ' Appends at the tail, walking the whole list to find the last node, so the cost grows
             ' with queue length.
-            If (D = 70) Then
+            If (D = SSSqueueDiscipline.FIFO) Then
                 While (AHandle >= 0) 'find last elem
                     oH = AHandle
                     AHandle = nextPos(AHandle)
@@ -124,7 +124,7 @@ Module BasicEntityNet
                 inQNo(Hndl) = jQ - 1
                 If (Hndl = currentEntity) Then currentEntity = NoCurrent
                 enter2queFL = Hndl
-            ElseIf (D = 76) Then
+            ElseIf (D = SSSqueueDiscipline.LIFO) Then
                 ' Pushes at the head without walking the list.
                 nextPos(Hndl) = AHandle
                 firstPos(jQ) = Hndl
@@ -179,13 +179,13 @@ Module BasicEntityNet
         AHandle = firstPos(jQ)
         nPos = 0
         Select Case Discipline(jQ)
-            Case 70
-                enter2Q = enter2queFL(Hndl, jQ, 70)
+            Case SSSqueueDiscipline.FIFO
+                enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.FIFO)
 
-            Case 76
-                enter2Q = enter2queFL(Hndl, jQ, 76)
+            Case SSSqueueDiscipline.LIFO
+                enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.LIFO)
 
-            Case 83
+            Case SSSqueueDiscipline.SVF
                 ' Ascending order: the walk stops at the first entity whose value is at least Pri,
                 ' so a newcomer goes ahead of ties. With FEC times 5, 7, 9, inserting 7 gives 5,
                 ' 7(new), 7, 9.
@@ -198,9 +198,9 @@ Module BasicEntityNet
                 ' Inserts at the head or tail go to enter2queFL. Only an interior insert has a
                 ' predecessor in bHandle.
                 If nPos = 0 Then
-                    enter2Q = enter2queFL(Hndl, jQ, 76)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.LIFO)
                 ElseIf nPos = queueSize(jQ) Then
-                    enter2Q = enter2queFL(Hndl, jQ, 70)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.FIFO)
                 Else
                     nextPos(bHandle) = Hndl
                     nextPos(Hndl) = AHandle
@@ -211,7 +211,7 @@ Module BasicEntityNet
                     enter2Q = Hndl
                 End If
 
-            Case 66
+            Case SSSqueueDiscipline.LVF
                 ' Descending order: the walk stops at the first entity with a lower value, so a
                 ' newcomer goes behind ties. Priorities 9, 7, 5 with Pri 7 give 9, 7, 7(new), 5.
                 For nextHandle = 0 To queueSize(jQ) - 1
@@ -221,9 +221,9 @@ Module BasicEntityNet
                     nPos = nPos + 1
                 Next
                 If nPos = 0 Then
-                    enter2Q = enter2queFL(Hndl, jQ, 76)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.LIFO)
                 ElseIf nPos = queueSize(jQ) Then
-                    enter2Q = enter2queFL(Hndl, jQ, 70)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.FIFO)
                 Else
                     nextPos(bHandle) = Hndl
                     nextPos(Hndl) = AHandle
@@ -234,14 +234,14 @@ Module BasicEntityNet
                     enter2Q = Hndl
                 End If
 
-            Case 82
+            Case SSSqueueDiscipline.Rank
                 ' CInt rounds half to even, so rank 2.5 becomes 2. A value n from 1 to size - 1
                 ' places the entity after n others; rank 2 in a queue of 4 makes it the third.
                 nPos = CInt(Pri)
                 If nPos <= 0 Then
-                    enter2Q = enter2queFL(Hndl, jQ, 76)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.LIFO)
                 ElseIf nPos >= queueSize(jQ) Then
-                    enter2Q = enter2queFL(Hndl, jQ, 70)
+                    enter2Q = enter2queFL(Hndl, jQ, SSSqueueDiscipline.FIFO)
                 Else
                     For nextHandle = 1 To nPos
                         bHandle = AHandle
@@ -420,16 +420,16 @@ Module BasicEntityNet
                 firstPos(iQ) = 0
                 queueSize(iQ) = maxEntities
                 ' Head insertion into the pool means released handles are reused first.
-                Discipline(iQ) = 76
+                Discipline(iQ) = SSSqueueDiscipline.LIFO
             ElseIf iQ = 1 Then 'FEC is the Future Events Chain
                 firstPos(iQ) = -1
                 queueSize(iQ) = 0
                 ' The FEC is kept in ascending event-time order.
-                Discipline(iQ) = 83
+                Discipline(iQ) = SSSqueueDiscipline.SVF
             Else
                 firstPos(iQ) = -1
                 queueSize(iQ) = 0
-                Discipline(iQ) = 70
+                Discipline(iQ) = SSSqueueDiscipline.FIFO
             End If
             ' in this model  queues 1 thru n-1 are empty at first
         Next
@@ -732,10 +732,10 @@ Module BasicEntityNet
         ElseIf inQNo(Hndl) <> -1 Then
             inject2Qu = -9
         Else
-            ' The rank insert borrows discipline 82 for one call and then restores the queue's own
+            ' The rank insert borrows discipline Rank for one call and then restores the queue's own
             ' discipline.
             prevD = Discipline(jQ + 1)
-            Discipline(jQ + 1) = 82
+            Discipline(jQ + 1) = SSSqueueDiscipline.Rank
             inject2Qu = enter2Q(Hndl, jQ + 1, Rank)
             Discipline(jQ + 1) = prevD
         End If
