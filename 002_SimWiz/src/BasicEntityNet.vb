@@ -96,7 +96,7 @@ Module BasicEntityNet
             'case when queue is empty, irrespective of what D is
             queueSize(jQ) = 1
             firstPos(jQ) = Hndl
-            nextPos(Hndl) = -2
+            nextPos(Hndl) = LastElement
             ' inQNo stores the public queue number, which is the internal index minus one. The FEC
             ' records 0 and the free pool records -1, the same value as inNoQ.
             inQNo(Hndl) = jQ - 1
@@ -118,7 +118,7 @@ Module BasicEntityNet
                     AHandle = nextPos(AHandle)
                 End While
                 nextPos(oH) = Hndl
-                nextPos(Hndl) = -2
+                nextPos(Hndl) = LastElement
                 queueSize(jQ) = queueSize(jQ) + 1
                 inQsince(Hndl) = Time
                 inQNo(Hndl) = jQ - 1
@@ -169,7 +169,7 @@ Module BasicEntityNet
             queueSize(jQ) = 1
             inQsince(Hndl) = Time
             inQNo(Hndl) = jQ - 1
-            nextPos(Hndl) = -2
+            nextPos(Hndl) = LastElement
             If (Hndl = currentEntity) Then currentEntity = NoCurrent
             enter2Q = Hndl
             Exit Function
@@ -273,7 +273,7 @@ Module BasicEntityNet
         AHandle = firstPos(jQ)
         If AHandle = Hndl Then
             If queueSize(jQ) = 1 Then
-                firstPos(jQ) = -2
+                firstPos(jQ) = emptyQ
                 queueSize(jQ) = 0
                 inQNo(Hndl) = inNoQ
                 ' Leaves the entity unlinked so that enter2Q will accept it again.
@@ -414,7 +414,7 @@ Module BasicEntityNet
         Next
         ' The pool is the chain 0, 1, ..., maxEntities - 1 ending in -2, so at first Create hands
         ' out handles in ascending order.
-        nextPos(maxEntities - 1) = -2
+        nextPos(maxEntities - 1) = LastElement
         For iQ = 0 To maxQueues - 1
             If iQ = 0 Then
                 firstPos(iQ) = 0
