@@ -729,7 +729,7 @@ Module BasicEntityNet
             inject2Qu = -14
         ElseIf jQ < 1 Or jQ > maxQueues - 2 Then
             inject2Qu = -6
-        ElseIf inQNo(Hndl) <> -1 Then
+        ElseIf inQNo(Hndl) <> inNoQ Then
             inject2Qu = -9
         Else
             ' The rank insert borrows discipline Rank for one call and then restores the queue's own
