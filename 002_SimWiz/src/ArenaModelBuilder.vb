@@ -690,7 +690,7 @@ ErrHand:
                             Dim S() As String, ruleErr As String, III() As Integer
                             isIfOK(Ghost(I).relativeDelay.delaySelection.ArenaRuleText, S, III, ruleErr)
                             If Not ruleErr = "" Then
-                                MsgBox(ruleErr, MsgBoxStyle.Exclamation, MsgBoxHeads(1))
+                                MsgBox(ruleErr, MsgBoxStyle.Exclamation, MsgBoxHeads(MsgBoxHeadTypes.ArnaBug))
                             Else
                             End If
                             If ruleErr = "" Then

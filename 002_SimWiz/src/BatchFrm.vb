@@ -31,7 +31,7 @@ Public Class BatchFrm
             ' A non-empty message stops Apply with the dialog still open; nothing in batch has
             ' been changed at this point.
             If errMessage <> "" Then
-                MsgBox(errMessage, MsgBoxStyle.Exclamation, MsgBoxHeads(3))
+                MsgBox(errMessage, MsgBoxStyle.Exclamation, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
                 txtAttribute.Text = ""
                 Return
             End If

@@ -672,13 +672,13 @@ Module ExperimentDesign
         If controlV Is Nothing Then
             MsgBox(extraMsgTxt(9), MsgBoxStyle.OkOnly Or _
                        MsgBoxStyle.Exclamation, _
-                  MsgBoxHeads(7))
+                  MsgBoxHeads(MsgBoxHeadTypes.cannotProcess))
             Exit Sub
         End If
         If ResponseStatistic Is Nothing Then
             MsgBox(extraMsgTxt(10), MsgBoxStyle.OkOnly Or _
                        MsgBoxStyle.Exclamation, _
-                  MsgBoxHeads(7))
+                  MsgBoxHeads(MsgBoxHeadTypes.cannotProcess))
             Exit Sub
         End If
         printedBest = False

@@ -61,12 +61,12 @@ Public Class frm2tryTab
         Dim selTabInd As Integer = TabControl1.SelectedIndex
         ' SelectedIndex is -1 when no tab is selected; likewise for the list below.
         If (selTabInd < 0) Then
-            MsgBox(shortMsg(18), vbExclamation, MsgBoxHeads(7))
+            MsgBox(shortMsg(18), vbExclamation, MsgBoxHeads(MsgBoxHeadTypes.cannotProcess))
             Exit Sub
         End If
         Dim listIndex As Object = lbx(selTabInd).SelectedIndex
         If (listIndex < 0) Then
-            MsgBox(ReqCannotProcess(0), vbExclamation, MsgBoxHeads(7))
+            MsgBox(ReqCannotProcess(cannitReqs.item), vbExclamation, MsgBoxHeads(MsgBoxHeadTypes.cannotProcess))
             Exit Sub
         End If
         Dim obName As String = lbx(selTabInd).Items(listIndex)
