@@ -768,7 +768,7 @@ ErrHand1:
             Dfrom = Ghost(Aconnect(I).fromGhost).relativeDelay
         End If
         If moFrom Is Nothing Then
-            errStr = twoParts(22, 0) & CStr(I)
+            errStr = twoParts(twoPartsKind.AnoModulFrom, 0) & CStr(I)
             Return False
         End If
         moTo = Nothing
@@ -780,7 +780,7 @@ ErrHand1:
             Dto = Ghost(Aconnect(I).toGhost).relativeDelay
         End If
         If moTo Is Nothing Then
-            errStr = twoParts(23, 0) & CStr(I)
+            errStr = twoParts(twoPartsKind.AnoModulTo, 0) & CStr(I)
             Return False
         End If
         Return True
@@ -1035,8 +1035,8 @@ ErrHand1:
         OnePartMsg(OnePartTypes.DoneArena)
         Exit Sub
 ErrHand:
-        MsgBox(twoParts(24, 0) & Err.Source & _
-            twoParts(24, 1) & Err.Description)
+        MsgBox(twoParts(twoPartsKind.Arased, 0) & Err.Source & _
+            twoParts(twoPartsKind.Arased, 1) & Err.Description)
         ' File 2 is closed only when the bug report was actually opened.
         If errorFile = "" Then Exit Sub
         FileClose(2)

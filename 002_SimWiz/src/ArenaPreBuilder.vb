@@ -81,7 +81,7 @@ Module ArenaPreBuilder
         Next
         Exit Sub
 
-err_:    MsgBox(twoParts(25, 0) & CStr(I) & twoParts(25, 1) & CStr(i1))
+err_:    MsgBox(twoParts(twoPartsKind.A0delays, 0) & CStr(I) & twoParts(twoPartsKind.A0delays, 1) & CStr(i1))
         ArenaModelBuilder.jumpOut = True
 
     End Sub
@@ -685,7 +685,7 @@ err_:    MsgBox(twoParts(25, 0) & CStr(I) & twoParts(25, 1) & CStr(i1))
         Tasks2arenaB(True)
         Tasks2arenaB(False)
         Exit Sub
-err_:   MsgBox(twoParts(27, 0) & CStr(I) & twoParts(27, 1) & CStr(i1))
+err_:   MsgBox(twoParts(twoPartsKind.Areconstruct, 0) & CStr(I) & twoParts(twoPartsKind.Areconstruct, 1) & CStr(i1))
         ArenaModelBuilder.writeError("Error while reconstructing connection in stage " & CStr(I) & " in iterate " & CStr(i1))
         ArenaModelBuilder.jumpOut = True
     End Sub
