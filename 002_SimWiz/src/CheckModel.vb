@@ -124,8 +124,8 @@ Module CheckModel
     ''' </summary>
     Public Function checkErrAnnounce(ByVal kind As checkErrNum, ByVal S As String, ByVal gotoIfErr As StepKind) As StepKind
         If MsgBox(checkErrStr(kind, 0) + S + checkErrStr(kind, 1) + _
-                   checkErrStr(24, 0) + checkErrStr(kind, 2) + "?", _
-                  MsgBoxStyle.YesNo Or MsgBoxStyle.Question, checkErrStr(24, 1)) = MsgBoxResult.Yes Then
+                   checkErrStr(checkErrNum.question, 0) + checkErrStr(kind, 2) + "?", _
+                  MsgBoxStyle.YesNo Or MsgBoxStyle.Question, checkErrStr(checkErrNum.question, 1)) = MsgBoxResult.Yes Then
             checkErrAnnounce = gotoIfErr
         Else
             checkErrAnnounce = StepKind.Introduction
