@@ -286,7 +286,7 @@ Module FindCheck
         Loop While X > 0
 
         If Nifs = 0 Then
-            ErrStr = ifErrStr(0) & IfFunction & ifErrStr(1)
+            ErrStr = ifErrStr(ifErrStrKind.pre) & IfFunction & ifErrStr(ifErrStrKind.nifsErr)
             Return False
         End If
 
@@ -314,14 +314,14 @@ Module FindCheck
                 x1 = InStrRev(IfFunction, ",", X - 1) - 1
                 ' rr is 1 when the If has no "(", so rr < 2 catches a missing bracket.
                 If x1 < rr Or rr < 2 Then
-                    ErrStr = ifErrStr(0) & IfFunction & ifErrStr(3)
+                    ErrStr = ifErrStr(ifErrStrKind.pre) & IfFunction & ifErrStr(ifErrStrKind.noCondErr)
                     Return False
                 End If
                 ConditionParts(i) = Mid(IfFunction, rr, (x1 + 1) - rr)
 
                 tmpStr = PickSubText(IfFunction, x1 + 2, "", ",", NotFoundResponse.ReturnEmpty, "", tt, False)
                 If Not IsNumeric(tmpStr) Then
-                    ErrStr = ifErrStr(0) & IfFunction & ifErrStr(2)
+                    ErrStr = ifErrStr(ifErrStrKind.pre) & IfFunction & ifErrStr(ifErrStrKind.noNumErr)
                     Return False
                 End If
                 Indexes(i) = CInt(tmpStr)
@@ -337,7 +337,7 @@ Module FindCheck
             ' repeated.
             For i = 0 To Nifs
                 If Indexes(i) < 1 Or Indexes(i) > Nifs + 1 Then
-                    ErrStr = ifErrStr(0) & IfFunction & ifErrStr(5)
+                    ErrStr = ifErrStr(ifErrStrKind.pre) & IfFunction & ifErrStr(ifErrStrKind.badRange)
                     Return False
                 ElseIf isEach(Indexes(i) - 1) Then
                     ErrStr = "In condition " & IfFunction & " same delay is referred by different arguments"
@@ -348,7 +348,7 @@ Module FindCheck
             Next i
             Return True
         Else
-            ErrStr = ifErrStr(0) & IfFunction & ifErrStr(2)
+            ErrStr = ifErrStr(ifErrStrKind.pre) & IfFunction & ifErrStr(ifErrStrKind.noNumErr)
             Return False
         End If
     End Function
@@ -604,28 +604,28 @@ Module FindCheck
         Return False
 ' The labels below are reached only by GoTo; each sets ErrStr and reports a fault.
 DiffNelements:
-        ErrStr = ruleErrStr(0, 0) & R.ExRuleText.Expression & ruleErrStr(0, 1) & CStr(Nsp)
+        ErrStr = ruleErrStr(ruleErrKind.noN, 0) & R.ExRuleText.Expression & ruleErrStr(ruleErrKind.noN, 1) & CStr(Nsp)
         Return True
 NotNumeric:
-        ErrStr = ruleErrStr(1, 0) & R.ExRuleText.Expression & ruleErrStr(1, 1)
+        ErrStr = ruleErrStr(ruleErrKind.noNum, 0) & R.ExRuleText.Expression & ruleErrStr(ruleErrKind.noNum, 1)
         Return True
 OutOfRange:
-        ErrStr = ruleErrStr(2, 0) & R.ExRuleText.Expression & ruleErrStr(2, 1) & CStr(Nsp)
+        ErrStr = ruleErrStr(ruleErrKind.outR, 0) & R.ExRuleText.Expression & ruleErrStr(ruleErrKind.outR, 1) & CStr(Nsp)
         Return True
 Already:
-        ErrStr = ruleErrStr(3, 0) & CStr(k) & ruleErrStr(3, 1) & R.ExRuleText.Expression
+        ErrStr = ruleErrStr(ruleErrKind.is2, 0) & CStr(k) & ruleErrStr(ruleErrKind.is2, 1) & R.ExRuleText.Expression
         Return True
 Not01:
-        ErrStr = ruleErrStr(4, 0) & R.ExRuleText.Expression & ruleErrStr(4, 1)
+        ErrStr = ruleErrStr(ruleErrKind.noPr, 0) & R.ExRuleText.Expression & ruleErrStr(ruleErrKind.noPr, 1)
         Return True
 Sumisnot1:
-        ErrStr = ruleErrStr(5, 0) & R.ExRuleText.Expression
+        ErrStr = ruleErrStr(ruleErrKind.no1, 0) & R.ExRuleText.Expression
         Return True
 NoSequence:
-        ErrStr = ruleErrStr(6, 0)
+        ErrStr = ruleErrStr(ruleErrKind.spNoth, 0)
         Return True
 NoRef:
-        ErrStr = ruleErrStr(7, 0) & R.ExRuleText.Expression
+        ErrStr = ruleErrStr(ruleErrKind.noEntN, 0) & R.ExRuleText.Expression
         Return True
     End Function
 
