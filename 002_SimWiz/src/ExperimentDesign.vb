@@ -932,9 +932,9 @@ Module ExperimentDesign
         s &= ResponseRootT
         If nameI < 0 Then Return s
         ' Only delay, entity and resource responses carry a sub-function name.
-        If AllNames(0, nameI) = varKindVerbose(5) Or _
-           AllNames(0, nameI) = varKindVerbose(4) Or _
-           AllNames(0, nameI) = varKindVerbose(6) Then
+        If AllNames(0, nameI) = varKindVerbose(varKinds.delay) Or _
+           AllNames(0, nameI) = varKindVerbose(varKinds.entity) Or _
+           AllNames(0, nameI) = varKindVerbose(varKinds.resource) Then
             Return s & " " & ResponseFuncT
         End If
         Return s
@@ -958,7 +958,7 @@ Module ExperimentDesign
         Dim interI, taskI As Integer
         Dim myRes As ResourceClass
         Dim kind As String = AllNames(0, nameI)
-        If kind = varKindVerbose(5) Then
+        If kind = varKindVerbose(varKinds.delay) Then
             myDelay = delayClassByName(AllNames(1, nameI), False, "")
             If myDelay Is Nothing Then
                 isErr = True
@@ -976,7 +976,7 @@ Module ExperimentDesign
                 If useAntithetic Then Return myDelay.OurStarvTime.mean(0)
                 Return myDelay.OurStarvTime.TimeAverage(LastTime, isErr)
             End If
-        ElseIf kind = varKindVerbose(4) Then
+        ElseIf kind = varKindVerbose(varKinds.entity) Then
             myEntity = entityClassByName(AllNames(1, nameI), "")
             If myEntity Is Nothing Then
                 isErr = True
@@ -1000,7 +1000,7 @@ Module ExperimentDesign
             End If
             If useAntithetic Then Return myEntity.OurWaitCost.mean(0)
             Return myEntity.OurWaitCost.Average(isErr)
-        ElseIf kind = varKindVerbose(6) Then
+        ElseIf kind = varKindVerbose(varKinds.resource) Then
             myRes = resourceClassByName(AllNames(1, nameI), False, "")
             If myRes Is Nothing Then
                 isErr = True
@@ -1020,11 +1020,11 @@ Module ExperimentDesign
                 Return myRes.calculateAntiMeans(Resources(ind).OurNumberOfUses, Statistic.collectKind.neutral)
             End If
             Return myRes.OurUnitsConsumed
-        ElseIf kind = varKindVerbose(8) Then
+        ElseIf kind = varKindVerbose(varKinds.stochastic) Then
             ind = AttribIndexByName(AllNames(1, nameI))
             If useAntithetic Then Return Attributes(ind).OurStochastic.mean(0)
             Return Attributes(ind).OurStochastic.TimeAverage(LastTime, isErr)
-        ElseIf kind = varKindVerbose(12) Then
+        ElseIf kind = varKindVerbose(varKinds.sumCount) Then
             taskI = StatisticsTaskIndexByName(AllNames(1, nameI), ind, isPre)
             If taskI < 0 Then
                 isErr = True
@@ -1044,7 +1044,7 @@ Module ExperimentDesign
             End If
             interI = Delays(ind).PostTasks(taskI).MyInterTaskIndex
             Return intTasks(interI).counter
-        ElseIf kind = varKindVerbose(9) Then
+        ElseIf kind = varKindVerbose(varKinds.statistic) Then
             taskI = StatisticsTaskIndexByName(AllNames(1, nameI), ind, isPre)
             If taskI < 0 Then
                 isErr = True
@@ -1074,7 +1074,7 @@ Module ExperimentDesign
         isInitialized = False
         If Not IsInitiationOK() Then Return False
         Dim nameI As Integer = nameIndexByName(ResponseRootT, isErr)
-        If AllNames(0, nameI) = varKindVerbose(5) Then
+        If AllNames(0, nameI) = varKindVerbose(varKinds.delay) Then
             Dim myDelay As DelayClass = delayClassByName(AllNames(1, nameI), False, "")
             If myDelay Is Nothing Then Return False
             If myDelay.isQueueType Then
@@ -1090,7 +1090,7 @@ Module ExperimentDesign
                 ResponseFuncT = edProcSub(0)
                 ResponseStatistic = myDelay.OurComStarvTime
             End If
-        ElseIf AllNames(0, nameI) = varKindVerbose(4) Then
+        ElseIf AllNames(0, nameI) = varKindVerbose(varKinds.entity) Then
             Dim myEntity As EntityClass = entityClassByName(AllNames(1, nameI), "")
             If myEntity Is Nothing Then Return False
             ResponseFuncT = edEntitySub(selectedI)
@@ -1106,7 +1106,7 @@ Module ExperimentDesign
                 Case 4
                     ResponseStatistic = myEntity.OurComWaitCost
             End Select
-        ElseIf AllNames(0, nameI) = varKindVerbose(6) Then
+        ElseIf AllNames(0, nameI) = varKindVerbose(varKinds.resource) Then
             Dim myRes As ResourceClass = resourceClassByName(AllNames(1, nameI), False, "")
             If myRes Is Nothing Then Return False
             ResponseFuncT = edResSub(selectedI)
@@ -1130,16 +1130,16 @@ Module ExperimentDesign
         Dim nameI As Integer = nameIndexByName(ResponseRoot, isErr)
         If nameI < 0 Or isErr Then Return -1
         Dim kind As String = AllNames(0, nameI)
-        If kind = varKindVerbose(5) Then
+        If kind = varKindVerbose(varKinds.delay) Then
             myDelay = delayClassByName(AllNames(1, nameI), False, "")
             If myDelay.isQueueType Then
                 subs = edQueueSub
             ElseIf myDelay.getReason = DelayClass.DelayCause.process Then
                 subs = edProcSub
             End If
-        ElseIf kind = varKindVerbose(4) Then
+        ElseIf kind = varKindVerbose(varKinds.entity) Then
             subs = edEntitySub
-        ElseIf kind = varKindVerbose(6) Then
+        ElseIf kind = varKindVerbose(varKinds.resource) Then
             subs = edResSub
         Else
             Return -1
@@ -1161,18 +1161,18 @@ Module ExperimentDesign
         Dim isPre As Boolean
         Dim interI, taskI As Integer
         Dim kind As String = AllNames(0, AllNamesJ)
-        If kind = varKindVerbose(5) Then
+        If kind = varKindVerbose(varKinds.delay) Then
             myDelay = delayClassByName(AllNames(1, AllNamesJ), False, "")
             If myDelay.isQueueType Then
                 subs = edQueueSub
             ElseIf myDelay.getReason = DelayClass.DelayCause.process Then
                 subs = edProcSub
             End If
-        ElseIf kind = varKindVerbose(4) Then
+        ElseIf kind = varKindVerbose(varKinds.entity) Then
             subs = edEntitySub
-        ElseIf kind = varKindVerbose(6) Then
+        ElseIf kind = varKindVerbose(varKinds.resource) Then
             subs = edResSub
-        ElseIf kind = varKindVerbose(8) Then
+        ElseIf kind = varKindVerbose(varKinds.stochastic) Then
             ' Attributes, counters and recorded statistics have no sub-statistic, so the second
             ' list is hidden and the dialog may close at once.
             LL.Visible = False
@@ -1180,7 +1180,7 @@ Module ExperimentDesign
             ind = AttribIndexByName(AllNames(1, AllNamesJ))
             ResponseStatistic = Attributes(ind).OurComStochastic
             immediateClose = True
-        ElseIf kind = varKindVerbose(12) Then
+        ElseIf kind = varKindVerbose(varKinds.sumCount) Then
             LL.Visible = False
             LB.Visible = False
             taskI = StatisticsTaskIndexByName(AllNames(1, AllNamesJ), ind, isPre)
@@ -1193,7 +1193,7 @@ Module ExperimentDesign
                 ResponseStatistic = intTasks(interI).OurComCounter
             End If
             immediateClose = True
-        ElseIf kind = varKindVerbose(9) Then
+        ElseIf kind = varKindVerbose(varKinds.statistic) Then
             LL.Visible = False
             LB.Visible = False
             taskI = StatisticsTaskIndexByName(AllNames(1, AllNamesJ), ind, isPre)

@@ -125,11 +125,11 @@ Public Class ExpressionBuilder
             If AllNames IsNot Nothing Then
                 ListBox1.Visible = True
                 For k = 0 To UBound(AllNames, 2)
-                    If AllNames(0, k) = varKindVerbose(3) _
-                    Or AllNames(0, k) = varKindVerbose(2) _
-                    Or AllNames(0, k) = varKindVerbose(1) _
-                    Or AllNames(0, k) = varKindVerbose(8) _
-                    Or AllNames(0, k) = varKindVerbose(7) Then
+                    If AllNames(0, k) = varKindVerbose(varKinds.attribute) _
+                    Or AllNames(0, k) = varKindVerbose(varKinds.variable) _
+                    Or AllNames(0, k) = varKindVerbose(varKinds.varOrAttr) _
+                    Or AllNames(0, k) = varKindVerbose(varKinds.stochastic) _
+                    Or AllNames(0, k) = varKindVerbose(varKinds.timeFunc) Then
                         ListBox1.Items.Add(AllNames(1, k))
                     End If
                 Next k
@@ -179,7 +179,7 @@ Public Class ExpressionBuilder
             If AllNames IsNot Nothing Then
                 ListBox1.Visible = True
                 For k = 0 To UBound(AllNames, 2)
-                    If AllNames(0, k) = varKindVerbose(9) Then
+                    If AllNames(0, k) = varKindVerbose(varKinds.statistic) Then
                         ListBox1.Items.Add(AllNames(1, k))
                     End If
                 Next k
@@ -192,7 +192,7 @@ Public Class ExpressionBuilder
             If AllNames IsNot Nothing Then
                 ListBox1.Visible = True
                 For k = 0 To UBound(AllNames, 2)
-                    If AllNames(0, k) = varKindVerbose(12) Then
+                    If AllNames(0, k) = varKindVerbose(varKinds.sumCount) Then
                         ListBox1.Items.Add(AllNames(1, k))
                     End If
                 Next k
@@ -205,7 +205,7 @@ Public Class ExpressionBuilder
             If AllNames IsNot Nothing Then
                 ListBox1.Visible = True
                 For k = 0 To UBound(AllNames, 2)
-                    If AllNames(0, k) = varKindVerbose(10) Then
+                    If AllNames(0, k) = varKindVerbose(varKinds.inFile) Then
                         ListBox1.Items.Add(AllNames(1, k))
                     End If
                 Next k
@@ -217,7 +217,7 @@ Public Class ExpressionBuilder
             If AllNames IsNot Nothing Then
                 ListBox1.Visible = True
                 For k = 0 To UBound(AllNames, 2)
-                    If AllNames(0, k) = varKindVerbose(11) Then
+                    If AllNames(0, k) = varKindVerbose(varKinds.outFile) Then
                         ListBox1.Items.Add(AllNames(1, k))
                     End If
                 Next k

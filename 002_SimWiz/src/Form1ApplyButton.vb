@@ -363,7 +363,7 @@ Module Form1ApplyButton
                 wasNamedA = nameIndexByName(ListBox1.Items(ListBox1.SelectedIndex), wasVar)
                 ' The name inventory label is updated only if the name was listed before; J is -1
                 ' otherwise.
-                If wasNamedA >= 0 Then AllNames(0, wasNamedA) = NameInventory.varKindVerbose(3)
+                If wasNamedA >= 0 Then AllNames(0, wasNamedA) = NameInventory.varKindVerbose(NameInventory.varKinds.attribute)
                 A.Ex = Nothing : A.VarNotAttrib = False '07/31/05
                 A.isTimeAveraged = False : A.isTimeFunction = False : A.Scedule = Nothing
             Case 1 '03/02/06
@@ -391,7 +391,7 @@ Module Form1ApplyButton
                 Dim J As Integer
                 J = nameIndexByName(ListBox1.Items(ListBox1.SelectedIndex), wasVar) 'was it named before
                 If J >= 0 Then
-                    AllNames(0, J) = NameInventory.varKindVerbose(2) 'it is expression
+                    AllNames(0, J) = NameInventory.varKindVerbose(NameInventory.varKinds.variable) 'it is expression
                 End If
             Case 2 '03/02/06
                 Dim MD As New ExpressnBoundsFrm
@@ -466,16 +466,16 @@ Module Form1ApplyButton
                     ' Tested after the dialog returns, so the label follows the flag's final
                     ' value.
                     If A.isTimeFunction Then
-                        AllNames(0, J) = NameInventory.varKindVerbose(7) 'it is time model 9/11/08
+                        AllNames(0, J) = NameInventory.varKindVerbose(NameInventory.varKinds.timeFunc) 'it is time model 9/11/08
                     Else
-                        AllNames(0, J) = NameInventory.varKindVerbose(2) 'it is expression
+                        AllNames(0, J) = NameInventory.varKindVerbose(NameInventory.varKinds.variable) 'it is expression
                     End If
                 End If
             Case 5
                 Dim J As Integer
                 J = nameIndexByName(ListBox1.Items(ListBox1.SelectedIndex), wasVar) 'was it named before
                 If J >= 0 Then
-                    AllNames(0, J) = NameInventory.varKindVerbose(8) 'it is observed stat
+                    AllNames(0, J) = NameInventory.varKindVerbose(NameInventory.varKinds.stochastic) 'it is observed stat
                 End If
                 A = attribClassByName(ListBox1.Items(ListBox1.SelectedIndex), True, True, NameInventory.varKinds.stochastic)
                 A.Scedule = Nothing : A.maxColN = 0 : A.maxRowN = 0
