@@ -1220,12 +1220,12 @@ Module ExperimentDesign
         Dim formBox As New ResponseFrm
         ' Headings are unindented and objects carry two leading spaces. The lookup below prepends
         ' those spaces, and only indented lines are valid choices.
-        formBox.ListBox1.Items.Add(edHeadLines(0))
+        formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.ent))
         For i = 0 To Nentities - 1
             formBox.ListBox1.Items.Add("  " & Entities(i).Name)
         Next
         If countQueues() > 0 Then
-            formBox.ListBox1.Items.Add(edHeadLines(1))
+            formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.qu))
             For i = 0 To Ndelays - 1
                 If Delays(i).isQueueType Then
                     formBox.ListBox1.Items.Add("  " & Delays(i).getName)
@@ -1233,7 +1233,7 @@ Module ExperimentDesign
             Next
         End If
         If countProcesses() > 0 Then
-            formBox.ListBox1.Items.Add(edHeadLines(2))
+            formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.proc))
             For i = 0 To Ndelays - 1
                 If Delays(i).getReason = DelayClass.DelayCause.process Then
                     formBox.ListBox1.Items.Add("  " & Delays(i).getName)
@@ -1241,7 +1241,7 @@ Module ExperimentDesign
             Next
         End If
         If Nresources > 1 Then
-            formBox.ListBox1.Items.Add(edHeadLines(3))
+            formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.res))
             ' Resource 0 is never offered, here or in selectControls.
             For i = 1 To Nresources - 1
                 formBox.ListBox1.Items.Add("  " & Resources(i).Name)
@@ -1249,7 +1249,7 @@ Module ExperimentDesign
         End If
         If UserCounterCount() + UserStatisticCount() + StochVarCount() + _
             countStochUserDefd() > 0 Then 'the program does not have a specific response for non-queues/processes delays
-            formBox.ListBox1.Items.Add(edHeadLines(4))
+            formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.user))
             For i = 0 To NintTask - 1
                 If intTasks(i).kind = TaskClass.taskKind.Count Or _
                    intTasks(i).kind = TaskClass.taskKind.Record Then
@@ -1262,9 +1262,9 @@ Module ExperimentDesign
                 End If
             Next
         End If
-        formBox.ListBox1.Items.Add(edHeadLines(5))
+        formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.gen))
         ' "  Total Cost" is indented, so it can be selected under General.
-        formBox.ListBox1.Items.Add(edHeadLines(6))
+        formBox.ListBox1.Items.Add(edHeadLines(edHeeadLinesE.totcost))
 
         If ResponseRoot IsNot Nothing Then
             i = formBox.ListBox1.Items.IndexOf("  " & ResponseRoot)
