@@ -11,7 +11,7 @@ Module BoxBeautifying
         Next
 
         Globals.ResizeBoxesFrm1.Location = Utility.location4corner(Globals.ResizeBoxesFrm1.Size, Utility.FourCorners.NE)
-        GlobalStepping.goToStageNo(3)
+        GlobalStepping.goToStageNo(GlobalStepping.StepKind.DelayChart)
         Globals.ResizeBoxesFrm1.Show()
     End Sub
     ''' <summary>
@@ -30,7 +30,7 @@ Module BoxBeautifying
 
 
         Globals.BoxAlignFrm1.Location = Utility.location4corner(Globals.BoxAlignFrm1.Size, Utility.FourCorners.NE)
-        GlobalStepping.goToStageNo(3)
+        GlobalStepping.goToStageNo(GlobalStepping.StepKind.DelayChart)
         ' Column 0 holds the align wording. setUpSameSize uses column 1.
         textColumn = 0
         Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, textColumn)
@@ -56,7 +56,7 @@ Module BoxBeautifying
 
 
         Globals.BoxAlignFrm1.Location = Utility.location4corner(Globals.BoxAlignFrm1.Size, Utility.FourCorners.NE)
-        GlobalStepping.goToStageNo(3)
+        GlobalStepping.goToStageNo(GlobalStepping.StepKind.DelayChart)
         textColumn = 1
         Globals.BoxAlignFrm1.Text = Texts.BoxAlignFrmTxt(0, textColumn)
         Globals.BoxAlignFrm1.lblAlign.Text = Texts.BoxAlignFrmTxt(1, textColumn)

@@ -374,7 +374,7 @@ Public Class Form1
         reInitaiate(False)
         thisModel = "SWmodel"
         wasModel = "SWmodel.swm"
-        goToStageNo(0)
+        goToStageNo(StepKind.Introduction)
         If DisplayF IsNot Nothing Then DisplayF.Invalidate()
     End Sub
 
