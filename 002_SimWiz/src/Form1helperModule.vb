@@ -229,7 +229,7 @@ ErrPointRead:
         Dim errorMessage As String
         Dim selDelay As DelayClass
         Select Case SimWiz.stageIndex
-            Case 1 ' entities
+            Case StepKind.EntityDef ' entities
                 If F.TextBox1.Text = "" Then Return
                 isNewNameOK(F.TextBox1.Text, varKinds.entity, errorMessage, False, False)
                 ' A name rejected by isNewNameOK leaves the counts and lists unchanged.
@@ -250,7 +250,7 @@ ErrPointRead:
                     moreObjects = Nothing
                 End If
 
-            Case 2 ' delays
+            Case StepKind.DeleyDef ' delays
                 If Not canProcessIt(canProcessKinds.canAddDelay) Then
                     OnePartMsg(OnePartTypes.verDelay)
                     Return
@@ -272,7 +272,7 @@ ErrPointRead:
                 F.TextBox1.Focus()
                 If DisplayF IsNot Nothing Then DisplayF.Invalidate()
 
-            Case 4 ' reasons
+            Case StepKind.DelayReason ' reasons
                 Dim ir1, ir2 As Integer
                 ir1 = ListBx.SelectedIndex
                 ir2 = SimWiz.listbx2.SelectedIndex
@@ -291,7 +291,7 @@ ErrPointRead:
                 modelChanged = True
                 If DisplayF IsNot Nothing Then DisplayF.Invalidate()
 
-            Case 5 ' resources
+            Case StepKind.ResourceDef ' resources
                 If F.TextBox1.Text = "" Then Return
                 isNewNameOK(F.TextBox1.Text, varKinds.resource, errorMessage, False, False)
                 If errorMessage <> "" Then MsgBox(errorMessage) : Exit Sub
@@ -309,7 +309,7 @@ ErrPointRead:
                     moreObjects = Nothing
                 End If
 
-            Case 12 ' variables
+            Case StepKind.IdentifySymbols ' variables
                 If F.TextBox1.Text = "" Then Return
                 isNewNameOK(F.TextBox1.Text, varKinds.varOrAttr, errorMessage, True, False)
                 If errorMessage <> "" Then MsgBox(errorMessage) : Exit Sub
@@ -323,7 +323,7 @@ ErrPointRead:
                     moreObjects = Nothing
                 End If
 
-            Case 10 ' arrival
+            Case StepKind.Qcharcteristics ' delay details
                 If listbx2.SelectedIndex = -1 Then
                     CannotProcessMsg(cannitReqs.right)
                     Return
