@@ -440,7 +440,7 @@ Public Class DelayClass
         ReDim Stage(0)
         i = 0
         ' A plain ReDim is enough here because nothing has been stored yet.
-        If remName <> "" Then ReDim outstr(1, 1) : ReDim Stage(1) : outstr(0, 0) = HTMLtext(3) : outstr(1, 0) = remName : Stage(0) = 2 : i = 1
+        If remName <> "" Then ReDim outstr(1, 1) : ReDim Stage(1) : outstr(0, 0) = HTMLtext(3) : outstr(1, 0) = remName : Stage(0) = GlobalStepping.StepKind.DeleyDef : i = 1
 
         outstr(0, i) = HTMLtext(8) 'duration need to show by either deterministic time, by exp, by file
         If durationFromFile Then
@@ -451,12 +451,12 @@ Public Class DelayClass
         Else
             outstr(1, i) += ExDuration.Expression
         End If
-        Stage(i) = 5
+        Stage(i) = GlobalStepping.StepKind.ResourceDef
 
         If NneededResources > 0 Then
             i = UBound(outstr, 2) + 1
             ReDim Preserve outstr(1, i) : ReDim Preserve Stage(i)
-            Stage(i) = 5
+            Stage(i) = GlobalStepping.StepKind.ResourceDef
             outstr(0, i) = HTMLtext(9) : outstr(1, i) = ""
             For k = 0 To UBound(NeededResources)
                 ' Produces text such as "2 Crane, 1 Operator", with the marker text after each
@@ -484,10 +484,10 @@ Public Class DelayClass
         Dim i As Integer = 0, k As Integer
         Dim outstr(1, 0) As String
         ReDim Stage(0)
-        If remName <> "" Then ReDim outstr(1, 1) : ReDim Stage(1) : outstr(0, 0) = HTMLtext(3) : outstr(1, 0) = remName : Stage(0) = 2 : i = 1
+        If remName <> "" Then ReDim outstr(1, 1) : ReDim Stage(1) : outstr(0, 0) = HTMLtext(3) : outstr(1, 0) = remName : Stage(0) = GlobalStepping.StepKind.DeleyDef : i = 1
         outstr(0, i) = HTMLtext(4)
         outstr(1, i) = reasonString(getReason())
-        Stage(i) = 4
+        Stage(i) = GlobalStepping.StepKind.DelayReason
         ' FIFO is the default and gets no row.
         If QueueDiscipline <> qDiscipline.FIFO Then
             i = UBound(outstr, 2) + 1
@@ -501,7 +501,7 @@ Public Class DelayClass
             Else
                 outstr(1, i) = Mid(outPrinTxt(9), 3) & qDiscText(CInt(QueueDiscipline)) & outPrinTxt(10) & QueueDiscipAttrib
             End If
-            Stage(i) = 10
+            Stage(i) = GlobalStepping.StepKind.Qcharcteristics
         End If
 
         If Priority <> 2 Then
@@ -509,7 +509,7 @@ Public Class DelayClass
             ReDim Preserve outstr(1, i) : ReDim Preserve Stage(i)
             outstr(0, i) = HTMLtext(6)
             outstr(1, i) = PriorityText(Priority)
-            Stage(i) = 13
+            Stage(i) = GlobalStepping.StepKind.CommonRes
         End If
 
         If Not exitCondition Is Nothing Then
@@ -534,7 +534,7 @@ Public Class DelayClass
                     outstr(1, i) += outPrinTxt(48) & exitCondition.ExText.Expression
                     If exitCondition.isSameAttr Then outstr(1, i) += outPrinTxt2(5, 0) & exitCondition.batchAttrName & outPrinTxt2(5, 1)
             End Select
-            Stage(i) = 10
+            Stage(i) = GlobalStepping.StepKind.Qcharcteristics
         End If
 
 
@@ -547,7 +547,7 @@ Public Class DelayClass
                 outstr(1, i) += enteringDs(k).Name
                 If k < UBound(enteringDs) Then outstr(1, i) += ", "
             Next k
-            Stage(i) = 7
+            Stage(i) = GlobalStepping.StepKind.EntitiesData
         End If
 
         Return outstr
