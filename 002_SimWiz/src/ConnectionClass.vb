@@ -231,7 +231,7 @@ Public Class ConnectionClass
 
         ReDim Stage(UBound(Ttext, 2))
         For N = 0 To UBound(Stage)
-            Stage(N) = 9
+            Stage(N) = GlobalStepping.StepKind.DelayExitRule
         Next
 
     End Function
