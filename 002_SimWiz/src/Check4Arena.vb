@@ -235,7 +235,7 @@ Module Check4Arena
             If Delays(i).delaySelection Is Nothing = False Then
                 ' Any rule kind whose underlying value is 15 or more is reported. Reordering or
                 ' inserting Rulekind members changes this test.
-                If Delays(i).delaySelection.getRuleKind(st) >= 15 Then
+                If Delays(i).delaySelection.getRuleKind(st) >= RuleClass.Rulekind.outLargestQ Then
                     If strOut = "" Then
                         strOut = Delays(i).getName
                     Else

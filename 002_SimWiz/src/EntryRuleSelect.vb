@@ -113,7 +113,7 @@ Public Class EntryRuleSelect
         Else
             ' Exit rule kinds start at 11 in Rulekind, so kind 11 maps to
             ' nextDelaySelectionRule(0). applyOurRuleSelect passes 11 + list index.
-            newRule.Description = nextDelaySelectionRule(ruleIndex - 11)
+            newRule.Description = nextDelaySelectionRule(ruleIndex - RuleClass.Rulekind.outEntity)
         End If
         newRule.ownerDelay = toDelay
         newRule.isEntryRule = isAnEntry
@@ -185,7 +185,7 @@ Public Class EntryRuleSelect
 
         Dim theRule As RuleClass
         If presentDelay.delaySelection Is Nothing Then
-            theRule = newRuleCreate(11 + chosenRule, False, presentDelay)
+            theRule = newRuleCreate(RuleClass.Rulekind.outEntity + chosenRule, False, presentDelay)
             isOldRule = False
         ElseIf presentDelay.delaySelection.Description <> ListBox1.Items(chosenRule) Then
             ' Changing to a new exit rule is refused unless the exit delays meet the check for

@@ -318,13 +318,13 @@ Module Form1ApplyButton
                 ' Exit rule kinds are numbered from 11, and the list position is the kind minus
                 ' 11, so kind 11 is item 0 and kind 13 is item 2.
                 If theK > 10 Then
-                    MTD.ListBox1.SelectedIndex = theK - 11
+                    MTD.ListBox1.SelectedIndex = theK - RuleClass.Rulekind.outEntity
                 End If
             Else  '07/05/06
                 ' With no earlier rule the list starts on outEntity.
                 theK = RuleClass.Rulekind.outEntity '07/05/06 to have a 8 in the listbox
             End If
-            MTD.ListBox1.SelectedIndex = theK - 11
+            MTD.ListBox1.SelectedIndex = theK - RuleClass.Rulekind.outEntity
             MTD.ShowDialog() 'Done with single by entry here 
         ElseIf FindCheck.areAllExitDealysQtypesWhenShouldBe(D, RuleClass.Rulekind.outSplit) Then
             If D.delaySelection Is Nothing Then
