@@ -66,7 +66,7 @@ Module Form1ApplyButton
             MD.D = D
             ' Disciplines 0 and 1 take no attribute; from 2 upward the attribute name is shown and
             ' edited.
-            If D.QueueDiscipline < 2 Then
+            If D.QueueDiscipline < DelayClass.qDiscipline.MinValFirst Then
                 MD.lblAttribute.Visible = False : MD.txtAttribute.Visible = False
             Else
                 MD.lblAttribute.Visible = True : MD.txtAttribute.Visible = True
