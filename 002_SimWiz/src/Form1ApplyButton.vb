@@ -351,10 +351,10 @@ Module Form1ApplyButton
         ' Kinds marks which index kinds may size rows and columns. Kind 0 is always allowed; kinds
         ' 1 to 4 need more than one entity, more than one delay, more than two resources and more
         ' than one job step.
-        Kinds(0) = True : If Nentities > 1 Then Kinds(1) = True Else Kinds(1) = False
-        If Ndelays > 1 Then Kinds(2) = True Else Kinds(2) = False
-        If Nresources > 2 Then Kinds(3) = True Else Kinds(3) = False
-        If maxJobSteps() > 1 Then Kinds(4) = True Else Kinds(4) = False
+        Kinds(AttribClass.indexKind.numeric) = True : If Nentities > 1 Then Kinds(AttribClass.indexKind.entity) = True Else Kinds(AttribClass.indexKind.entity) = False
+        If Ndelays > 1 Then Kinds(AttribClass.indexKind.delay) = True Else Kinds(AttribClass.indexKind.delay) = False
+        If Nresources > 2 Then Kinds(AttribClass.indexKind.resource) = True Else Kinds(AttribClass.indexKind.resource) = False
+        If maxJobSteps() > 1 Then Kinds(AttribClass.indexKind.jobstep) = True Else Kinds(AttribClass.indexKind.jobstep) = False
         ' The right-list position picks the symbol kind: 0 attribute, 1 single variable, 2 rows, 3
         ' rows and columns, 4 time function, 5 time-averaged statistic.
         Select Case listbox2.SelectedIndex
