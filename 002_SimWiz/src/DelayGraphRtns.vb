@@ -478,13 +478,13 @@ Module DelayGraphRtns
                 Else
                     newDel = indexOfDelay(Aconnect(newcon).toDelay)
                 End If
-                ' Only connections that close no circuit in either direction get the 900 weight,
+                ' Only connections that close no circuit in either direction get the delX weight,
                 ' so the layout follows the spanning tree.
                 If Tree.CircuitClosers(i, newDel) = 0 Then
-                    PertProj.A(i, newDel) = 900
+                    PertProj.A(i, newDel) = delX
                 End If
                 If Tree.CircuitClosers(newDel, i) = 0 Then
-                    PertProj.A(i, newDel) = 900
+                    PertProj.A(i, newDel) = delX
                 End If
             End If
         Next
@@ -492,13 +492,13 @@ Module DelayGraphRtns
         If createID IsNot Nothing Then
             'Define ghost as first source of constraints
             For i = 0 To UBound(createID)
-                PertProj.A(Ndelays + UBound(Ghost) + 2, Ndelays + 1 + createID(i)) = 900
+                PertProj.A(Ndelays + UBound(Ghost) + 2, Ndelays + 1 + createID(i)) = delX
             Next
             If rootpos <= Ndelays Then
                 'generating delay
-                PertProj.NodeValue(Ndelays + UBound(Ghost) + 2) = Delays(rootpos - 1).ArenaX - 900
+                PertProj.NodeValue(Ndelays + UBound(Ghost) + 2) = Delays(rootpos - 1).ArenaX - delX
             Else
-                PertProj.NodeValue(Ndelays + UBound(Ghost) + 2) = Ghost(rootpos - (Ndelays + 1)).relativeDelay.ArenaX - 900
+                PertProj.NodeValue(Ndelays + UBound(Ghost) + 2) = Ghost(rootpos - (Ndelays + 1)).relativeDelay.ArenaX - delX
             End If
         Else
             If rootpos <= Ndelays Then
@@ -536,7 +536,7 @@ Module DelayGraphRtns
                     ' Stacks the Create chains entering one delay. With entityEntries 2, the first
                     ' chain moves down 0 and the second 250. The counter is reset above, so a
                     ' later build in the same session places them the same way.
-                    Ghost(k).ArenaY = Ghost(k).ArenaY + (500 * Ghost(ty).relativeDelay.entityEntraceCounter) / Ghost(ty).relativeDelay.entityEntries
+                    Ghost(k).ArenaY = Ghost(k).ArenaY + (delY * Ghost(ty).relativeDelay.entityEntraceCounter) / Ghost(ty).relativeDelay.entityEntries
                     k = findConnWithFrom(0, k)
                     If k < 0 Then Exit Do
                     k = Aconnect(k).toGhost
