@@ -523,13 +523,13 @@ End Sub
 
         Dim PreviousD As DelayClass, NewD As DelayClass
 
-        If getAttribute(cE, 9) = 0 Or _
+        If getAttribute(cE, sysAttrib.leftDelayIndex) = 0 Or _
             animation = animationGrade.none Or animation = animationGrade.suspended _
             Then Exit Sub
 
         ' Attribute 9 holds the previous delay index plus one, and 0 means there is no previous
         ' delay, so nothing moves.
-        PreviousD = Delays(getAttribute(cE, 9) - 1 - 0)
+        PreviousD = Delays(getAttribute(cE, sysAttrib.leftDelayIndex) - 1 - 0)
         NewD = Delays(dI)
 
         animateEntityMove = True
