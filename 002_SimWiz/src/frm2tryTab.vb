@@ -23,9 +23,9 @@ Public Class frm2tryTab
     Private Sub MyInit()
         ' One list box per tab; the tab order Entity, Resource, Expressions, Other is the kind
         ' index k.
-        ReDim lbx(3)
+        ReDim lbx(N)
         Dim k As Integer
-        For k = 0 To 3
+        For k = 0 To N
             lbx(k) = New System.Windows.Forms.ListBox
             Me.TabControl1.TabPages(k).Controls.Add(lbx(k))
             lbx(k).Location = New System.Drawing.Point(0, 0)
@@ -42,7 +42,7 @@ Public Class frm2tryTab
         Dim objKind(,) As IDobject
         objKind = NonGraphObjs()
 
-        For k = 0 To 3
+        For k = 0 To N
             lbx(k).Items.Clear()
             For i = 0 To UBound(objKind, 2)
                 ' Nameless slots are skipped, so list positions differ from the array index and
