@@ -25,11 +25,12 @@ Module PDFmodule
         Else : err = errorKind.OK
         End If
 
-        ' Shape parameters are not checked beforehand, so any runtime error in Gamma or the powers
+        ' A negative shape parameter, and any runtime error or NaN result from LNGAMMA or the powers,
         ' is reported as wrongParams. With alpha = beta = 1 the result is 1 across <0; 1>.
         On Error GoTo errLabel
-        betaPDF = CSng((Gamma(alpha + beta) * x ^ (alpha - 1) * (1 - x) ^ (beta - 1)) / _
-        (Gamma(alpha) * Gamma(beta)))
+        betaPDF = CSng(Math.Exp(LNGAMMA(alpha + beta) - LNGAMMA(alpha) - LNGAMMA(beta)) * _
+        x ^ (alpha - 1) * (1 - x) ^ (beta - 1))
+        If Single.IsNaN(betaPDF) Or alpha < 0 Or beta < 0 Then GoTo errLabel
         Exit Function
 errLabel:
         err = errorKind.wrongParams
@@ -87,7 +88,7 @@ errLabel:
         err = errorKind.OK
         ' mean acts as the scale, so the distribution's own average is shape * mean. Shape 2 and
         ' mean 3 average 6, and shape 1 matches exponentialPDF.
-        gammaPDF = CSng(x ^ (shape - 1) * Math.Exp(-x / mean) / (mean ^ shape * Gamma(shape)))
+        gammaPDF = CSng(x ^ (shape - 1) * Math.Exp(-x / mean - LNGAMMA(shape)) / mean ^ shape)
 
         Exit Function
 errLabel:

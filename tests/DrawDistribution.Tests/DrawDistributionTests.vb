@@ -77,6 +77,18 @@ Public Class DrawDistributionTests
         Assert.Equal(PDFmodule.errorKind.wrongX, err)
     End Sub
 
+    ''' <summary>Gamma and beta densities with large shapes come out finite and right, and a negative beta shape is refused.</summary>
+    <Fact>
+    Public Sub DensitiesStayFiniteForLargeShapesAndRefuseNegativeOnes()
+        Dim err As PDFmodule.errorKind
+        Assert.Equal(0.0629F, gammaPDF(1, 40, 40, err), 4)
+        Assert.Equal(PDFmodule.errorKind.OK, err)
+        Assert.Equal(5.0148F, betaPDF(20, 20, 0.5F, err), 3)
+        Assert.Equal(PDFmodule.errorKind.OK, err)
+        betaPDF(-1.5F, 2, 0.5F, err)
+        Assert.Equal(PDFmodule.errorKind.wrongParams, err)
+    End Sub
+
     <Fact>
     Public Sub MyFormatRoundsPadsAndMarksOverflow()
         Assert.Equal("  -1.3", Utility.MyFormat(-1.25, 6, 1))
