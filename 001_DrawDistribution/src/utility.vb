@@ -21,7 +21,7 @@ Module Utility
         test = Fix(test)
         test = test / (10 ^ decimals)
 
-        neco3 = CStr(test)
+        neco3 = test.ToString(System.Globalization.CultureInfo.InvariantCulture)
         neco2 = Len(neco3)
         neco = InStr(neco3, ".")
         neco1 = 0

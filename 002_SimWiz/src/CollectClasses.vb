@@ -106,7 +106,7 @@ Module StringPlus
 
         Dim newNumberS As String, lenS As Integer, positionPoint As Object
 
-        newNumberS = CStr(roundTo)
+        newNumberS = roundTo.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
         lenS = Len(newNumberS)
 
