@@ -33,12 +33,12 @@ Public Class AdjacencyClass
         ReDim Intree(Nvertices)
         ReDim ToSurvay(Nvertices)
         ReDim CircuitClosers(Nvertices, Nvertices)
-        Intree(root) = True
-        ToSurvay(root) = True
         ' The arrays are already reset, so an early exit leaves Tree and CircuitClosers all zero.
         If A Is Nothing Then Exit Sub
         If Nvertices = 0 Then Exit Sub
         If root < 1 Or root > Nvertices Then Exit Sub
+        Intree(root) = True
+        ToSurvay(root) = True
         Dim CurrentV As Integer = root
         Do
             For V As Integer = 1 To Nvertices
@@ -48,7 +48,7 @@ Public Class AdjacencyClass
                         Tree(CurrentV, V) = 1
                         ToSurvay(V) = True
                         Intree(V) = True
-                    Else
+                    ElseIf Tree(V, CurrentV) = 0 Then
                         CircuitClosers(CurrentV, V) = 1
                     End If
                 End If
