@@ -641,7 +641,8 @@ ErrHand:
                             If firstP = 0 Or lastP = 0 Then
                                 twoPartsMsg(twoPartsKind.AwronngF, tsk.thirdLine, MsgBoxHeadTypes.ArnaBug)
                                 ' This leaves the sub without placing the remaining ghosts or
-                                ' sequences, and jumpOut stays False.
+                                ' sequences, and sets jumpOut so the build stops.
+                                jumpOut = True
                                 Exit Sub
                             End If
                             ' This cuts the text between the first "(" and the next comma.
@@ -867,7 +868,7 @@ ErrHand1:
                             ReDim indx(1)
                             indx(0) = 1
                         End If
-                        If errStr = "" And Not fromD.delayExitDelays Is Nothing Then
+                        If errStr = "" And Not fromD.delaySelection Is Nothing And Not fromD.delayExitDelays Is Nothing Then
                             ' indx(0) is the 1-based exit whose target takes the Yes branch.
                             If toD Is fromD.delayExitDelays(indx(0) - 1) Then
                                 M.Connections.Create(moFrom, moTo, "Next Label Yes", labelRealName)
@@ -919,7 +920,7 @@ ErrHand1:
                         ' The Search's None branch skips to the module after the next ghost.
                         Dim zx As Integer = findConnWithFrom(0, Aconnect(I).toGhost)
                         If canBe2toBeConnected(zx, moG0, moG1, errStr, mR, dSearch0, dSearch1) Then
-                            M.Connections.Create(moFrom, moG1, "Next Label None", labelRealName)
+                            M.Connections.Create(moFrom, moG1, "Next Label None", nextLabelString(moG1))
                         Else
                             MsgBox(errStr, MsgBoxStyle.OkOnly, Nothing)
                             writeError(errStr)
@@ -966,7 +967,8 @@ ErrHand1:
                 B = Mid(B, 1, commaNum - 1)
                 Dim uppercase As Integer = Asc(B)
                 ' Subtracting 32 upper-cases only a lowercase ASCII first letter.
-                B = "Picture." & Chr(uppercase - 32) & Mid$(B, 2)
+                If uppercase >= Asc("a") And uppercase <= Asc("z") Then uppercase -= 32
+                B = "Picture." & Chr(uppercase) & Mid$(B, 2)
             End If
         End If
         Return B
@@ -1040,5 +1042,6 @@ ErrHand:
         ' File 2 is closed only when the bug report was actually opened.
         If errorFile = "" Then Exit Sub
         FileClose(2)
+        errorFile = ""
     End Sub
 End Module

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports SimWiz
 
 ''' <summary>Run > Translate to Arena, against the Arena stand-in (it writes ArenaModel.txt).</summary>
@@ -102,5 +103,16 @@ Simulate model up to:
         Assert.Equal({OnePart(OnePartTypes.reqTranA), OnePart(OnePartTypes.reqTranA)}, seen)
         Assert.Equal("The following delays have more than 2 exits: " & vbNewLine & " Pass" & vbNewLine, File.ReadAllText(Path.Combine(Dir, "ArenaIncompabilities.txt")))
         Assert.False(File.Exists(Path.Combine(Dir, "ArenaModel.txt")))
+    End Sub
+
+    ''' <summary>A model whose Service exit moves the first entity of Line to Aside translates, with one Yes and one No link out of the Decide that tests Line's queue.</summary>
+    <Fact>
+    Public Sub TranslatesRemovingTheFirstEntityOfAQueue()
+        Dim seen = Translate(" Aside waits for nothing - waits indefinitely" & vbLf, " from Pass to Aside" & vbLf & vbLf & "Replacing An Entity when Another Entity Passes over" & vbLf & " Service: at exit replace from Line to Aside the first entity" & vbLf)
+        Assert.Equal({OnePart(OnePartTypes.DoneArena), OnePart(OnePartTypes.DoneArena)}, seen)
+        Dim text = File.ReadAllText(Path.Combine(Dir, "ArenaModel.txt"))
+        Dim decide = Regex.Match(text, "(Module \d+): BasicProcess Decide").Groups(1).Value
+        Dim links = Regex.Matches(text, "Connection: " & decide & " """" \[(Next Label \w+)\]").Cast(Of Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal({"Next Label No", "Next Label Yes"}, links)
     End Sub
 End Class
