@@ -406,7 +406,7 @@ err_:    MsgBox(twoParts(twoPartsKind.A0delays, 0) & CStr(I) & twoParts(twoParts
                         End If
                     Next
                     If countAsns > 0 Then
-                        PlaceCollectedAssignes(i1, front, i - 1, firstLu, secondLu)
+                        PlaceCollectedAssignes(i1, front, i + 1, firstLu, secondLu)
                     End If
                 End If
             End If
