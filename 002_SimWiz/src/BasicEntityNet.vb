@@ -880,6 +880,10 @@ Module BasicEntityNet
             getCopy = -5
             Exit Function
         End If
+        If Hndl < 0 Or Hndl >= maxEntities Then
+            getCopy = -14
+            Exit Function
+        End If
         Dim newH As Integer
         If queueSize(0) <= 0 Then
             getCopy = -15
