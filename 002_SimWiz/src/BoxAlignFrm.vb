@@ -104,7 +104,7 @@ Partial Public Class BoxAlignFrm
                 End If
             Next
         End If
-        DisplayF.Invalidate()
+        If DisplayF IsNot Nothing Then DisplayF.Invalidate()
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click

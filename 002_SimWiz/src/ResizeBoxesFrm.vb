@@ -45,7 +45,7 @@ Public Class ResizeBoxesFrm
             CannotProcessMsg(cannitReqs.beautyTooLo)
             adelay.WidthFactor = lastFac
         Else
-            DisplayF.Invalidate()
+            If DisplayF IsNot Nothing Then DisplayF.Invalidate()
         End If
     End Sub
 
@@ -58,7 +58,7 @@ Public Class ResizeBoxesFrm
         If Not adelay Is Nothing Then
             ' A factor of 1 is the default width.
             adelay.WidthFactor = 1
-            DisplayF.Invalidate()
+            If DisplayF IsNot Nothing Then DisplayF.Invalidate()
         End If
     End Sub
 
@@ -71,7 +71,7 @@ Public Class ResizeBoxesFrm
         If Not adelay Is Nothing Then
             ' Applies the saved factor to the box now selected, even if another box was resized.
             adelay.WidthFactor = lastFac
-            DisplayF.Invalidate()
+            If DisplayF IsNot Nothing Then DisplayF.Invalidate()
         End If
     End Sub
 
