@@ -195,7 +195,7 @@ Partial Public Class BoxDiagram
         e.Graphics.DrawLine(Pens.Black, X1, Y1, X2, Y2)
         If Not DirectedLines Then Exit Sub
 
-        Theta = Atan2(Y2 - Y1, X1 - X2)
+        Theta = Atan2(Y1 - Y2, X2 - X1)
 
         midX = (X1 + X2) / 2
         midY = (Y1 + Y2) / 2
