@@ -420,7 +420,7 @@ Module Check4Arena
                 If Delays(i).delaySelection.getRuleKind(ruleSt) = RuleClass.Rulekind.outFunction Then
                     Delays(i).delaySelection.ArenaRuleText = change2AreaFunc(Delays(i).delaySelection.ExRuleText.Expression, condationE, True)
                     If condationE Then
-                        st = st & Delays(i).getName & cannotTranTxt(cannotTranTypes.DselRule) & Delays(i).delaySelection.ArenaRuleText & vbNewLine
+                        st = st & Delays(i).getName & cannotTranTxt(cannotTranTypes.DselRule) & Delays(i).delaySelection.ExRuleText.Expression & vbNewLine
                     End If
                 End If
             End If
