@@ -435,6 +435,7 @@ Module CheckModel
                 Case exitDetailKinds.condition
                     If .ExText Is Nothing Then Return True
                 Case exitDetailKinds.synchronizing
+                    If .ExText Is Nothing Then Return True
                     brakeToSubs(.ExText.Expression, ",", AllD)
                     For i = 0 To UBound(AllD)
                         If Find.delayClassByName(AllD(i), False, "") Is Nothing Then Return True
@@ -476,7 +477,10 @@ Module CheckModel
         For i = 0 To Ndelays - 1
             Select Case Delays(i).getReason()
                 Case DelayCause.undefined
-                    Return checkErrAnnounce(checkErrNum.noReason, Delays(i).getName, StepKind.DelayReason)
+                    If onScreen Then
+                        Return checkErrAnnounce(checkErrNum.noReason, Delays(i).getName, StepKind.DelayReason)
+                    End If
+                    retTxt += checkErrList(checkErrNum.noReason, Delays(i).getName)
                 Case DelayCause.batch
                     If wrongExit(Delays(i).exitCondition) Then
                         If onScreen Then
@@ -765,7 +769,7 @@ Module CheckModel
                     ' size.
                     If .exitCondition.exitDetailKind = exitDetailKinds.condition Or _
                         .exitCondition.exitDetailKind = exitDetailKinds.batch Then
-                        If hasErasedSymbol(.exitCondition.ExText.Expression) Then S = S + vbNewLine + "Condtion or batch size in " + .exitCondition.ExText.Expression + " of " + .getName
+                        If .exitCondition.ExText IsNot Nothing AndAlso hasErasedSymbol(.exitCondition.ExText.Expression) Then S = S + vbNewLine + "Condtion or batch size in " + .exitCondition.ExText.Expression + " of " + .getName
                     End If
                 End If
             End With
@@ -775,8 +779,8 @@ Module CheckModel
         Next
         For i = 1 To Nresources - 1
             If Resources(i).canFail Then
-                If hasErasedSymbol(Resources(i).ExFailDownTime.Expression) Then S = S + vbNewLine + "Downtime of resource " + Resources(i).Name
-                If hasErasedSymbol(Resources(i).ExFailUpTime.Expression) Then S = S + vbNewLine + "Uptime (in time or usage count) of resource " + Resources(i).Name
+                If Resources(i).ExFailDownTime IsNot Nothing AndAlso hasErasedSymbol(Resources(i).ExFailDownTime.Expression) Then S = S + vbNewLine + "Downtime of resource " + Resources(i).Name
+                If Resources(i).ExFailUpTime IsNot Nothing AndAlso hasErasedSymbol(Resources(i).ExFailUpTime.Expression) Then S = S + vbNewLine + "Uptime (in time or usage count) of resource " + Resources(i).Name
             End If
         Next
 

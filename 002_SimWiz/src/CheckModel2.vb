@@ -223,7 +223,7 @@ foundNoRes:
         Dim b As Boolean
         For i = 0 To Ndelays - 1
             If Not Delays(i).exitCondition Is Nothing Then
-                If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.synchronizing Then
+                If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.synchronizing AndAlso Delays(i).exitCondition.ExText IsNot Nothing Then
                     strEx = Trim(Delays(i).exitCondition.ExText.expression)
                     removeSpaces(strEx)
                     ind = InStr(strEx, D.getName)
@@ -589,7 +589,7 @@ foundNoRes:
                 End If
             End If
 
-            If Not Delays(i).exitCondition Is Nothing Then
+            If Not Delays(i).exitCondition Is Nothing AndAlso Not Delays(i).exitCondition.ExText Is Nothing Then
                 If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.condition _
                         Or Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.batch Then
                     result = Delays(i).exitCondition.ExText.ParseMe(parseError)
@@ -725,7 +725,7 @@ foundNoRes:
         ' Resources start at index 1 here, as in every resource loop in this module.
         For i = 1 To Nresources - 1
             ' Down and up times are parsed only for resources that can fail.
-            If Resources(i).canFail Then
+            If Resources(i).canFail AndAlso Resources(i).ExFailDownTime IsNot Nothing AndAlso Resources(i).ExFailUpTime IsNot Nothing Then
                 result = Resources(i).ExFailDownTime.ParseMe(parseError)
                 If parseError And result >= 0 Then
                     retStepKind = SyntaxErrRet(Resources(i).ExFailDownTime.expression, result, _

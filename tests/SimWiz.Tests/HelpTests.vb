@@ -51,4 +51,17 @@ Public Class HelpTests
                            Assert.Equal({"About SimWiz", "Report bug"}, shown)
                        End Sub)
     End Sub
+
+    ''' <summary>A text-mode check of the one-server model whose clerk fails after EXPO(100) with no down time given reports the clerk's failure times.</summary>
+    <Fact>
+    Public Sub CheckReportsAFailureWithNoDownTime()
+        WithMainWindow(Sub(f)
+                           Dim file = RunTests.Model("FailsNoDownTime", "EXPO(4)", "UNIF(1, 3)")
+                           IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("units is 1", "units is 1" & vbCrLf & "  Subject to failures that happens after EXPO(100) time units"))
+                           Answering(Sub() LoadModel(file, False), Sub(d) d.Close())
+                           Dim problems As String = ""
+                           isModelOK(False, problems)
+                           Assert.Contains(checkErrList(checkErrNum.badFailor, "Clerk"), problems)
+                       End Sub)
+    End Sub
 End Class
