@@ -226,7 +226,7 @@ foundNoRes:
                 If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.synchronizing AndAlso Delays(i).exitCondition.ExText IsNot Nothing Then
                     strEx = Trim(Delays(i).exitCondition.ExText.expression)
                     removeSpaces(strEx)
-                    ind = InStr(strEx, D.getName)
+                    ind = InStr("," & strEx & ",", "," & D.getName & ",")
                     If ind > 0 Then
                         ' The synchronizing condition is a comma list of delay names, and the
                         ' erased name is cut out of it. First name: "D1,D2,D3" gives ind=1, Lst=3,
@@ -423,7 +423,10 @@ foundNoRes:
         Dim i As Integer, ind As Integer, Nres As Integer, j As Integer
         For i = 0 To Ndelays - 1
             If Delays(i).NneededResources > 0 Then
-                If Delays(i).NeededResources(ind).Res Is R Then
+                For ind = 0 To Delays(i).NneededResources - 1
+                    If Delays(i).NeededResources(ind).Res Is R Then Exit For
+                Next ind
+                If ind < Delays(i).NneededResources AndAlso Delays(i).NeededResources(ind).Res Is R Then
                     Nres = Delays(i).NneededResources
                     If Nres = 1 Then
                         ' -1 marks a delay left without resources. Checks elsewhere test
@@ -756,7 +759,7 @@ foundNoRes:
     End Function
     '***************************************************************************************
     Private Function checkPreempt(ByVal T As TaskClass, ByVal onScreen As Boolean, ByVal D As DelayClass, _
-          ByVal retTxt As String) As GlobalStepping.StepKind
+          ByRef retTxt As String) As GlobalStepping.StepKind
         If T.kind <> TaskClass.taskKind.Remove Then Return GlobalStepping.StepKind.Epilogue
         ' The first line of a Remove task names the delay being removed.
         Dim D1 As DelayClass = Find.delayClassByName(T.firstLine, False, "")
@@ -767,6 +770,7 @@ foundNoRes:
                 Return checkErrAnnounce(checkErrNum.RpriorPree1, D.getName, GlobalStepping.StepKind.ResourceDef)
             End If
             retTxt &= checkErrList(checkErrNum.RpriorPree1, D.getName)
+            Return GlobalStepping.StepKind.Epilogue
         End If
 
         If Not D1.NeededResources(0).released Then
@@ -779,7 +783,7 @@ foundNoRes:
 
     End Function
     '*******************************************************************************************************
-    Function checkRpriorityAndPreempts(ByVal onScreen As Boolean, ByVal retTxt As String) As GlobalStepping.StepKind
+    Function checkRpriorityAndPreempts(ByVal onScreen As Boolean, ByRef retTxt As String) As GlobalStepping.StepKind
         Dim i As Integer, j As Integer
         Dim RDN As Integer
 
