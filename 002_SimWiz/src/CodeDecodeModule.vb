@@ -21,7 +21,7 @@ Module CodeDecodeModule
         ReDim Preserve Dictionary(c)
         Dictionary(c).realName = D.GetName()
         Dictionary(c).remark = R.remName
-        If R.getRuleKind(St) <> RuleClass.Rulekind.inFunction Then
+        If R.getRuleKind(St) = RuleClass.Rulekind.inFunction Then
             Dictionary(c).codeName = "inFunction"
         Else
             Dictionary(c).codeName = "outFunction"
@@ -132,7 +132,7 @@ Module CodeDecodeModule
 
         Dim J = InStr(startPos, Line, fromString)
         If J = 0 Then Return 0
-        Line = myMid(Line, 1, J - 1) + toString + myMid(Line, J + Len(fromString) - 1, 65000)
+        Line = myMid(Line, 1, J - 1) + toString + myMid(Line, J + Len(fromString), 65000)
         Return J
     End Function
 
@@ -145,6 +145,7 @@ Module CodeDecodeModule
         FileClose(1)
 
         FileOpen(1, wasModel, OpenMode.Input)
+        FileClose(1)
 
     End Sub
 
