@@ -358,7 +358,7 @@ Module StringPlus
                 fromWhere = NextBreak + 1
             End If
 
-            roughEnd = fromWhere + LineWidth
+            roughEnd = fromWhere + LineWidth - 1
             Cou = Cou + 1
         Loop
     End Sub
@@ -430,7 +430,7 @@ Module StringPlus
                 fromWhere = NextBreak + 1
             End If
 
-            roughEnd = fromWhere + LineWidth
+            roughEnd = fromWhere + LineWidth - 1
             Cou = Cou + 1
         Loop
     End Function
@@ -562,7 +562,9 @@ failure:
         If S Is Nothing Then Return False
         total = UBound(S)
         For r = 0 To total - 1
+            If r >= total Then Exit For
             For c = r + 1 To total
+                If c > total Then Exit For
                 ' Entries are compared after Trim. The first occurrence stays and later ones are
                 ' shifted out.
                 If StrComp(Trim(S(r)), Trim(S(c))) = 0 Then
@@ -573,6 +575,7 @@ failure:
                         S(m) = S(m + 1)
                     Next
                     total = total - 1
+                    c = c - 1
                 End If
             Next
         Next
@@ -899,7 +902,7 @@ Public Class Statistic
         Else
             mea = Average(noData) * factor
 
-            LineOfAveSlimits = MyFormat(mea, ColWidthTime, decPlacesTime)
+            LineOfAveSlimits = MyFormat(mea, ColWidthTime, decPlaces)
         End If
 
         If Size < 2 Then
