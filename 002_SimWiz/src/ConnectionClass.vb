@@ -157,11 +157,11 @@ Public Class ConnectionClass
                             Dim ab() As String
                             brakeToSubs(Obuf(I), ",", ab)
                             Ttext(0, I) = Entities(I).Name + outPrinTxt(42)
+                            Ttext(1, I) = ""
                             For J = 0 To UBound(ab)
-                                Ttext(1, I) = ""
-                                pri = True
+                                If UBound(ab) > 0 Then pri = True
                                 If J = UBound(ab) Then
-                                    If Trim(ab(J)) <> "0" Then Ttext(1, I) = fromE.delayExitDelays(CInt(ab(J)) - 1).getName
+                                    If Trim(ab(J)) <> "0" Then Ttext(1, I) += fromE.delayExitDelays(CInt(ab(J)) - 1).getName
                                     If I < UBound(Obuf) Then Ttext(1, I) += ", "
                                 Else
                                     If Trim(ab(J)) <> "0" Then Ttext(1, I) += fromE.delayExitDelays(CInt(ab(J)) - 1).getName + outPrinTxt(43)
@@ -211,8 +211,9 @@ Public Class ConnectionClass
                         ReDim Ttext(1, Nentities - 1)
                         For I = 0 To Nentities - 1
                             Ttext(0, I) = Entities(I).Name
+                            isRuleFaulty(fromE.delaySelection, I, Obuf, msge, fromE)
                             Dim pripri As Boolean
-                            Ttext(1, I) = Ttext(1, N) + delaySequence(Obuf, fromE.delayExitDelays, ", ", pripri)
+                            Ttext(1, I) = delaySequence(Obuf, fromE.delayExitDelays, ", ", pripri)
                             pri = pri Or pripri
                         Next
                     End If
@@ -303,7 +304,7 @@ Public Class ConnectionClass
                             brakeToSubs(Obuf(I), ",", ab)
                             sTxt = "  " + Entities(I).Name + outPrinTxt(42)
                             For J = 0 To UBound(ab)
-                                pri = True
+                                If UBound(ab) > 0 Then pri = True
                                 If J = UBound(ab) Then
                                     If Trim(ab(J)) <> "0" Then ExitRule = ExitRule + sTxt + D.delayExitDelays(CInt(ab(J)) - 1).getName
                                     If I < UBound(Obuf) Then ExitRule += "<BR>"
