@@ -426,6 +426,7 @@ Public Class DelayClass
         setQuantities(Q)
         ' The dialog is modal, so the selection is cleared only after it closes.
         Q.ShowDialog()
+        Q.Dispose()
         ListBox1.SelectedIndex = -1
     End Sub
     Public Function procInfo(ByRef Stage As Integer()) As String(,)

@@ -49,6 +49,7 @@ Module Form1ApplyButton
                 MD.LblRes1.Text = "" : MD.txtBxRes1.Visible = False : MD.ChBx1.Visible = False
                 MD.Location = location4corner(MD.Size, FourCorners.SW)
                 MD.ShowDialog()
+                MD.Dispose()
             Else
                 D.ask4qauntities(t, ListBox1)
                 '' form which control to assign resources to the delay 
