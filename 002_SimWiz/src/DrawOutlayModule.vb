@@ -97,6 +97,8 @@ Public Sub DrawOutlayAni(ByVal g As Graphics)
         pbBMP = New Bitmap(10, 10)
         GforPB = Graphics.FromImage(pbBMP)
         sizeOfPicture = OutLaySize(GforPB)
+        GforPB.Dispose()
+        pbBMP.Dispose()
         bmp4file = New Bitmap(sizeOfPicture.Width, sizeOfPicture.Height)
         ' Frame numbers have three digits: 7 becomes "007" and 42 becomes "042". At 1000, saving
         ' is switched off and this frame is not written.
@@ -111,6 +113,7 @@ Public Sub DrawOutlayAni(ByVal g As Graphics)
             aniFrameSave = False
             AniFramesDirectory = ""
             DisplayF.startSave = False
+            bmp4file.Dispose()
             Exit Sub
         End If
         aniFrameNumber = aniFrameNumber + 1
@@ -121,10 +124,12 @@ Public Sub DrawOutlayAni(ByVal g As Graphics)
 
         ' DrawOutlay paints white only over the display size, so the whole bitmap is cleared first
         ' in case the layout is larger.
-        GforFile.FillRectangle(New SolidBrush(Color.White), 0, 0, sizeOfPicture.Width, sizeOfPicture.Height)
+        GforFile.FillRectangle(Brushes.White, 0, 0, sizeOfPicture.Width, sizeOfPicture.Height)
         DrawOutlay(GforFile, DisplayF.Width, DisplayF.Height, True)
+        GforFile.Dispose()
 
         bmp4file.Save(fileName, Imaging.ImageFormat.Jpeg)
+        bmp4file.Dispose()
 
     Else
 
@@ -158,7 +163,7 @@ End Sub
 
         'time is drawn if there is an animation or the fast speed is chosen 
         If animation <> animationGrade.none Or aniFastPressed Then
-            g.DrawString(MyFormat(gettime, ColWidthTime, decPlacesTime), timeFont, New SolidBrush(Color.Black), 0, 0)
+            g.DrawString(MyFormat(gettime, ColWidthTime, decPlacesTime), timeFont, Brushes.Black, 0, 0)
         End If
 
         'if in activity or transfer schematic
@@ -287,8 +292,6 @@ End Sub
         Dim ln As Single
         Dim myPen As System.Drawing.Pen
 
-        myPen = New Pen(System.Drawing.Color.Red, 2)
-
         If indexDelay < 0 Then Exit Sub
 
         currentDelay = Delays(indexDelay)
@@ -327,6 +330,8 @@ End Sub
         g.DrawRectangle(Pens.Black, Delays(indexDelay).getX, Delays(indexDelay).getY, _
         CInt(currentDelay.getW() * ln), currentDelay.getH())
 
+        myPen = New Pen(System.Drawing.Color.Red, 2)
+
         'draws small circle if task attached before the delay
         If Delays(indexDelay).PreTasks IsNot Nothing Then
             g.DrawEllipse(myPen, Delays(indexDelay).getX - 4, Delays(indexDelay).getCenterPoint.Y - 2, 4, 4)
@@ -338,6 +343,7 @@ End Sub
         End If
 
         g.DrawString(DName, drawFont, Brushes.Black, currentDelay.getX + propShift, currentDelay.getY)
+        myPen.Dispose()
 
     End Sub
 
@@ -368,15 +374,15 @@ End Sub
         sAttribute = CStr(qn)
 
 
-        SizeOfFont = g.MeasureString(sAttribute, drawFont)
-        ' The count goes under the box at its right edge and is drawn even when it is zero.
-        g.DrawString(sAttribute, drawFont, Brushes.Black, D.getX + D.getW - SizeOfFont.Width, D.getY + D.getH)
-
-        If qn < 1 Then Exit Sub
-
         ln = D.WidthFactor
 
         If ln < 1 Then ln = 1
+
+        SizeOfFont = g.MeasureString(sAttribute, drawFont)
+        ' The count goes under the box at its right edge and is drawn even when it is zero.
+        g.DrawString(sAttribute, drawFont, Brushes.Black, D.getX + D.getW * ln - SizeOfFont.Width, D.getY + D.getH)
+
+        If qn < 1 Then Exit Sub
 
         ' Caps the squares to what fits in the widened box, e.g. W 40, factor 2 and side 8 give
         ' 10.
@@ -421,12 +427,13 @@ End Sub
 
         For nent = 1 To qn
             XM = XM + side
-            Fb = New SolidBrush(ci(nent))
             If XM + side > D.getX + D.getW * ln Then ' at delay boundary
                 Exit For
             End If
 
+            Fb = New SolidBrush(ci(nent))
             g.FillRectangle(Fb, XM, YM, side, side)
+            Fb.Dispose()
 
             g.DrawLine(Pens.White, XM, YM, XM, YM + side)
         Next
@@ -514,6 +521,7 @@ End Sub
 
         bs = New SolidBrush(theColor)
         g.FillRectangle(bs, x2, y2 - side / 2, side, side)
+        bs.Dispose()
 
         If lamda >= 1.0! Then animateEntityMove = False
 
