@@ -163,6 +163,7 @@ Public Class AdvEntity
         ' The swatch sits between Label9 and btnColor, so moving those controls means moving these
         ' coordinates.
         gr.FillRectangle(brush, 100, 220, 20, 20)
+        brush.Dispose()
         lblArenaName.Text = ArenaPics.nameArena(thePic)
 
     End Sub

@@ -33,6 +33,7 @@ Public Class EntityColorsFrm
         For i = 0 To UBound(theColors, 1)
             myBrush = New SolidBrush(theColors(i))
             g.FillRectangle(myBrush, x, y + dy * i, dy, dy)
+            myBrush.Dispose()
         Next i
 
     End Sub

@@ -54,6 +54,7 @@ Public Class frmInfo
                 brE = New SolidBrush(Ent.entityColor)
                 g.DrawString(Info(0, i), fnt, Brushes.Black, 0.0F, 16 + 16 * i)
                 g.FillRectangle(brE, w(0) + 2, 16 + 16 * i, 16, 16)
+                brE.Dispose()
             Else
                 For j = 0 To 1
                     g.DrawString(Info(j, i), fnt, Brushes.Black, j * (w(0) + 2), 16 + 16 * i)
