@@ -159,6 +159,7 @@ Public Class ExpressnBoundsFrm
         Next
         ' The editor is modal, so this handler returns only after it closes.
         frmQuestion.ShowDialog()
+        frmQuestion.Dispose()
     End Sub
 
     Private Sub ListRow_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListRow.SelectedIndexChanged
