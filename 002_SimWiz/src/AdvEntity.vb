@@ -57,6 +57,7 @@ Public Class AdvEntity
         aform.TextBox1.Text = Tperarr.Text
         AllVars(False)
         aform.ShowDialog()
+        aform.Dispose()
         ' expressionString is only copied back when the builder sets replaceExpression, so leaving
         ' the builder without that flag keeps the typed text.
         If replaceExpression Then Tperarr.Text = expressionString
@@ -68,6 +69,7 @@ Public Class AdvEntity
         aform.Location = location4corner(aform.Size, FourCorners.NE)
         aform.TextBox1.Text = Tmaxarr.Text
         aform.ShowDialog()
+        aform.Dispose()
         If replaceExpression Then Tmaxarr.Text = expressionString
 
     End Sub
@@ -77,6 +79,7 @@ Public Class AdvEntity
         aform.Location = location4corner(aform.Size, FourCorners.NE)
         aform.TextBox1.Text = T1stcreat.Text
         aform.ShowDialog()
+        aform.Dispose()
         If replaceExpression Then T1stcreat.Text = expressionString
 
     End Sub
@@ -87,6 +90,7 @@ Public Class AdvEntity
         aform.Location = location4corner(aform.Size, FourCorners.NE)
         aform.TextBox1.Text = Tholding.Text
         aform.ShowDialog()
+        aform.Dispose()
         If replaceExpression Then Tholding.Text = expressionString
 
     End Sub
@@ -98,6 +102,7 @@ Public Class AdvEntity
         aform.TextBox1.Text = Tattrval.Text
         AllVars(False)
         aform.ShowDialog()
+        aform.Dispose()
         If replaceExpression Then Tattrval.Text = expressionString
 
     End Sub

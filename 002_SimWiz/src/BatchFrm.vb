@@ -67,6 +67,7 @@ Public Class BatchFrm
         frmBuilder.Location = location4corner(frmBuilder.Size, FourCorners.NE)
         frmBuilder.TextBox1.Text = txtBatchSize.Text
         frmBuilder.ShowDialog()
+        frmBuilder.Dispose()
         ' The typed text is kept unless the builder left replaceExpression set.
         If replaceExpression Then
             txtBatchSize.Text = expressionString
@@ -81,6 +82,7 @@ Public Class BatchFrm
         frmBuilder.Location = location4corner(frmBuilder.Size, FourCorners.NE)
         frmBuilder.TextBox1.Text = txtAttribute.Text
         frmBuilder.ShowDialog()
+        frmBuilder.Dispose()
         If replaceExpression Then
             txtAttribute.Text = expressionString
         End If

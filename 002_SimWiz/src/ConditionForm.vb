@@ -149,6 +149,7 @@ Public Class ConditionForm
         xu.Location = Utility.location4corner(xu.Size, Utility.FourCorners.NE)
         xu.TextBox1.Text = TxtCond(j0).Text
         xu.ShowDialog()
+        xu.Dispose()
         ' The builder reports through replaceExpression and expressionString, not through its
         ' return value.
         If replaceExpression Then

@@ -44,6 +44,7 @@ Public Class ExpressionValsFrm
 
         b.TextBox1.Text = Mid(expresn, position)
         b.ShowDialog()
+        b.Dispose()
 
         If replaceExpression Then
             'update the expression in the listbox

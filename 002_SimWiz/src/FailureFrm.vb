@@ -62,6 +62,7 @@ Public Class FailureFrm
 		End If
 
 		variableMenu.ShowDialog()
+		variableMenu.Dispose()
 		' These values are read only after the modal builder closes; the marked radio button
 		' decides which box takes the result.
 		If RbtnMarkDuration.Checked Then

@@ -124,6 +124,7 @@ Module Form1ApplyButton
                     ED.ExText = New ExpressionClass("")
                 End If
                 MD.ShowDialog()
+                MD.Dispose()
                 ' The builder reports through the shared replaceExpression flag and
                 ' expressionString; the text is copied only when the flag is set.
                 If replaceExpression Then
@@ -385,6 +386,7 @@ Module Form1ApplyButton
                 MD.Location = location4corner(MD.Size, FourCorners.NE)
                 MD.TextBox1.Text = A.Ex(0, 0).Expression
                 MD.ShowDialog()
+                MD.Dispose()
                 If replaceExpression Then 'if OK
                     A.Ex(0, 0).Expression = expressionString
                 End If

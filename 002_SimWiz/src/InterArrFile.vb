@@ -62,6 +62,7 @@ Partial Public Class InterArrFile
         Box.Location = location4corner(Box.Size, FourCorners.NE)
         Box.TextBox1.Text = Tperarr.Text
         Box.ShowDialog()
+        Box.Dispose()
 
         ' replaceExpression and expressionString are shared values that the builder sets, so they
         ' are read only after ShowDialog returns.
@@ -76,6 +77,7 @@ Partial Public Class InterArrFile
         Box.Location = location4corner(Box.Size, FourCorners.NE)
         Box.TextBox1.Text = Tmaxarr.Text
         Box.ShowDialog()
+        Box.Dispose()
         If replaceExpression Then Tmaxarr.Text = expressionString
     End Sub 'Bmaxarr_Click
 
@@ -86,6 +88,7 @@ Partial Public Class InterArrFile
         Box.Location = location4corner(Box.Size, FourCorners.NE)
         Box.TextBox1.Text = T1stcreat.Text
         Box.ShowDialog()
+        Box.Dispose()
         If replaceExpression Then T1stcreat.Text = expressionString
     End Sub 'B1stcreat_Click
 
@@ -96,6 +99,7 @@ Partial Public Class InterArrFile
         Box.Location = location4corner(Box.Size, FourCorners.NE)
         Box.TextBox1.Text = Tholding.Text
         Box.ShowDialog()
+        Box.Dispose()
 
         If replaceExpression Then Tholding.Text = expressionString
     End Sub 'Bholding_Click

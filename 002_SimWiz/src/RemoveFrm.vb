@@ -93,6 +93,7 @@ Partial Public Class RemoveFrm
         oneR.Location = Utility.location4corner(oneR.Size, Utility.FourCorners.NE)
         oneR.TextBox1.Text = Me.TextBox1.Text
         oneR.ShowDialog()
+        oneR.Dispose()
         ' The text is copied back only when the builder asks for it, so closing the builder
         ' otherwise keeps the old text.
         If Globals.replaceExpression Then Me.TextBox1.Text = Globals.expressionString

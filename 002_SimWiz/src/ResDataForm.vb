@@ -77,6 +77,7 @@ Partial Public Class ResDataForm
          ExBuilder.TextBox1.Text = Me.TxtBcapacity.Text
          AllVars(False)
          ExBuilder.ShowDialog()
+         ExBuilder.Dispose()
          ' The typed text is replaced only when the builder sets replaceExpression.
          If replaceExpression Then
             Me.TxtBcapacity.Text = expressionString

@@ -73,6 +73,7 @@ Public Class ResourceQuantity
         ' ShowDialog blocks until the builder closes, so replaceExpression is read only
         ' afterwards.
         ExBuild.ShowDialog()
+        ExBuild.Dispose()
         If replaceExpression Then
             txtDuration.Text = expressionString
         End If

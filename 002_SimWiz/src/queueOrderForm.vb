@@ -49,6 +49,7 @@ Partial Public Class queueOrderForm
         frmBuilder.Location = location4corner(frmBuilder.Size, FourCorners.NE)
         frmBuilder.TextBox1.Text = TextBox1.Text
         frmBuilder.ShowDialog()
+        frmBuilder.Dispose()
         If replaceExpression Then
             TextBox1.Text = expressionString
         End If

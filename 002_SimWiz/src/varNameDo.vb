@@ -103,6 +103,7 @@ Partial Public Class varNameDo
         ExpressionF.TextBox1.Text = Me.Txt1.Text
         ExpressionF.Location = location4corner(ExpressionF.Size, FourCorners.NE)
         ExpressionF.ShowDialog()
+        ExpressionF.Dispose()
         If replaceExpression Then Me.Txt1.Text = expressionString
     End Sub
 
@@ -125,6 +126,7 @@ Partial Public Class varNameDo
             ExpressionF.Location = location4corner(ExpressionF.Size, FourCorners.NE)
             ExpressionF.TextBox1.Text = Txt2.Text
             ExpressionF.ShowDialog()
+            ExpressionF.Dispose()
             If replaceExpression Then Me.Txt2.Text = expressionString
         End If
     End Sub
