@@ -118,12 +118,12 @@ Module FindCheck
             End If
             If Delays(i).PreTasks IsNot Nothing Then 'looking in entering tasks
                 For j = 0 To UBound(Delays(i).PreTasks)
-                    varsInTask(Delays(i).PreTasks(j), reportError)
+                    n = n + varsInTask(Delays(i).PreTasks(j), reportError)
                 Next j
             End If
             If Delays(i).PostTasks IsNot Nothing Then 'looking in leaving tasks
                 For j = 0 To UBound(Delays(i).PostTasks)
-                    varsInTask(Delays(i).PostTasks(j), reportError)
+                    n = n + varsInTask(Delays(i).PostTasks(j), reportError)
                 Next j
             End If
         Next i
