@@ -390,7 +390,7 @@ Module Form1ApplyButton
                 If replaceExpression Then 'if OK
                     A.Ex(0, 0).Expression = expressionString
                 End If
-                If IsNumeric(replaceExpression) Then A.Ex(0, 0).Value = replaceExpression
+                If replaceExpression AndAlso IsNumeric(expressionString) Then A.Ex(0, 0).Value = expressionString
                 Dim J As Integer
                 J = nameIndexByName(ListBox1.Items(ListBox1.SelectedIndex), wasVar) 'was it named before
                 If J >= 0 Then
@@ -502,11 +502,14 @@ Module Form1ApplyButton
 
         Dim R As RuleClass
         Dim bWasRule As Boolean '07/06/05 if same rule, carry over 
+        Dim oldDescription As String = Nothing, oldText As ExpressionClass = Nothing
         If D.queueSelection Is Nothing Then '07/28/05
             R = EntryRuleSelect.newRuleCreate(CType(I2, RuleClass.Rulekind), True, D)
             bWasRule = False
         ElseIf D.queueSelection.Description <> ListBox2.Items(I2) Then
-            R = D.queueSelection : R.Description = ListBox2.Items(I2)
+            R = D.queueSelection : oldDescription = R.Description : oldText = R.ExRuleText
+            R.Description = ListBox2.Items(I2)
+            R.ExRuleText = Nothing 'clear it
             bWasRule = False
         Else
             R = D.queueSelection : bWasRule = True
@@ -567,6 +570,8 @@ Module Form1ApplyButton
 
                 MD.ShowDialog()
         End Select
+        ' A dialog closed without OK leaves no text, so the rule keeps its old kind and text.
+        If oldDescription IsNot Nothing And R.ExRuleText Is Nothing And I2 >= 1 And I2 <= 3 Then R.Description = oldDescription : R.ExRuleText = oldText
     End Sub
     Public Sub AdditionalTasksEdit(ByVal T As TaskClass, ByVal D As DelayClass)
         If T Is Nothing Then Exit Sub

@@ -50,6 +50,37 @@ Public Class RuleTests
     End Sub
 
     ''' <summary>
+    ''' Checkout's entry rule "by decreasing preference" 2, 1 is kept when "randomly with probabilities"
+    ''' is applied and its dialog closed without Apply; the model check then finds no bad entry rule.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosingTheNewRulesDialogKeepsTheOldRule()
+        Dim model = Path.Combine(Path.GetTempPath(), "TwoLinesKept.swm")
+        File.WriteAllText(model, "Entity Types that Pass Through the System" & vbCrLf & " Customer" & vbCrLf & vbCrLf &
+            "Delays where Entities Wait" & vbCrLf & " Line1 waits for resource to become free" & vbCrLf &
+            " Line2 waits for resource to become free" & vbCrLf & " Checkout waits for process (=activity) to end" & vbCrLf & vbCrLf &
+            "Entity Entries to Delays" & vbCrLf & " Customer arrives at Line1" & vbCrLf & vbCrLf &
+            "Possible Moves between Connected Delays" & vbCrLf & " from Line1 to Checkout" & vbCrLf & " from Line2 to Checkout" & vbCrLf)
+        WithMainWindow(Sub(f)
+                           LoadModel(model, False)
+                           goToStageNo(StepKind.DelayEntryRule)
+                           f.ListBox1.SelectedIndex = 0
+                           f.ListBox2.SelectedIndex = 2
+                           Answering(Sub() f.ButtonApply.PerformClick(), Sub(d)
+                                                                              CType(d, queueOrderForm).TextBox1.Text = "2, 1"
+                                                                              Click(d, "Apply")
+                                                                          End Sub)
+                           f.ListBox2.SelectedIndex = 1
+                           Answering(Sub() f.ButtonApply.PerformClick(), "Close")
+                           Dim rule = Delays(2).queueSelection
+                           Assert.Equal({"by decreasing preference", "2, 1"}, {rule.Description, rule.ExRuleText.Expression})
+                           Dim found As String = ""
+                           isModelOK(False, found)
+                           Assert.DoesNotContain("Bad rule of entry", found)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Help > Register with a made-up name and key is refused and stores nothing; a made-up
     ''' stored registration read at the start leaves the free edition too.
     ''' </summary>
