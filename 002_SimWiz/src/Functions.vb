@@ -90,7 +90,10 @@ Module Functions
         findRankExtreme = 1
         Dim ranks As Integer = 1
         vDel = Delays(delayIndex).Ex4Qrank(attribIndex).EvalMe
-        If SimulionEngine.abortSimulation Then Return -1
+        If SimulionEngine.abortSimulation Then
+            relevantEntity = -1
+            Return -1
+        End If
         ' relevantEntity is set to each handle before EvalMe, so attribute functions inside the
         ' rank expression read that queued entity and not the current one.
         Do While entTmp > 0
