@@ -137,10 +137,9 @@ Public Class AdvEntity
 
     Private Sub btnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColor.Click
 
-        ColorDialog1.ShowDialog()
         ' The colour stays in theColor and reaches the entity only through Apply; Close discards
-        ' it.
-        theColor = ColorDialog1.Color
+        ' it. Cancel keeps the colour as it was.
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then theColor = ColorDialog1.Color
 
         'square
         Me.Invalidate()

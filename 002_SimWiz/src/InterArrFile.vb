@@ -109,15 +109,14 @@ Partial Public Class InterArrFile
         g = e.Graphics
         Dim tmpBrush As New System.Drawing.SolidBrush(theColor)
         g.FillRectangle(tmpBrush, 100, 250, 20, 20)
+        tmpBrush.Dispose()
         ' The label is set again from thePic on every repaint.
         lblArenaName.Text = ArenaPics.nameArena(thePic)
     End Sub 'InterArrFile_Paint
 
     Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
-        ColorDialog1.ShowDialog()
-        ' On Cancel, ColorDialog1.Color still holds its last value, and that value is copied
-        ' anyway.
-        theColor = ColorDialog1.Color
+        ' On Cancel, ColorDialog1.Color still holds its last value, so it is copied only on OK.
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then theColor = ColorDialog1.Color
         Me.Invalidate()
     End Sub 'btnColor_Click
 
