@@ -127,6 +127,7 @@ Public Class ListingFrm
         ' remains, the empty task list is applied and the form closes.
         If Stoppers(UBound(Stoppers)) = Me.ListBox1.Items.Count - 1 Then
             Me.ListBox1.Items.RemoveAt(Me.ListBox1.Items.Count - 1)
+            ReDim Preserve Stoppers(UBound(Stoppers) - 1)
             If Me.ListBox1.Items.Count = 0 Then
                 ListingModule.applyNewTasks(Me.ListBox1, ownerDelay)
                 ListingModule.listState = ListingModule.listStates.closed
@@ -135,14 +136,16 @@ Public Class ListingFrm
             End If
         End If
         For I = 0 To UBound(Stoppers) - 1
-            ' Two adjacent dividers enclose an empty section, so one entry is dropped and the
-            ' array shrinks by one.
+            ' Two adjacent dividers enclose an empty section, so the first divider row and its
+            ' entry are dropped, later entries shift up a row, and the array shrinks by one.
             If Stoppers(I) + 1 = Stoppers(I + 1) Then
+                Me.ListBox1.Items.RemoveAt(Stoppers(I))
                 Dim J As Integer
                 For J = I + 1 To UBound(Stoppers)
-                    Stoppers(J - 1) = Stoppers(J)
+                    Stoppers(J - 1) = Stoppers(J) - 1
                 Next J
                 ReDim Preserve Stoppers(UBound(Stoppers) - 1)
+                Exit For
             End If
         Next I
         ListingModule.applyNewTasks(Me.ListBox1, ownerDelay)

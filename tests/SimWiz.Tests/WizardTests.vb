@@ -194,6 +194,28 @@ Public Class WizardTests
                        End Sub)
     End Sub
 
+    ''' <summary>On a delay with one task before entry and one after exit, deleting the task before entry from the task list leaves the after-exit header and its task.</summary>
+    <Fact>
+    Public Sub DeletingTheOnlyTaskBeforeEntryLeavesTheTasksAfterExit()
+        WithNewModel(Sub(f)
+                           Open(f, "Tasks")
+                           goToStageNo(StepKind.AddionalTasks)
+                           For Each r In {moveR, delConnR}
+                               r.Checked = True
+                               Pick(f, f.ListBox1.Items.IndexOf("Line"), TaskClass.taskKind.Assign)
+                               Answering(Sub() f.ButtonApply.PerformClick(), Sub(d)
+                                                                                 Dim v = CType(d, varNameDo)
+                                                                                 v.Txt1.Text = If(r Is moveR, "a", "b") : v.Txt2.Text = "1"
+                                                                                 Click(d, "Continue...")
+                                                                             End Sub)
+                           Next
+                           Flist.ListBox1.SelectedIndex = 1
+                           Flist.BtnDelete.PerformClick()
+                           Assert.Equal({"** TASKS AFTER EXIT: **", "b=1"}, Flist.ListBox1.Items.Cast(Of String))
+                           Assert.Null(Flist.ownerDelay.PreTasks)
+                       End Sub)
+    End Sub
+
     ''' <summary>Cancel in the save reminder of File > Exit or of closing the window keeps the program open.</summary>
     <Fact>
     Public Sub ExitAndCloseAreCancelledInTheSaveReminder()
