@@ -123,6 +123,7 @@ Public Class MatchFrm
         TheBuilder.TextBox1.Text = txtAttrib.Text
 
         TheBuilder.ShowDialog()
+        TheBuilder.Dispose()
 
         'replace delay value with selected variable name
         If replaceExpression Then
