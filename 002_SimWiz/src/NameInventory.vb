@@ -67,7 +67,7 @@ Friend Module NameInventory
             Return False
         End If
 
-        For i = 1 To UBound(separator)
+        For i = 0 To UBound(separator)
             If InStr(name, separator(i)) > 0 Then
                 errorString = name & nameErrorStr(nameErrorKinds.forbiddedTok) & separator(i) & "]"
                 Return False
@@ -387,7 +387,7 @@ Friend Module NameInventory
         Return -1
     End Function
     Public Function fishOutNextVar(ByVal S As String, ByRef startPos As Integer) As String
-        '-------- mishOutName plus it does not yealds anything that starts with a digit or function name.
+        '-------- mishOutName plus it does not yealds anything that starts with a digit or is a function name.
         'When function has a variable name as part of its name, like SIN, this function does not recognize SIN as a function
         'but does recognizes X in SIN(X). In this respect it is different from FishoutNextFunction
         Dim letsGoAgain As Boolean = True
@@ -402,9 +402,9 @@ Friend Module NameInventory
             ' with IsNumeric.
             If Not IsNumeric(Mid(vName, 1, 1)) Then
                 For i = 0 To UBound(AllFunctions)
-                    ' A token that begins with a function symbol or with a registered, non-erased
+                    ' A token that is a function symbol or a registered, non-erased
                     ' name is passed over, so only unregistered or erased names come back.
-                    If InStr(vName, AllFunctions(i, 2)) = 1 Then
+                    If vName = AllFunctions(i, 2) Then
                         letsGoAgain = True
                         Exit For
                     End If
@@ -412,7 +412,7 @@ Friend Module NameInventory
 
                 If Not letsGoAgain And Not AllNames Is Nothing Then
                     For i = 0 To UBound(AllNames, 2)
-                        If InStr(vName, AllNames(1, i)) = 1 And AllNames(0, i) <> varKindVerbose(NameInventory.varKinds.erased) Then
+                        If vName = AllNames(1, i) And AllNames(0, i) <> varKindVerbose(NameInventory.varKinds.erased) Then
                             letsGoAgain = True
                             Exit For
                         End If
@@ -552,6 +552,7 @@ Friend Module NameInventory
             ' Or( is searched for before And(, so every Or call is rewritten before any And call.
             ' Each pass removes one call name, so the loop ends; a call nested in an argument is
             ' found on a later pass.
+            junctionSymbol = ""
             firstfunc = InStr(S, "Or(")
             If firstfunc = 0 Then
                 firstfunc = InStr(S, "And(")
@@ -695,8 +696,9 @@ Friend Module NameInventory
             funcStarts = funcStarts + 1
             change2ArenaMatrix(S, cannotChange, funcStarts)
         Loop Until funcStarts <= 0 Or cannotChange
+        If cannotChange Then noArenaEquivalent = True : Return S
 
-        If InStr(S, "MIN") = 1 Or InStr(S, "MAX") Then
+        If InStr(S, "MIN") = 1 Or InStr(S, "MAX") = 1 Then
             newName = StringPlus.PickSubText(S, 4, "(", ",", StringPlus.NotFoundResponse.ReturnEmpty, "", p, False)
             funcStarts = InStr(S, "(")
             If funcStarts > 3 And funcStarts + Len(newName) + 2 > Len(S) Then
