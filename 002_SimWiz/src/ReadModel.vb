@@ -76,7 +76,7 @@ Module ReadModel
             If Len(S) > 2 Then [rem] = Mid(S, 3)
             S = ""
         Else
-            If Len(S) > remPos + 2 Then [rem] = Mid(S, remPos + 2)
+            If Len(S) >= remPos + 2 Then [rem] = Mid(S, remPos + 2)
             S = RTrim(Mid(S, 1, remPos - 1))
         End If
         Return [rem]
@@ -498,7 +498,7 @@ DoRead:
                     Case Mid(outPrinTxt(62), 2)
                         Attributes(Nattributes).maxRowN = Nresources - 2
                     Case outPrinTxt(61)
-                        Attributes(Nattributes).maxColN = -1
+                        Attributes(Nattributes).maxRowN = -1
                     Case Else
                         If IsNumericE(rowIndexText, PosNeg.Positive, RETxt(42), S) = False Then Exit Sub
                         Attributes(Nattributes).maxRowN = CInt(rowIndexText) - 1
@@ -1357,6 +1357,7 @@ DoRead:
                             dl.QueueDiscipAttrib = AllFunctions(isSys, 2)
                         Else
                             AttName = attribClassByName(Q2Attib, False, True, varKinds.attribute)
+                            If AttName Is Nothing Then Exit Sub
                             dl.QueueDiscipAttrib = AttName.name
                         End If
                     End If
@@ -1400,6 +1401,7 @@ DoRead:
 
         If Len(S) < 4 Then Exit Sub
         If Mid(S, 1, 2) = "  " Then
+            If Re Is Nothing Then Exit Sub
             brakeToSubs(headline(6, 1), "|", remText)
             ' Only the first five parts of headline(6, 1) are used: four numeric costs, then the
             ' failure line.
