@@ -777,10 +777,6 @@ Friend Module ReadWrite
                     rKind = Delays(i).delaySelection.getRuleKind(attribName)
                     If rKind = RuleClass.Rulekind.outSequence Then
                         mc = False
-                        If Delays(i).delaySelection.isSingleSequence Then
-                            Psequence = space1 & space1 & delaySequence(v, _
-                                    Delays(i).delayExitDelays, ", ", mc)
-                        Else
                             For j = 0 To Nentities - 1
                                 Psequence = space1 & space1 & Entities(j).properName(encoded) & ": "
                                 ' Called only to fill v with entity j's sequence; the result is
@@ -802,7 +798,6 @@ Friend Module ReadWrite
                                     End If
                                 Next I1
                             Next j
-                        End If
                         ' The footnote appears when any entity's sequence contains alternatives.
                         If mc Then PrintLineS(fn, outPrinTxt(49))
                     End If

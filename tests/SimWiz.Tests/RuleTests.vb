@@ -81,6 +81,46 @@ Public Class RuleTests
     End Sub
 
     ''' <summary>
+    ''' Line's exit rule "according to predefined sequence" gets one sequence 2,1 for both entities on
+    ''' its page; File > Save then File > Open shows no read error and gives each entity 2,1 again.
+    ''' </summary>
+    <Fact>
+    Public Sub OneSequenceForAllEntitiesIsSavedAndReadBack()
+        Dim model = Path.Combine(RunTests.Dir, "OneSequence.swm"), saved = Path.Combine(RunTests.Dir, "OneSequenceSaved.swm")
+        Directory.CreateDirectory(RunTests.Dir)
+        File.WriteAllText(model, "Entity Types that Pass Through the System" & vbCrLf & " Customer" & vbCrLf & " VIP" & vbCrLf & vbCrLf &
+            "Delays where Entities Wait" & vbCrLf & " Line waits for resource to become free" & vbCrLf &
+            " Desk waits for nothing - waits 0 time" & vbCrLf & " Phone waits for nothing - waits 0 time" & vbCrLf & vbCrLf &
+            "Entity Entries to Delays" & vbCrLf & " Customer arrives at Line" & vbCrLf & " VIP arrives at Line" & vbCrLf & vbCrLf &
+            "Possible Moves between Connected Delays" & vbCrLf & " from Line to Desk" & vbCrLf & " from Line to Phone" & vbCrLf)
+        WithMainWindow(Sub(f)
+                           File.Delete(saved)
+                           Dim seen = RunTests.Run(f, model, Sub()
+                                                                 goToStageNo(StepKind.DelayExitRule)
+                                                                 f.ListBox1.SelectedItem = "Line"
+                                                                 f.ButtonApply.PerformClick()
+                                                                 f.MenuItem6.PerformClick()
+                                                                 f.MenuItem5.PerformClick()
+                                                             End Sub, saved & "|" & saved,
+                               Function(d)
+                                   If TypeOf d Is EntryRuleSelect Then
+                                       CType(d, EntryRuleSelect).ListBox1.SelectedIndex = 3
+                                       d.BeginInvoke(Sub() Click(d, "Apply"))
+                                   ElseIf TypeOf d Is SequenceForm Then
+                                       CType(d, SequenceForm).OneRB.Checked = True
+                                       CType(d, SequenceForm).SequenceTextBox.Text = "2,1"
+                                       Click(d, "Apply")
+                                   Else
+                                       Return TypeOf d Is ReadErrFrm AndAlso Click(d, "Close")
+                                   End If
+                                   Return True
+                               End Function)
+                           Assert.DoesNotContain("Error while Reading the Model", seen)
+                           Assert.Equal({"2,1", "2,1"}, {Entities(0).Sequence, Entities(1).Sequence})
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Help > Register with a made-up name and key is refused and stores nothing; a made-up
     ''' stored registration read at the start leaves the free edition too.
     ''' </summary>
