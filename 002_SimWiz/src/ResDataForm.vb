@@ -32,6 +32,11 @@ Partial Public Class ResDataForm
          MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.ierrCost)
          Exit Sub
       End If
+      ' A visible capacity box is checked too, before anything is written.
+      If Me.TxtBcapacity.Visible AndAlso Not IsNumeric(Me.TxtBcapacity.Text) Then
+         MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.ierrUnitNumber)
+         Exit Sub
+      End If
       ResInst.costPerBusyHour = CSng(Me.TxtBpertime.Text)
       ResInst.costPerUse = CSng(Me.TxtBperuse.Text)
       ResInst.costOverHperTU = CSng(Me.TxtBoverhead.Text)

@@ -194,6 +194,50 @@ Public Class WizardTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Opens an example model and applies its Cashier on the resource data page, with fixed capacity
+    ''' (choice 0) or a schedule (1). Each form of the program that opens is handed to act once it
+    ''' shows (an exception closes it and is thrown here); a message box gets OK. Returns the dialogs' texts.
+    ''' </summary>
+    Private Function ResourceData(ByVal f As Form1, ByVal choice As Integer, ByVal act As Action(Of Form)) As List(Of String)
+        Open(f, "Resource" & choice)
+        goToStageNo(StepKind.ResourceData)
+        Pick(f, 0, choice)
+        Dim failure As Exception = Nothing
+        Dim shown = Answering(Sub() f.ButtonApply.PerformClick(),
+                              Sub(d)
+                                  If d.GetType().Assembly IsNot GetType(Form1).Assembly Then Click(d, "OK") : Return
+                                  d.BeginInvoke(Sub()
+                                                    Try
+                                                        act(d)
+                                                    Catch ex As Exception
+                                                        failure = If(failure, ex)
+                                                        d.Close()
+                                                    End Try
+                                                End Sub)
+                              End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
+        Return shown
+    End Function
+
+    ''' <summary>A capacity that is not a number is refused with its message before the costs are written; the form stays open.</summary>
+    <Fact>
+    Public Sub CapacityThatIsNotANumberChangesNoCost()
+        WithNewModel(Sub(f)
+                           Dim stayed As Boolean
+                           Dim shown = ResourceData(f, 0, Sub(d)
+                                                              Dim r = CType(d, ResDataForm)
+                                                              r.TxtBpertime.Text = "5" : r.TxtBcapacity.Text = "abc"
+                                                              Click(d, "Apply")
+                                                              stayed = d.Visible
+                                                              Click(d, "Close")
+                                                          End Sub)
+                           Assert.Contains(OnePart(OnePartTypes.ierrUnitNumber), shown)
+                           Assert.True(stayed)
+                           Assert.Equal(0, resourceClassByName("Cashier", False, "").costPerBusyHour)
+                       End Sub)
+    End Sub
+
     ''' <summary>On a delay with one task before entry and one after exit, deleting the task before entry from the task list leaves the after-exit header and its task.</summary>
     <Fact>
     Public Sub DeletingTheOnlyTaskBeforeEntryLeavesTheTasksAfterExit()
