@@ -96,6 +96,7 @@ Public Class ResponseFrm
                     ready2beApplied = True
                 Else
                     ' here if: True even if no more questions (should set: mIsReady2Apply = true)
+                    ready2beApplied = False
                     Label2.Visible = True ' must be here before .Add(.. or error 
                     ' Setting SelectedIndex raises ListBox2_SelectedIndexChanged, which fills
                     ' ResponseFuncT and the summary label.
