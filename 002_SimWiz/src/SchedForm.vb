@@ -122,6 +122,8 @@ Public Class SchedForm
 
             If Me.ListBox1.Items.Count = 0 Then
                 presentEntity.Scedule = Nothing
+                modelChanged = True
+                Me.Close()
                 Exit Sub
             End If
 
@@ -139,10 +141,9 @@ Public Class SchedForm
             If RbtnPeriodic.Checked Then
                 presentEntity.Scedule.periodicSchedule = True
             Else : presentEntity.Scedule.periodicSchedule = False
-                ' A non-numeric end rate drops the whole schedule, including rows already parsed.
+                ' A non-numeric end rate keeps the form open so the rate can be corrected.
                 If Not IsNumeric(TxtCapacity.Text) Then
                     OnePartMsg(OnePartTypes.ierrAllNum)
-                    presentEntity.Scedule = Nothing
                     Exit Sub
                 End If
                 presentEntity.Scedule.varAfterSchedule = TxtCapacity.Text
@@ -151,6 +152,8 @@ Public Class SchedForm
 
             If Me.ListBox1.Items.Count = 0 Then
                 presentResource.Scedule = Nothing
+                modelChanged = True
+                Me.Close()
                 Exit Sub
             End If
 
@@ -167,7 +170,6 @@ Public Class SchedForm
             Else : presentResource.Scedule.periodicSchedule = False
                 If Not IsNumeric(TxtCapacity.Text) Then
                     OnePartMsg(OnePartTypes.ierrAllNum)
-                    presentResource.Scedule = Nothing
                     Exit Sub
                 End If
                 presentResource.Scedule.varAfterSchedule = TxtCapacity.Text
@@ -218,7 +220,6 @@ Public Class SchedForm
             Else : presentAttribute.Scedule.periodicSchedule = False
                 If Not IsNumeric(TxtCapacity.Text) Then
                     OnePartMsg(OnePartTypes.ierrAllNum)
-                    presentAttribute.Scedule = Nothing
                     Exit Sub
                 End If
                 presentAttribute.Scedule.varAfterSchedule = TxtCapacity.Text

@@ -220,6 +220,27 @@ Public Class WizardTests
         Return shown
     End Function
 
+    ''' <summary>A resource schedule whose end rate is not a number shows the message and stays open; with the rate corrected, Apply saves it and closes.</summary>
+    <Fact>
+    Public Sub ScheduleWithABadEndRateCanBeCorrected()
+        WithNewModel(Sub(f)
+                           Dim stayed, closed As Boolean
+                           Dim shown = ResourceData(f, 1, Sub(d)
+                                                              If TypeOf d Is ResDataForm Then Click(d, "Add schedule") : Click(d, "Apply") : Return
+                                                              Dim s = CType(d, SchedForm)
+                                                              s.TxtDuration.Text = "60" : s.TxtValue.Text = "1" : s.AddBtn.PerformClick()
+                                                              s.RbtnNotPeriodic.Checked = True
+                                                              s.TxtCapacity.Text = "abc" : s.Bok.PerformClick()
+                                                              stayed = s.Visible
+                                                              s.TxtCapacity.Text = "2" : s.Bok.PerformClick()
+                                                              closed = Not s.Visible
+                                                          End Sub)
+                           Assert.Contains(OnePart(OnePartTypes.ierrAllNum), shown)
+                           Assert.True(stayed And closed)
+                           Assert.Equal(2, resourceClassByName("Cashier", False, "").Scedule.varAfterSchedule)
+                       End Sub)
+    End Sub
+
     ''' <summary>A capacity that is not a number is refused with its message before the costs are written; the form stays open.</summary>
     <Fact>
     Public Sub CapacityThatIsNotANumberChangesNoCost()
