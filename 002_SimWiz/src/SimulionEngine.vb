@@ -313,7 +313,7 @@ sorry:
         ii = Len(EDtrace(iEntity)) + 1 - (8 + ColWidthTime) 'here ii the location of old index
         ' A line that still ends in "):" holds only the header, so the first entry is appended
         ' without comparing times.
-        If Mid(EDtrace(iEntity), Len(EDtrace(iEntity)) - 1) = "):" Then
+        If Right(EDtrace(iEntity), 2) = "):" Then
 
             EDtrace(iEntity) = EDtrace(iEntity) + " " + MyFormat(getTime(), ColWidthTime, decPlacesTime) + " " + MyFormat(Dname, 7, Justify.Left)
             Exit Sub
@@ -594,7 +594,7 @@ sorry:
                 If getNumberInQueue(D(i).OurQnumber) > 0 Then
                     If sameValue Then ' use the delay in which entered the enabling event
                         our_hndl(i) = getHandleInQWith(D(i).OurQnumber, H, at)
-                        If our_hndl(i) > 0 Then nDs += 1
+                        If our_hndl(i) >= 0 Then nDs += 1
                     Else
                         nDs += 1 'any of the other needed is ok in this cycle
                     End If
@@ -826,6 +826,7 @@ sorry:
         Dim D As DelayClass
         Dim batchDone, isError As Boolean
         Dim process As Double
+        RemoveHandler processTimer.Tick, AddressOf TimerEventProcessor
         AddHandler processTimer.Tick, AddressOf TimerEventProcessor
         setAttribute(cE, sysAttrib.TimeEntrance, getTime())
         If Delays(dI).isQueueType And getTime() >= WarmUp Then EDstats(Delays(dI).OurQnumber - 1, eI).entries += 1
@@ -941,7 +942,7 @@ sorry:
                 leavingDelay(D2, nextE, True) 'all needed stats
                 If abortSimulation Then Return runTooLong
                 nextE = restoreCe(nextE) 'we are lost  last exited entity
-                reserveResource4(cE)
+                reserveResource4(nextE)
                 Schedule(nextE, eventTypes.ENTER_DELAY, 0)
             Else
                 D = higherProior4resourceIn(Delays(dI))
