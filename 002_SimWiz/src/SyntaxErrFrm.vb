@@ -13,8 +13,8 @@ Partial Public Class SyntaxErrFrm
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If Not (F Is Nothing) Then
             F.correctLater = False
-            Me.Close()
         End If
+        Me.Close()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
