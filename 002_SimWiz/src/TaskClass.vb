@@ -225,6 +225,7 @@ Public Class TaskClass
                 ' -48 is returned whenever formula evaluation set abortSimulation.
                 If abortSimulation Then Return runTooLong
                 If RankNo < 1 Then
+                    Return -1
                 Else
                     Ent = entityFromRankIn(Qfrom, RankNo)
                     Return Ent
@@ -365,7 +366,7 @@ Public Class TaskClass
                     MsgBox("Cannot write on file " & secondLine)
                 End Try
         End Select
-        Return False
+        Return True
     End Function
 
     Public Function getKind() As taskKind
