@@ -1726,12 +1726,12 @@ DoRead:
                 End If
             ElseIf Len(S) > 8 Then
                 ' Schedule rows are fixed width: columns 1 to 9 hold a positive number and the
-                ' rest a non-negative one. Each row is appended as a new column of the 2 x n
-                ' table, so the second row lands in (0, 1) and (1, 1).
+                ' rest a non-negative one, any number for a variable. Each row is appended as a new
+                ' column of the 2 x n table, so the second row lands in (0, 1) and (1, 1).
                 Dim S1 As String = Trim(Mid(S, 1, 9))
                 Dim S2 As String = Trim(Mid(S, 10))
                 If Not (IsNumericE(S1, PosNeg.Positive, RETxt(43), S)) Or _
-                    Not (IsNumericE(S2, PosNeg.nonNegative, RETxt(47), S)) Then Exit Sub
+                    Not (IsNumericE(S2, If(NamedOut Is Nothing, PosNeg.nonNegative, PosNeg.notRestricted), RETxt(47), S)) Then Exit Sub
                 If Not (NamedOut Is Nothing) Then
                     If NamedOut.Scedule Is Nothing Then
                         NamedOut.Scedule = New ScedulClass

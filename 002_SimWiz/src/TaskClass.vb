@@ -327,6 +327,7 @@ Public Class TaskClass
                     ' cyclically; the ERC range wraps the same way.
                     If EOF(intTasks(q).OurFileNo) Then _
                     Seek(intTasks(q).OurFileNo, 1)
+                    If EOF(intTasks(q).OurFileNo) Then Return False
                     newLine = LineInput(intTasks(q).OurFileNo)
                 Else
                     If intTasks(q).ERCpointer > UBound(intTasks(q).ERC.range) Then intTasks(q).ERCpointer = 0

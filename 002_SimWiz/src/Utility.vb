@@ -39,6 +39,10 @@ Module Utility
                     ' Position 1 is the start of the file, so reading wraps around to the first
                     ' line.
                     Seek(fileNumber, 1)
+                    If EOF(fileNumber) Then
+                        errorInd = ReadError.endOfFile
+                        Return 0.0
+                    End If
                     Return readNextNumber(fileNumber, to2rewined, errorInd)
                 Else
                     errorInd = ReadError.endOfFile
@@ -63,6 +67,8 @@ Module Utility
     ''' </summary>
     Function IsNumericE(ByVal X As Object, Optional ByVal restriction As PosNeg = PosNeg.notRestricted, Optional ByVal errorText As String = "", Optional ByVal fromLine As String = "") As Boolean
         Dim ans As Boolean = IsNumeric(X)
+        If ans AndAlso restriction = PosNeg.nonNegative AndAlso CDbl(X) < 0 Then ans = False
+        If ans AndAlso restriction = PosNeg.Positive AndAlso CDbl(X) <= 0 Then ans = False
         If ans Then Return ans
         If errorText = "" Then Return ans
         msgReadErr(errorText, fromLine)

@@ -152,6 +152,17 @@ Public Class RunSlipTests
                    End Sub)
     End Sub
 
+    ''' <summary>Run > Simulate with inter-arrival times from an empty file reread at its end: the run ends, and its results report shows the one customer made at the start.</summary>
+    <Fact>
+    Public Sub EmptyRereadArrivalFileEndsTheRun()
+        Dim arrivals = Path.Combine(Directory.CreateDirectory(RunTests.Dir).FullName, "EmptyArrivals.txt")
+        System.IO.File.WriteAllText(arrivals, "")
+        WithMainWindow(Sub(f)
+                           Dim report = RunTests.Simulate(f, "EmptyArrivals", "read from " & arrivals & " (on endfile reread from beginning)", "4")
+                           Assert.Equal(1.0, RunTests.Number(report, "Customer +(\d+) "))
+                       End Sub)
+    End Sub
+
     ''' <summary>Run > Simulate with a missing inter-arrival file: the program's message, and the menus come back.</summary>
     <Fact>
     Public Sub MissingArrivalFileIsReported()
