@@ -122,6 +122,7 @@ Public Class classPlot
       px = plotLeft + (X(I) - minX) * fx - 2 : py = ymax + ((Y(I) - minY) * fy - 2)
       g.DrawEllipse(drawPen, px, py, 4, 4)
     Next
+    drawPen.Dispose() : strFormat.Dispose()
 
   End Sub
   Public Sub New(ByVal nameX As String, ByVal nameY As String, ByVal XY(,) As Single)
