@@ -25,11 +25,18 @@ Partial Public Class frmPlot
         bm2 = New Bitmap(W, H)
         If dlg.ShowDialog() = DialogResult.OK Then
             filnam = dlg.FileName
+            grf.Dispose()
             grf = Graphics.FromImage(bm2)
-            grf.FillRectangle(New SolidBrush(Color.White), 0, 0, W, H)
+            Using br As New SolidBrush(Color.White)
+                grf.FillRectangle(br, 0, 0, W, H)
+            End Using
             parentClass.drawPlot(grf, New Size(W, H), False)
             bm2.Save(filnam, System.Drawing.Imaging.ImageFormat.Gif)
         End If
+        grf.Dispose()
+        bm.Dispose()
+        bm2.Dispose()
+        dlg.Dispose()
     End Sub
 
     Private Sub frmPlot_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
