@@ -218,6 +218,7 @@ Module modANOVA
             filename = saveFileDialog.FileName
             ' File number 1 is fixed here, and printAnovaTable receives the same number.
             FileOpen(1, filename, OpenMode.Output)
+            Try
 
             For designNum = 0 To UBound(modelnames)
                 If Not modelnames(designNum).result Is Nothing Then
@@ -258,7 +259,9 @@ Module modANOVA
             End If
 
             'closing file
+            Finally
             FileClose(1)
+            End Try
             ' Opens the closed report with the application associated with its extension.
             openWrittenFile(filename)
         End If  'is positive that wants to save
@@ -318,6 +321,7 @@ Module modANOVA
         Dim SStotal As Double = 0.0R, SSnoise As Double = 0.0R, Q As Double = 0.0R, q2 As Double
         Dim qDiff As Double
         Dim NtotalReps As Integer = 0
+        Dim nWithResults As Integer = 0
         'caluclating total and correction factor and replication term of ANOVA
         For designI = 0 To UBound(modelnames)
             If Not modelnames(designI).result Is Nothing Then
@@ -325,6 +329,7 @@ Module modANOVA
                     haveSameNreps = False
                 End If
                 NtotalReps += UBound(modelnames(designI).result) + 1
+                nWithResults += 1
                 modelnames(designI).mean = 0.0R ' used to store sum to be later averaged
                 For j = 0 To UBound(modelnames(designI).result)
                     SStotal += modelnames(designI).result(j)
@@ -349,7 +354,7 @@ Module modANOVA
             For j = 0 To nreplic - 1
                 q2 = 0.0R
                 For designI = 0 To UBound(modelnames)
-                    q2 += modelnames(designI).result(j)
+                    If Not modelnames(designI).result Is Nothing Then q2 += modelnames(designI).result(j)
                 Next designI
                 qDiff += q2 ^ 2
             Next j
@@ -371,11 +376,11 @@ Module modANOVA
         ExperimentDesign.LQ(kLast).SS = SSnoise - SStotal ^ 2 / NtotalReps
         ExperimentDesign.LQ(kLast).df = NtotalReps - 1
         ExperimentDesign.LQ(0).SS = Q - SStotal ^ 2 / NtotalReps
-        ExperimentDesign.LQ(0).df = UBound(modelnames)
+        ExperimentDesign.LQ(0).df = nWithResults - 1
         If haveSameNreps Then
             ' Replication SS is the sum of squared column sums divided by the number of variants,
             ' minus the correction term.
-            ExperimentDesign.LQ(1).SS = qDiff / (UBound(modelnames) + 1) - SStotal ^ 2 / NtotalReps
+            ExperimentDesign.LQ(1).SS = qDiff / nWithResults - SStotal ^ 2 / NtotalReps
             ExperimentDesign.LQ(1).df = nreplic - 1
 
             ExperimentDesign.LQ(kLast - 1).SS = ExperimentDesign.LQ(kLast).SS - (ExperimentDesign.LQ(0).SS + ExperimentDesign.LQ(1).SS)
