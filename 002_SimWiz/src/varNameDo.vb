@@ -90,7 +90,7 @@ Partial Public Class varNameDo
         Else
             newT = delayOwner.AddNewTask(isInFront, addTaskOption(kind, 0), Me.Txt1.Text, Me.Txt2.Text, "")
             If Not DisplayF Is Nothing Then DisplayF.Invalidate()
-            If kind = taskKind.Assign Then newT.remName = Trim(myAnnotation)
+            If kind = taskKind.Assign Or kind = taskKind.Plot Then newT.remName = Trim(myAnnotation)
         End If
         listadditionals(delayOwner)
         listState = listStates.lingering
