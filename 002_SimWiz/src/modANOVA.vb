@@ -219,48 +219,46 @@ Module modANOVA
             ' File number 1 is fixed here, and printAnovaTable receives the same number.
             FileOpen(1, filename, OpenMode.Output)
             Try
+                For designNum = 0 To UBound(modelnames)
+                    If Not modelnames(designNum).result Is Nothing Then
+                        'print only if you got results
+                        Print(1, MyFormat(modelnames(designNum).modelName, ColWidthTime, Justify.Left))
+                        For iNumRepl = 0 To UBound(modelnames(designNum).result)
+                            If iNumRepl > 0 Then Print(1, "  ") 'separate replications
+                            Print(1, MyFormat(modelnames(designNum).result(iNumRepl), ColWidthTime, decPlacesTime))
+                        Next
+                        PrintLine(1, "")
+                    End If
+                Next
 
-            For designNum = 0 To UBound(modelnames)
-                If Not modelnames(designNum).result Is Nothing Then
-                    'print only if you got results
-                    Print(1, MyFormat(modelnames(designNum).modelName, ColWidthTime, Justify.Left))
-                    For iNumRepl = 0 To UBound(modelnames(designNum).result)
-                        If iNumRepl > 0 Then Print(1, "  ") 'separate replications
-                        Print(1, MyFormat(modelnames(designNum).result(iNumRepl), ColWidthTime, decPlacesTime))
-                    Next
-                    PrintLine(1, "")
+                'take care of ANOVA calculations 
+                analyze() 'place result in ANOVA Table
+                'print mean and variance
+
+                printAnovaTable(ExperimentDesign.LQ, 1) 'print results obout pvalues
+                Print(1, vbCrLf)
+                ' LQ(0) is the variant row. When its p-value is above the threshold, only the
+                ' no-difference message is written and no ranking is done.
+                If ExperimentDesign.LQ(0).pValue > pValue Then 'not significant
+                    PrintLine(1, ExperimentDesign.edErrMasg(15))
+                Else ' sifnificant
+
+
+
+                    'if diff use boxes procedure to find settle on a set of best
+                    PrintLine(1, ExperimentDesign.edErrMasg(16))
+                    'order results 
+                    orderResults() 'in ascending order - for minimization best first
+
+                    'print best
+                    For designNum = 0 To ExperimentDesign.limitBest
+                        PrintLine(1, modelnames(ExperimentDesign.Order(designNum)).modelName)
+                    Next designNum
+
                 End If
-            Next
-
-            'take care of ANOVA calculations 
-            analyze() 'place result in ANOVA Table
-            'print mean and variance
-
-            printAnovaTable(ExperimentDesign.LQ, 1) 'print results obout pvalues
-            Print(1, vbCrLf)
-            ' LQ(0) is the variant row. When its p-value is above the threshold, only the
-            ' no-difference message is written and no ranking is done.
-            If ExperimentDesign.LQ(0).pValue > pValue Then 'not significant
-                PrintLine(1, ExperimentDesign.edErrMasg(15))
-            Else ' sifnificant
-
-
-
-                'if diff use boxes procedure to find settle on a set of best
-                PrintLine(1, ExperimentDesign.edErrMasg(16))
-                'order results 
-                orderResults() 'in ascending order - for minimization best first
-
-                'print best
-                For designNum = 0 To ExperimentDesign.limitBest
-                    PrintLine(1, modelnames(ExperimentDesign.Order(designNum)).modelName)
-                Next designNum
-
-            End If
-
-            'closing file
             Finally
-            FileClose(1)
+                'closing file
+                FileClose(1)
             End Try
             ' Opens the closed report with the application associated with its extension.
             openWrittenFile(filename)
