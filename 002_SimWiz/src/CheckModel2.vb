@@ -426,7 +426,7 @@ foundNoRes:
                 For ind = 0 To Delays(i).NneededResources - 1
                     If Delays(i).NeededResources(ind).Res Is R Then Exit For
                 Next ind
-                If ind < Delays(i).NneededResources AndAlso Delays(i).NeededResources(ind).Res Is R Then
+                If ind < Delays(i).NneededResources Then
                     Nres = Delays(i).NneededResources
                     If Nres = 1 Then
                         ' -1 marks a delay left without resources. Checks elsewhere test
