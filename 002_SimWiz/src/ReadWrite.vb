@@ -777,27 +777,27 @@ Friend Module ReadWrite
                     rKind = Delays(i).delaySelection.getRuleKind(attribName)
                     If rKind = RuleClass.Rulekind.outSequence Then
                         mc = False
-                            For j = 0 To Nentities - 1
-                                Psequence = space1 & space1 & Entities(j).properName(encoded) & ": "
-                                ' Called only to fill v with entity j's sequence; the result is
-                                ' ignored.
-                                isRuleFaulty(Delays(i).delaySelection, _
-                                          j, v, rs, Delays(i))
-                                Psequence = Psequence & delaySequence(v, _
-                                        Delays(i).delayExitDelays, ", ", conOr)
-                                mc = mc Or conOr
-                                ' v is reused for the wrapped lines: width 58 with " _" as the
-                                ' continuation mark. PrintLineS may break these lines again at
-                                ' IntenetMaxLineLen.
-                                brakeToLines(Psequence, 58, v)
-                                For I1 = 0 To UBound(v)
-                                    If I1 = UBound(v) Then
-                                        PrintLineS(fn, v(I1))
-                                    Else
-                                        PrintLineS(fn, v(I1) & " _")
-                                    End If
-                                Next I1
-                            Next j
+                        For j = 0 To Nentities - 1
+                            Psequence = space1 & space1 & Entities(j).properName(encoded) & ": "
+                            ' Called only to fill v with entity j's sequence; the result is
+                            ' ignored.
+                            isRuleFaulty(Delays(i).delaySelection, _
+                                      j, v, rs, Delays(i))
+                            Psequence = Psequence & delaySequence(v, _
+                                    Delays(i).delayExitDelays, ", ", conOr)
+                            mc = mc Or conOr
+                            ' v is reused for the wrapped lines: width 58 with " _" as the
+                            ' continuation mark. PrintLineS may break these lines again at
+                            ' IntenetMaxLineLen.
+                            brakeToLines(Psequence, 58, v)
+                            For I1 = 0 To UBound(v)
+                                If I1 = UBound(v) Then
+                                    PrintLineS(fn, v(I1))
+                                Else
+                                    PrintLineS(fn, v(I1) & " _")
+                                End If
+                            Next I1
+                        Next j
                         ' The footnote appears when any entity's sequence contains alternatives.
                         If mc Then PrintLineS(fn, outPrinTxt(49))
                     End If
