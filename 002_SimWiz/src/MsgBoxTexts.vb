@@ -284,9 +284,9 @@ Module MsgBoxTexts
     ''' user answers Yes (stop) and True to continue.
     ''' </summary>
     Public Function SSSerrMsgBox(ByVal delayName As String, ByVal ReturnedValue As Integer) As Object
-        ' Codes of -2 and above are not errors, and codes of -20 and below have no text, so both return
-        ' True and the run goes on with no dialog. Otherwise code -n picks SSSerrTxt(n); for
-        ' example -17 gives "queue is empty".
+        ' Codes of -2 and above are not errors, and codes of -20 and below have no text, so
+        ' both return True and the run goes on with no dialog. Otherwise code -n picks
+        ' SSSerrTxt(n); for example -17 gives "queue is empty".
         If (ReturnedValue >= -2) Or (-ReturnedValue >= UBound(SSSerrTxt)) Then Return True
 
         Dim mess As String
