@@ -138,8 +138,8 @@ Module StringPlus
         End If
         If extraDeci > 0 Then
             lenS = lenS + extraDeci
-            Dim duh As Integer
-            For duh = 1 To extraDeci
+            Dim counter As Integer
+            For counter = 1 To extraDeci
                 newNumberS = newNumberS & "0"
             Next
         End If
