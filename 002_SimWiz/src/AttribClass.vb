@@ -11,7 +11,7 @@ Public Class AttribClass
 
     Public name As String 'the attrib name or varname
 
-    Public VarNotAttrib As Boolean 'true if objName refers to the name of
+    Public VarNotAttrib As Boolean 'true if name refers to the name of
     'a variable instead of an attrib
 
     Public isTimeFunction As Boolean
