@@ -18,7 +18,7 @@ Public Class ClassRegression
   Public Correlation(,) As Double
   Public Residual() As Double
   Private Y() As Double, X(,) As Double 'X.length=k-1, Y.Length=n-1
-  Private isInterceptZero As Boolean, sigmaSqrd, TotalSS, aveY As Double
+  Private isInterceptZero As Boolean, sigmaSqrd, TotalSS, sumY As Double
   Public Structure AnovaRow
     Public Name As String
     Public df As Integer
@@ -140,7 +140,7 @@ Public Class ClassRegression
     If Not isSolved Then Exit Sub
     ReDim Beta(P - 1)
     For I = 1 To P : Beta(I - 1) = b(I, 1) : Next
-    sigmaSqrd = 0.0 : TotalSS = 0.0 : aveY = 0
+    sigmaSqrd = 0.0 : TotalSS = 0.0 : sumY = 0
     ReDim Residual(N - 1)
     For I = 0 To N - 1
       Residual(I) = Y(I)
@@ -149,15 +149,14 @@ Public Class ClassRegression
       For J = icpt To P - 1
         Residual(I) -= Beta(J) * X(I, J - icpt)
       Next
-      ' aveY holds the sum of Y, not the mean.
-      sigmaSqrd += Residual(I) ^ 2 : aveY += Y(I) : TotalSS += Y(I) ^ 2
+      sigmaSqrd += Residual(I) ^ 2 : sumY += Y(I) : TotalSS += Y(I) ^ 2
     Next
     ReDim ANOVA(2)
     ANOVA(0).Name = "Regression" : ANOVA(1).Name = "Residual" : ANOVA(2).Name = "Total"
     ANOVA(1).df = N - P : ANOVA(2).df = N - icpt : ANOVA(0).df = P - icpt
     ' With an intercept the total SS is corrected for the mean: Y=1,2,3 gives 14-6^2/3=2. Without
     ' one it stays the raw sum of squares.
-    ANOVA(2).SS = TotalSS - icpt * aveY ^ 2 / N
+    ANOVA(2).SS = TotalSS - icpt * sumY ^ 2 / N
     ANOVA(1).SS = sigmaSqrd 'SStotal - regression
     ANOVA(0).SS = ANOVA(2).SS - ANOVA(1).SS
     For I = 0 To 1
