@@ -264,7 +264,7 @@ Module BasicEntityNet
     Private Function remvFq(ByVal Hndl As Integer, ByVal jQ As Integer) As Integer
         'given an entity and a queue, removes the entity from the queue
         Dim AHandle, nextHandle As Integer
-        Dim nPos As Integer = -1
+        Dim bHandle As Integer = -1
         If Hndl < 0 Or Hndl >= maxEntities Or jQ < 0 _
                                 Or jQ >= maxQueues Then
             remvFq = -3
@@ -289,15 +289,14 @@ Module BasicEntityNet
         Else
             Dim i As Integer = 0
             ' Walks at most size - 1 links past the head, and returns -8 if Hndl is not found.
-            ' Here nPos holds the predecessor handle, not a position.
             For nextHandle = 1 To queueSize(jQ) - 1
-                nPos = AHandle
+                bHandle = AHandle
                 AHandle = nextPos(AHandle)
                 i = i + 1
                 If (AHandle = Hndl) Then
                     queueSize(jQ) = queueSize(jQ) - 1
                     inQNo(Hndl) = inNoQ
-                    nextPos(nPos) = nextPos(AHandle)
+                    nextPos(bHandle) = nextPos(AHandle)
                     nextPos(Hndl) = inNoQ
                     remvFq = Hndl
                     Exit Function
