@@ -618,7 +618,7 @@ Module BasicEntityNet
             getNextEvent = -5
             Exit Function
         End If
-        Dim jQ As Integer
+        Dim Hndl As Integer
 
         ' The previous event's entity must be scheduled, queued or disposed before the next event
         ' can be taken; otherwise this returns -13.
@@ -632,9 +632,9 @@ Module BasicEntityNet
             getNextEvent = 0 : Exit Function
         End If
 
-        jQ = firstPos(1) 'firstPos(FEC)
+        Hndl = firstPos(1) 'firstPos(FEC)
 
-        currentEntity = remvFq(jQ, 1) ' H = remove the fellow
+        currentEntity = remvFq(Hndl, 1) ' H = remove the fellow
 
         ' remvFq failure codes are passed through unchanged. After this point the clock moves to
         ' the event time, but never backwards.
