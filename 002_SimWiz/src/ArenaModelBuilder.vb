@@ -549,19 +549,19 @@ ErrHand:
                         ModuleObject.set_Data("Value(1)", Ghost(I).firstLine)
                     Else
                         Dim nam1(), nam2() As String
-                        Dim commaNum, NN As Integer
-                        Dim nam, NNstring As String, targetVar As AttribClass, movedSystem As Boolean
+                        Dim LeftP, NN As Integer
+                        Dim nam, NNstring As String, targetVar As AttribClass, isLast As Boolean
                         brakeToSubs(Ghost(I).firstLine, "|", nam1)
                         brakeToSubs(Ghost(I).secondLine, "|", nam2)
                         For J = 0 To UBound(nam1)
-                            ' commaNum is the position of "(", not of a comma. A name that starts
-                            ' with "(" gives 1 and is skipped.
-                            commaNum = InStr(nam1(J), "(")
-                            If commaNum = 0 Then
+                            ' LeftP is the position of "(". A name that starts with "(" gives 1 and is
+                            ' skipped.
+                            LeftP = InStr(nam1(J), "(")
+                            If LeftP = 0 Then
                                 targetVar = Find.attribClassByName(nam1(J), True, False, NameInventory.varKinds.varOrAttr)
                                 nam = nam1(J)
-                            ElseIf commaNum > 1 Then
-                                nam = Mid(nam1(J), 1, commaNum - 1)
+                            ElseIf LeftP > 1 Then
+                                nam = Mid(nam1(J), 1, LeftP - 1)
                                 targetVar = Find.attribClassByName(nam, True, False, NameInventory.varKinds.varOrAttr)
                             Else
                                 targetVar = Nothing
@@ -575,21 +575,21 @@ ErrHand:
                                     ElseIf targetVar.maxColN = 0 Then
                                         ModuleObject.set_Data("Type(" & CStr(J + 1) & ")", "Variable Array (1D)")
                                         ' This takes the text between "(" and the last character
-                                        ' as the row; for "X(3)", commaNum is 2 and the row is
+                                        ' as the row; for "X(3)", LeftP is 2 and the row is
                                         ' "3".
-                                        NNstring = Mid$(nam1(J), commaNum + 1, Len(nam1(J)) - (1 + commaNum)) 'take out row of Attribute
+                                        NNstring = Mid$(nam1(J), LeftP + 1, Len(nam1(J)) - (1 + LeftP)) 'take out row of Attribute
                                         ModuleObject.set_Data("Row(" & CStr(J + 1) & ")", NNstring)
                                     Else
                                         ' NN is used as the position of the comma between row and
-                                        ' column. For "X(2,5)", commaNum is 2 and NN is 4, giving
+                                        ' column. For "X(2,5)", LeftP is 2 and NN is 4, giving
                                         ' row "2" and column "5".
-                                        NN = nextComma(nam1(J), commaNum + 1, movedSystem, True)
+                                        NN = nextComma(nam1(J), LeftP + 1, isLast, True)
                                         ' The 2D assignment is written only when the row text is
                                         ' non-empty; otherwise this line gets only a name and a
                                         ' value.
-                                        If NN > commaNum + 1 Then
+                                        If NN > LeftP + 1 Then
                                             ModuleObject.set_Data("Type(" & CStr(J + 1) & ")", "Variable Array (2D)")
-                                            NNstring = Mid$(nam1(J), commaNum + 1, NN - (commaNum + 1)) 'take out row of Attribute
+                                            NNstring = Mid$(nam1(J), LeftP + 1, NN - (LeftP + 1)) 'take out row of Attribute
                                             ModuleObject.set_Data("Row(" & CStr(J + 1) & ")", NNstring)
                                             NNstring = Mid$(nam1(J), NN + 1, Len(nam1(J)) - (1 + NN))
                                             ModuleObject.set_Data("Column(" & CStr(J + 1) & ")", NNstring)
