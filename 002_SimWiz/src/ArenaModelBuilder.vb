@@ -955,16 +955,16 @@ ErrHand1:
     ''' Picture.Report.
     ''' </summary>
     Private Function makeAname(ByVal picSpec As String) As String
-        Dim B As String, commaNum As Integer
+        Dim B As String, positionPoint As Integer
         If Len(picSpec) <= 5 Then
             B = "Picture.Report"
         Else
             B = Mid(picSpec, 2)
-            commaNum = InStr(B, ".")
-            If commaNum < 2 Then
+            positionPoint = InStr(B, ".")
+            If positionPoint < 2 Then
                 B = "Picture.Report"
             Else
-                B = Mid(B, 1, commaNum - 1)
+                B = Mid(B, 1, positionPoint - 1)
                 Dim uppercase As Integer = Asc(B)
                 ' Subtracting 32 upper-cases only a lowercase ASCII first letter.
                 If uppercase >= Asc("a") And uppercase <= Asc("z") Then uppercase -= 32
