@@ -688,8 +688,8 @@ ErrHand:
                             ModuleObject.set_Data("Percent True", S(0))
                         ElseIf Ghost(I).relativeDelay.delaySelection.getRuleKind(ruleAttrName) = _
                         RuleClass.Rulekind.outFunction Then
-                            Dim S() As String, ruleErr As String, III() As Integer
-                            isIfOK(Ghost(I).relativeDelay.delaySelection.ArenaRuleText, S, III, ruleErr)
+                            Dim S() As String, ruleErr As String, sChoiceCount() As Integer
+                            isIfOK(Ghost(I).relativeDelay.delaySelection.ArenaRuleText, S, sChoiceCount, ruleErr)
                             If Not ruleErr = "" Then
                                 MsgBox(ruleErr, MsgBoxStyle.Exclamation, MsgBoxHeads(MsgBoxHeadTypes.ArnaBug))
                             Else
