@@ -842,13 +842,13 @@ ErrHand1:
                         ' branch goes to the module after the target ghost.
                         If fromD.delaySelection Is Nothing Then
                             M.Connections.Create(moFrom, moTo, "Next Label No", "Label")
-                            Dim zg As Integer = Aconnect(I).toGhost
-                            If zg >= 0 Then
-                                Dim zx As Integer = findConnWithFrom(0, zg)
-                                If zx >= 0 Then
-                                    moG1 = Aconnect(zx).toModule
+                            Dim gIdx As Integer = Aconnect(I).toGhost
+                            If gIdx >= 0 Then
+                                Dim connIndex As Integer = findConnWithFrom(0, gIdx)
+                                If connIndex >= 0 Then
+                                    moG1 = Aconnect(connIndex).toModule
                                     errStr = ""
-                                    If canBe2toBeConnected(zx, removedMo, moG1, errStr, B, removeD, dSearch1) Then
+                                    If canBe2toBeConnected(connIndex, removedMo, moG1, errStr, B, removeD, dSearch1) Then
                                         Dim mySecond As String = nextLabelString(moG1)
                                         M.Connections.Create(moFrom, moG1, "Next Label Yes", mySecond)
                                     Else
@@ -918,8 +918,8 @@ ErrHand1:
                         End If
                     ElseIf fromArenaName = "Search" Then
                         ' The Search's None branch skips to the module after the next ghost.
-                        Dim zx As Integer = findConnWithFrom(0, Aconnect(I).toGhost)
-                        If canBe2toBeConnected(zx, moG0, moG1, errStr, mR, dSearch0, dSearch1) Then
+                        Dim connIndex As Integer = findConnWithFrom(0, Aconnect(I).toGhost)
+                        If canBe2toBeConnected(connIndex, moG0, moG1, errStr, mR, dSearch0, dSearch1) Then
                             M.Connections.Create(moFrom, moG1, "Next Label None", nextLabelString(moG1))
                         Else
                             MsgBox(errStr, MsgBoxStyle.OkOnly, Nothing)
