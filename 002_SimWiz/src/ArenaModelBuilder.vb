@@ -281,32 +281,32 @@ ErrHand:
     ''' is placed.
     ''' </summary>
     Private Sub fixReadTimeURNames()
-        Dim nam, I As Integer
-        Dim fileNo As Integer = 0
+        Dim fileNo, I As Integer
+        Dim readTimeNo As Integer = 0
         Dim catNo As Integer = 0
         Dim URcat As Integer = 0
         Dim arnVar As Arena.Module
         On Error GoTo ErrHand
         For I = 0 To UBound(Ghost)
             If Ghost(I).ReadTimeRequired Then
+                readTimeNo += 1
+                ' fileNo numbers both read-time ghosts and ReadWrite ghosts, so every File module
+                ' F00n gets a distinct number. readTimeNo counts read-time ghosts only.
                 fileNo += 1
-                ' nam numbers both read-time ghosts and ReadWrite ghosts, so every File module
-                ' F00n gets a distinct number. fileNo counts read-time ghosts only.
-                nam += 1
-                Ghost(I).fileNo = nam
-                Ghost(I).ArenaReadTime = "ReadTime00" & Trim(CStr(fileNo))
+                Ghost(I).fileNo = fileNo
+                Ghost(I).ArenaReadTime = "ReadTime00" & Trim(CStr(readTimeNo))
                 arnVar = M.Modules.Create("BasicProcess", "Variable", 0, 0)
-                arnVar.set_Data("Name", "ReadTime00" & Trim(CStr(fileNo)))
+                arnVar.set_Data("Name", "ReadTime00" & Trim(CStr(readTimeNo)))
                 If Ghost(I).read4CreatNot4Del Then
                     ' A read for a creation hands the variable name to the next ghost. Otherwise
                     ' the delay itself reads its duration from it (see putArenaModules).
-                    Ghost(I + 1).ArenaReadTime = "ReadTime00" & Trim(CStr(fileNo))
+                    Ghost(I + 1).ArenaReadTime = "ReadTime00" & Trim(CStr(readTimeNo))
                 Else
-                    Ghost(I).relativeDelay.ArenaReadTime = "ReadTime00" & Trim(CStr(fileNo))
+                    Ghost(I).relativeDelay.ArenaReadTime = "ReadTime00" & Trim(CStr(readTimeNo))
                 End If
             ElseIf Ghost(I).ArenaMname = "ReadWrite" Then
-                nam += 1
-                Ghost(I).fileNo = nam
+                fileNo += 1
+                Ghost(I).fileNo = fileNo
             ElseIf Ghost(I).URrequired Then
                 URcat += 1
                 ' Each ghost that needs a uniform draw gets its own UR(n) index, numbered from 1.
