@@ -27,7 +27,7 @@ Public Class ConditionForm
         Dim ifString As String
         Dim Names() As String
         Dim Btmp As DelayClass
-        Dim zz, arindex As Integer
+        Dim dIndex, arindex As Integer
         Dim yes() As Integer
         Dim nameofar As String
         Dim y As Integer
@@ -48,20 +48,20 @@ Public Class ConditionForm
             ppos = InStr(LblDel(y).Text, ".")
             del3nam = Mid(LblDel(y).Text, ppos + 1)
             Btmp = Find.delayClassByName(Trim(del3nam), False, "")
-            zz = -1
+            dIndex = -1
             For arindex = 0 To UBound(D)
                 If Btmp Is D(arindex) Then
-                    zz = arindex
+                    dIndex = arindex
                     Exit For
                 End If
             Next arindex
-            If zz >= 0 Then
+            If dIndex >= 0 Then
                 If y = 0 Then
-                    ifString = ifString + TxtCond(y).Text + "," + (zz + 1).ToString + ","
+                    ifString = ifString + TxtCond(y).Text + "," + (dIndex + 1).ToString + ","
                 ElseIf y = UBound(LblDel) Then
-                    ifString += (zz + 1).ToString
+                    ifString += (dIndex + 1).ToString
                 Else
-                    ifString = ifString + "If(" + TxtCond(y).Text + "," + (zz + 1).ToString + ","
+                    ifString = ifString + "If(" + TxtCond(y).Text + "," + (dIndex + 1).ToString + ","
                 End If
             End If
         Next y
