@@ -128,7 +128,7 @@ Public Class ConditionForm
     End Sub
 
     Private Sub BtnExBuild_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExBuild.Click
-        Dim xu As ExpressionBuilder
+        Dim frmBuilder As ExpressionBuilder
         Dim i, j0 As Integer
 
         j0 = -1
@@ -144,12 +144,12 @@ Public Class ConditionForm
             Exit Sub
         End If
 
-        xu = New ExpressionBuilder
+        frmBuilder = New ExpressionBuilder
         AllVars(False)
-        xu.Location = Utility.location4corner(xu.Size, Utility.FourCorners.NE)
-        xu.TextBox1.Text = TxtCond(j0).Text
-        xu.ShowDialog()
-        xu.Dispose()
+        frmBuilder.Location = Utility.location4corner(frmBuilder.Size, Utility.FourCorners.NE)
+        frmBuilder.TextBox1.Text = TxtCond(j0).Text
+        frmBuilder.ShowDialog()
+        frmBuilder.Dispose()
         ' The builder reports through replaceExpression and expressionString, not through its
         ' return value.
         If replaceExpression Then
