@@ -480,9 +480,9 @@ foundNoRes:
         NradomVariates = SubStream1
         relevantEntity = -1
 
-        Dim i As Integer, Xsize As Integer, Ysize As Integer, nVarElements As Integer
+        Dim i As Integer, row As Integer, col As Integer, nVarElements As Integer
         ' Undefined variables are reported before any parsing. A variable with no expression would
-        ' fail at Ex(Xsize, Ysize) below.
+        ' fail at Ex(row, col) below.
         For i = 0 To Nattributes - 1 ' Checking that all attributes are defined
             If Attributes(i).VarNotAttrib And Not Attributes(i).isTimeFunction And Not Attributes(i).isTimeAveraged And Attributes(i).Ex Is Nothing Then
                 If onScreen Then
@@ -500,13 +500,13 @@ foundNoRes:
             If Attributes(i).VarNotAttrib And Not Attributes(i).isTimeFunction And Not Attributes(i).isTimeAveraged _
                     And Not (Attributes(i).Ex Is Nothing) Then
                 nVarElements = 0 'counts the elements that are given by a variable name
-                For Xsize = 0 To Attributes(i).maxRowN
-                    For Ysize = 0 To Attributes(i).maxColN
-                        result = Attributes(i).Ex(Xsize, Ysize).ParseMe(parseError)
+                For row = 0 To Attributes(i).maxRowN
+                    For col = 0 To Attributes(i).maxColN
+                        result = Attributes(i).Ex(row, col).ParseMe(parseError)
                         ' Here an error is parseError together with Result >= 0. Not parseError is
                         ' success, and -result is the depth that formula needs.
                         If parseError And result >= 0 Then
-                            retStepKind = SyntaxErrRet(Attributes(i).Ex(Xsize, Ysize).expression, result, _
+                            retStepKind = SyntaxErrRet(Attributes(i).Ex(row, col).expression, result, _
                                             GlobalStepping.StepKind.IdentifySymbols, Attributes(i).name, onScreen, formaA)
                             If onScreen Then
                                 Return retStepKind
@@ -515,16 +515,16 @@ foundNoRes:
                         ElseIf Not parseError Then
                             ' In this byte-code form the formula is a bare variable name. Its text
                             ' is stored as Value so the element can be resolved by name.
-                            If Attributes(i).Ex(Xsize, Ysize).ByteCode(0) = 32 And _
-                                    Attributes(i).Ex(Xsize, Ysize).ByteCode(1) = 0 Then 'expression is a variabeName and not a real expression
+                            If Attributes(i).Ex(row, col).ByteCode(0) = 32 And _
+                                    Attributes(i).Ex(row, col).ByteCode(1) = 0 Then 'expression is a variabeName and not a real expression
                                 nVarElements += 1
-                                Attributes(i).Ex(Xsize, Ysize).varNotExpression = True
-                                Attributes(i).Ex(Xsize, Ysize).Value = Attributes(i).Ex(Xsize, Ysize).expression
+                                Attributes(i).Ex(row, col).varNotExpression = True
+                                Attributes(i).Ex(row, col).Value = Attributes(i).Ex(row, col).expression
                             End If
                             If StackSize < -result Then StackSize = -result
                         End If
-                    Next Ysize
-                Next Xsize
+                    Next col
+                Next row
             End If
             If nVarElements > 0 And nVarElements < (Attributes(i).maxRowN + 1) * (Attributes(i).maxColN + 1) Then
                 'checking that when variable is set to a vector or a matrix then check that all values are given explicitely or none
