@@ -610,10 +610,10 @@ foundNoRes:
                 End If
             End If
 
-            Dim j As Integer, test As String
+            Dim j As Integer, formula As String
             If Not Delays(i).PreTasks Is Nothing Then
                 For j = 0 To UBound(Delays(i).PreTasks)
-                    If badSyntaxInTask(Delays(i).PreTasks(j), result, test) Then
+                    If badSyntaxInTask(Delays(i).PreTasks(j), result, formula) Then
                         ' The bad left-hand name is reported first. Result is checked afterwards
                         ' because a task may also hold a syntax error.
                         If LHSsAisNoOK Then
@@ -624,7 +624,7 @@ foundNoRes:
                             retTxt &= checkErrList(checkErrNum.badLHS, Delays(i).PreTasks(j).firstLine & ") in delay " & Delays(i).getName)
                         End If
                         If result >= 0 Then
-                            retStepKind = SyntaxErrRet(test, result, GlobalStepping.StepKind.AddionalTasks, _
+                            retStepKind = SyntaxErrRet(formula, result, GlobalStepping.StepKind.AddionalTasks, _
                                  "task of " & Delays(i).getName, onScreen, formaA)
                             If onScreen Then
                                 Return retStepKind
@@ -636,7 +636,7 @@ foundNoRes:
             End If
             If Not Delays(i).PostTasks Is Nothing Then
                 For j = 0 To UBound(Delays(i).PostTasks)
-                    If badSyntaxInTask(Delays(i).PostTasks(j), result, test) Then
+                    If badSyntaxInTask(Delays(i).PostTasks(j), result, formula) Then
                         If LHSsAisNoOK Then
                             If onScreen Then
                                 Return checkErrAnnounce(checkErrNum.badLHS, _
@@ -645,7 +645,7 @@ foundNoRes:
                             retTxt &= checkErrList(checkErrNum.badLHS, Delays(i).PostTasks(j).firstLine & ") in delay " & Delays(i).getName)
                         End If
                         If result >= 0 Then
-                            retStepKind = SyntaxErrRet(test, result, GlobalStepping.StepKind.AddionalTasks, _
+                            retStepKind = SyntaxErrRet(formula, result, GlobalStepping.StepKind.AddionalTasks, _
                                  " task of " & Delays(i).getName, onScreen, formaA)
                             If onScreen Then
                                 Return retStepKind
