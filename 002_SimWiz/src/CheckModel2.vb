@@ -10,7 +10,7 @@ Module CheckModel2
             errStr = nameErrorStr(nameErrorKinds.quantityOrLHSmissing)
             Return False
         End If
-        Dim nextIndex As Integer 'the index of the next comma after question mark: on input it muct be  the 1st or 2nd argument. 
+        Dim nextIndex As Integer 'the index of the next comma after the opening bracket: on input it muct be  the 1st or 2nd argument. 
         Dim isLast As Boolean, Lena As Object
 
         Index1 = "" : Index2 = ""
