@@ -711,7 +711,7 @@ Module CheckModel
         ' This is for non interactive case.
         ' If the interactive case is executed then a popup window displays all expressions with
         ' erased symbols besides the symbols that do not matter anymore
-        Dim S As String = "", i, T, FT, LT As Integer
+        Dim S As String = "", i, T, row, col As Integer
         For i = 0 To Nentities - 1
             With Entities(i)
                 If hasErasedSymbol(.ExEntPerArr.Expression) Then S = S + vbNewLine + "Entites per arrival of " + Entities(i).Name
@@ -790,11 +790,11 @@ Module CheckModel
                 ' indexed (row, column), but the message prints the column first.
                 If .VarNotAttrib And Not .isTimeFunction Then
                     If .Ex IsNot Nothing Then
-                        For LT = 0 To .maxColN
-                            For FT = 0 To .maxRowN
-                                If hasErasedSymbol(.Ex(FT, LT).Expression) Then S = S + vbNewLine + "Expression " + CStr(LT) + " " + CStr(FT) + " of " + .name
-                            Next FT
-                        Next LT
+                        For col = 0 To .maxColN
+                            For row = 0 To .maxRowN
+                                If hasErasedSymbol(.Ex(row, col).Expression) Then S = S + vbNewLine + "Expression " + CStr(col) + " " + CStr(row) + " of " + .name
+                            Next row
+                        Next col
                     End If
                 End If
             End With
