@@ -213,27 +213,27 @@ Module StringPlus
     ' returns the first word in the string
     Public Function firstWord(ByVal S As String) As String
 
-        Dim firstSpace As Integer, firstEmpty As String
+        Dim firstSpace As Integer, word As String
 
         firstSpace = InStr(S, " ")
         ' A leading space, at position 1, returns S whole.
         If firstSpace > 1 Then
-            firstEmpty = Left(S, firstSpace - 1)
+            word = Left(S, firstSpace - 1)
         Else
-            firstEmpty = S
+            word = S
         End If
-        Return firstEmpty
+        Return word
     End Function
 
     ' returns the last word (text) in the string
     Public Function lastWord(ByVal S As String) As String
 
-        Dim lastSpace As Integer, countSpaces As Integer, firstEmpty As String
+        Dim lastSpace As Integer, countSpaces As Integer, word As String
 
         lastSpace = 1
         countSpaces = 1
         If S = "" Then
-            firstEmpty = ""
+            word = ""
         Else
             Do
                 lastSpace = InStr(lastSpace, S, " ")
@@ -244,9 +244,9 @@ Module StringPlus
             Loop Until lastSpace = 0
             ' countSpaces holds the position after the last space, so "a b c" gives "c" and a
             ' trailing space gives "".
-            firstEmpty = Trim(Mid(S, countSpaces))
+            word = Trim(Mid(S, countSpaces))
         End If
-        Return firstEmpty
+        Return word
     End Function
 
     ' array to string
