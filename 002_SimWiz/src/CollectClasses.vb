@@ -228,10 +228,10 @@ Module StringPlus
     ' returns the last word (text) in the string
     Public Function lastWord(ByVal S As String) As String
 
-        Dim lastSpace As Integer, countSpaces As Integer, word As String
+        Dim lastSpace As Integer, wordStart As Integer, word As String
 
         lastSpace = 1
-        countSpaces = 1
+        wordStart = 1
         If S = "" Then
             word = ""
         Else
@@ -239,12 +239,12 @@ Module StringPlus
                 lastSpace = InStr(lastSpace, S, " ")
                 If lastSpace > 0 Then
                     lastSpace = lastSpace + 1
-                    countSpaces = lastSpace
+                    wordStart = lastSpace
                 End If
             Loop Until lastSpace = 0
-            ' countSpaces holds the position after the last space, so "a b c" gives "c" and a
+            ' wordStart holds the position after the last space, so "a b c" gives "c" and a
             ' trailing space gives "".
-            word = Trim(Mid(S, countSpaces))
+            word = Trim(Mid(S, wordStart))
         End If
         Return word
     End Function
