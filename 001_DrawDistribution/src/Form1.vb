@@ -334,7 +334,7 @@ Public Class Form1
     Sub DrawFunc(ByVal g As Graphics)
 
         Dim i As Integer                        'iterator
-        Dim temp As Double                      'maximum y-coordinate will be plotted
+        Dim yMax As Double                      'maximum y-coordinate will be plotted
         Dim xRange As Double                    'difference between upper limit and lower limit
         Dim thickb As New Pen(Color.Black, 4)
         Dim thickr As New Pen(Color.Blue, 4)
@@ -344,10 +344,10 @@ Public Class Form1
         Dim yBase As Single                     'y-coordinate of the x-axis
         Dim xFrom, yFrom, xTo, yTo As Single    'end points of the line to draw
 
-        temp = 0.0
+        yMax = 0.0
         xRange = drawHi - drawLo
         For i = 0 To 20
-            If temp < XY(i, 1) Then temp = XY(i, 1)
+            If yMax < XY(i, 1) Then yMax = XY(i, 1)
         Next i
 
         g.DrawLine(thickb, 10, 310, 270, 310)
@@ -360,10 +360,10 @@ Public Class Form1
             yBase = 310
             ' The tallest sampled value is scaled to 134 pixels above the x-axis at y 310. X
             ' positions are added up from the first point, which is always drawn on the y-axis.
-            xFrom = xOrigin : yFrom = CSng(yBase - XY(0, 1) * 134 / temp)
+            xFrom = xOrigin : yFrom = CSng(yBase - XY(0, 1) * 134 / yMax)
             For i = 1 To 20
                 xTo = CSng(xFrom + (XY(i, 0) - XY(i - 1, 0)) * 260 / xRange)
-                yTo = CSng(yBase - XY(i, 1) * 134 / temp)
+                yTo = CSng(yBase - XY(i, 1) * 134 / yMax)
                 g.DrawLine(thickr, xFrom, yFrom, xTo, yTo)
                 xFrom = xTo : yFrom = yTo
             Next i
