@@ -44,7 +44,7 @@ Public Class ConnectionClass
     ''' </summary>
     Public Function visibleArrow() As Point()
         'returns an array containing the starting and endpoints of 
-        'the visible connector between E1 and E2
+        'the visible connector between fromE and toE
         'Returns Nothing if the Arrow should not be drawn
 
         If isXYinsideE(CInt(toE.getX), toE.getY, fromE) _
@@ -353,7 +353,7 @@ Public Class ConnectionClass
     ''' </summary>
     Public Function HTMLconnectShape() As String
         'HTMLconnectShape  returns the HTML code for the connection
-        'between E1 and E2
+        'between fromE and toE
 
         Dim Arrow() As System.Drawing.Point = visibleArrow()
         Dim I As Integer
