@@ -324,7 +324,7 @@ ErrHand:
     ''' </summary>
     Private Sub putArenaModules()
         Dim allNa As Integer
-        Dim nameIdx As Integer, isDefined As Boolean
+        Dim nameIdx As Integer, isErased As Boolean
         On Error GoTo ErrHand0
         For I = 0 To Ndelays - 1
             If Not Delays(I).ArenaErase Then
@@ -508,7 +508,7 @@ ErrHand:
                     Else
                         If tsk.getKind = TaskClass.taskKind.Read Then
                             ModuleObject.set_Data("Type", "Read from File")
-                            nameIdx = Find.nameIndexByName(tsk.firstLine, isDefined)
+                            nameIdx = Find.nameIndexByName(tsk.firstLine, isErased)
                             ' AllNames row 0 holds the kind of each name and row 1 the name
                             ' itself.
                             If AllNames(0, nameIdx) = "attribute" Then
