@@ -283,7 +283,7 @@ Module CheckModel
         ' of proper type. If so then return "" else return the erroenous LHS
         If T.getKind <> taskKind.Assign Then Return "" 'no problem if not an assignment
 
-        Dim TL As String, En As Boolean
+        Dim TL As String, isErased As Boolean
         Dim i As Integer
         Dim AA As AttribClass
         'check that first agument is well defined
@@ -296,9 +296,9 @@ Module CheckModel
         ElseIf i = 1 Then
             Return " "   ' this allows to assign also to arrays
         End If
-        i = Find.nameIndexByName(TL, En)
-        ' The name is rejected when the lookup sets En or finds no index.
-        If En Or i < 0 Then Return TL
+        i = Find.nameIndexByName(TL, isErased)
+        ' The name is rejected when the lookup sets isErased or finds no index.
+        If isErased Or i < 0 Then Return TL
         ' Row 0 of AllNames holds the kind of a symbol and row 1 its name. Only variables,
         ' attributes and stochastic symbols may be assigned.
         If Not (AllNames(0, i) = "variable" Or AllNames(0, i) = "attribute" Or AllNames(0, i) = "stochastic") Then Return TL
