@@ -330,7 +330,7 @@ Module Check4Arena
     ''' to it.
     ''' </summary>
     Private Function checkTransibityOfTask(ByVal I As Integer, ByVal T As TaskClass) As String
-        Dim Strng As String, Pcommma, startPos As Integer, bool1, bool2 As Boolean
+        Dim Strng As String, Pcommma, startPos As Integer, bool1, noArenaEquivalent As Boolean
         Pcommma = 2
         startPos = 1 : checkTransibityOfTask = "" : T.ArenaFirstLine = ""
 
@@ -338,15 +338,15 @@ Module Check4Arena
             Case TaskClass.taskKind.Assign
                 ' For Assign, only the second line is translated, but the report quotes the first
                 ' line.
-                T.ArenaSecondLine = change2AreaFunc(T.secondLine, bool2, False)
-                If bool2 Then
+                T.ArenaSecondLine = change2AreaFunc(T.secondLine, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     checkTransibityOfTask = checkTransibityOfTask & Delays(I).getName & cannotTranTxt(cannotTranTypes.RHS) & T.firstLine & vbNewLine
                 End If
             Case TaskClass.taskKind.Count
                 T.ArenaSecondLine = T.secondLine
                 ' For Count, the first line is translated and the second is copied unchanged.
-                T.ArenaFirstLine = change2AreaFunc(T.firstLine, bool2, False)
-                If bool2 Then
+                T.ArenaFirstLine = change2AreaFunc(T.firstLine, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     checkTransibityOfTask = checkTransibityOfTask & Delays(I).getName & cannotTranTxt(cannotTranTypes.RHS) & T.secondLine & vbNewLine
                 End If
             Case TaskClass.taskKind.Read, TaskClass.taskKind.Record, TaskClass.taskKind.Write
@@ -358,8 +358,8 @@ Module Check4Arena
                     If bool1 = True Then
                         ' When bool1 is set, everything from startPos to the end is taken as the
                         ' final item, with no trailing comma.
-                        Strng = change2AreaFunc(Mid(T.firstLine, startPos), bool2, False)
-                        If bool2 Then
+                        Strng = change2AreaFunc(Mid(T.firstLine, startPos), noArenaEquivalent, False)
+                        If noArenaEquivalent Then
                             checkTransibityOfTask = checkTransibityOfTask & Delays(I).getName & cannotTranTxt(cannotTranTypes.taskList) & Mid(T.firstLine, startPos) & vbNewLine
                         Else
                             T.ArenaFirstLine = T.ArenaFirstLine & Strng
@@ -367,8 +367,8 @@ Module Check4Arena
                     Else
                         ' With startPos 1 and a comma at 2, this takes one character, and the next
                         ' item starts at 3.
-                        Strng = change2AreaFunc(Mid(T.firstLine, startPos, Pcommma - startPos), bool2, False)
-                        If bool2 Then
+                        Strng = change2AreaFunc(Mid(T.firstLine, startPos, Pcommma - startPos), noArenaEquivalent, False)
+                        If noArenaEquivalent Then
                             checkTransibityOfTask = checkTransibityOfTask & Delays(I).getName & cannotTranTxt(cannotTranTypes.taskList) & Mid(T.firstLine, startPos) & vbNewLine
                         Else
                             ' Untranslatable items are dropped from ArenaFirstLine. Each kept
@@ -381,8 +381,8 @@ Module Check4Arena
             Case TaskClass.taskKind.Remove
                 ' Only these two extreme kinds carry an expression in the third line.
                 If T.extrme = TaskClass.extremeKind.byGivenArg Or T.extrme = TaskClass.extremeKind.byCondition Then
-                    T.ArenaThirdLine = change2AreaFunc(T.thirdLine, bool2, False)
-                    If bool2 Then
+                    T.ArenaThirdLine = change2AreaFunc(T.thirdLine, noArenaEquivalent, False)
+                    If noArenaEquivalent Then
                         checkTransibityOfTask = checkTransibityOfTask & Delays(I).getName & cannotTranTxt(cannotTranTypes.minMax) & T.thirdLine & vbNewLine
                     End If
                 End If
@@ -394,7 +394,7 @@ Module Check4Arena
     Private Function cannotBeTranslated() As String
         Dim i, j, k As Integer, st As String
         Dim ruleSt As String
-        Dim condationE As Boolean
+        Dim noArenaEquivalent As Boolean
         st = ""
         For i = 0 To Nattributes - 1
             ' Only variables that are not time functions and have expressions are translated.
@@ -404,8 +404,8 @@ Module Check4Arena
                 ReDim Attributes(i).ArenaExpression(0 To Attributes(i).maxRowN, 0 To Attributes(i).maxColN)
                 For j = 0 To Attributes(i).maxRowN
                     For k = 0 To Attributes(i).maxColN
-                        Attributes(i).ArenaExpression(j, k) = change2AreaFunc(Attributes(i).Ex(j, k).Expression, condationE, False)
-                        If condationE Then
+                        Attributes(i).ArenaExpression(j, k) = change2AreaFunc(Attributes(i).Ex(j, k).Expression, noArenaEquivalent, False)
+                        If noArenaEquivalent Then
                             ' Each failing cell is reported as name(row,col)=expression.
                             st = st & Attributes(i).name & "(" & CStr(j) & "," & CStr(k) & ")=" & Attributes(i).Ex(j, k).Expression & vbNewLine
                         End If
@@ -418,24 +418,24 @@ Module Check4Arena
                 ' Only function-type selection rules are translated. This is the only call here
                 ' whose third argument is True.
                 If Delays(i).delaySelection.getRuleKind(ruleSt) = RuleClass.Rulekind.outFunction Then
-                    Delays(i).delaySelection.ArenaRuleText = change2AreaFunc(Delays(i).delaySelection.ExRuleText.Expression, condationE, True)
-                    If condationE Then
+                    Delays(i).delaySelection.ArenaRuleText = change2AreaFunc(Delays(i).delaySelection.ExRuleText.Expression, noArenaEquivalent, True)
+                    If noArenaEquivalent Then
                         st = st & Delays(i).getName & cannotTranTxt(cannotTranTypes.DselRule) & Delays(i).delaySelection.ExRuleText.Expression & vbNewLine
                     End If
                 End If
             End If
             ' Only process delays have their duration translated.
             If Delays(i).getReason = DelayClass.DelayCause.process Then
-                Delays(i).ArenaDuration = change2AreaFunc(Delays(i).ExDuration.Expression, condationE, False)
-                If condationE Then
+                Delays(i).ArenaDuration = change2AreaFunc(Delays(i).ExDuration.Expression, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     st = st & Delays(i).getName & cannotTranTxt(cannotTranTypes.dur) & Delays(i).ExDuration.Expression & vbNewLine
                 End If
             End If
             If Delays(i).exitCondition Is Nothing = False Then
                 ' Only condition and batch exits carry an expression.
                 If Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.condition Or Delays(i).exitCondition.exitDetailKind = ExitDetail.exitDetailKinds.batch Then
-                    Delays(i).exitCondition.ArenaText = change2AreaFunc(Delays(i).exitCondition.ExText.Expression, condationE, False)
-                    If condationE Then
+                    Delays(i).exitCondition.ArenaText = change2AreaFunc(Delays(i).exitCondition.ExText.Expression, noArenaEquivalent, False)
+                    If noArenaEquivalent Then
                         st = st & Delays(i).getName & cannotTranTxt(cannotTranTypes.condORbatch) & Delays(i).exitCondition.ExText.Expression & vbNewLine
                     End If
                 End If
@@ -452,28 +452,28 @@ Module Check4Arena
             End If
         Next i
         For i = 0 To Nentities - 1
-            Entities(i).ArenaEntPerArr = change2AreaFunc(Entities(i).ExEntPerArr.Expression, condationE, False)
-            If condationE Then
+            Entities(i).ArenaEntPerArr = change2AreaFunc(Entities(i).ExEntPerArr.Expression, noArenaEquivalent, False)
+            If noArenaEquivalent Then
                 st = st & Entities(i).Name & cannotTranTxt(cannotTranTypes.entPerA) & Entities(i).ExEntPerArr.Expression & vbNewLine
             End If
-            Entities(i).ArenaFirstArr = change2AreaFunc(Entities(i).ExFirstArr.Expression, condationE, False)
-            If condationE Then
+            Entities(i).ArenaFirstArr = change2AreaFunc(Entities(i).ExFirstArr.Expression, noArenaEquivalent, False)
+            If noArenaEquivalent Then
                 st = st & Entities(i).Name & cannotTranTxt(cannotTranTypes.frstA) & Entities(i).ExFirstArr.Expression & vbNewLine
             End If
             ' holdCost is numeric. CStr turns it into text using the current culture before
             ' translation.
-            Entities(i).ArenaHoldCost = change2AreaFunc(CStr(Entities(i).holdCost), condationE, False)
-            If condationE Then
+            Entities(i).ArenaHoldCost = change2AreaFunc(CStr(Entities(i).holdCost), noArenaEquivalent, False)
+            If noArenaEquivalent Then
                 st = st & Entities(i).Name & cannotTranTxt(cannotTranTypes.hldCost) & CStr(Entities(i).holdCost) & vbNewLine
             End If
-            Entities(i).ArenaInterArrival = change2AreaFunc(Entities(i).ExInterArrival.Expression, condationE, False)
-            If condationE Then
+            Entities(i).ArenaInterArrival = change2AreaFunc(Entities(i).ExInterArrival.Expression, noArenaEquivalent, False)
+            If noArenaEquivalent Then
                 st = st & Entities(i).Name & cannotTranTxt(cannotTranTypes.interA) & Entities(i).ExInterArrival.Expression & vbNewLine
             End If
             ' An empty maximum-arrivals expression is skipped, leaving ArenaMaxArr unchanged.
             If Entities(i).ExMaxArr.Expression <> "" Then
-                Entities(i).ArenaMaxArr = change2AreaFunc(Entities(i).ExMaxArr.Expression, condationE, False)
-                If condationE Then
+                Entities(i).ArenaMaxArr = change2AreaFunc(Entities(i).ExMaxArr.Expression, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     st = st & Entities(i).Name & cannotTranTxt(cannotTranTypes.maxA) & Entities(i).ExMaxArr.Expression & vbNewLine
                 End If
             End If
@@ -481,12 +481,12 @@ Module Check4Arena
         ' Starts at 1, so Resources(0) is never checked.
         For i = 1 To Nresources - 1
             If Resources(i).canFail Then
-                Resources(i).ArenaFailDownTime = change2AreaFunc(Resources(i).ExFailDownTime.Expression, condationE, False)
-                If condationE Then
+                Resources(i).ArenaFailDownTime = change2AreaFunc(Resources(i).ExFailDownTime.Expression, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     st = st & Resources(i).Name & cannotTranTxt(cannotTranTypes.downT) & Resources(i).ExFailDownTime.Expression & vbNewLine
                 End If
-                Resources(i).ArenaFailUpTimeOrCount = change2AreaFunc(Resources(i).ExFailUpTime.Expression, condationE, False)
-                If condationE Then
+                Resources(i).ArenaFailUpTimeOrCount = change2AreaFunc(Resources(i).ExFailUpTime.Expression, noArenaEquivalent, False)
+                If noArenaEquivalent Then
                     st = st & Resources(i).Name & cannotTranTxt(cannotTranTypes.upT) & Resources(i).ExFailUpTime.Expression & vbNewLine
                 End If
             End If
