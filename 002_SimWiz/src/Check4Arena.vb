@@ -330,7 +330,7 @@ Module Check4Arena
     ''' to it.
     ''' </summary>
     Private Function checkTransibityOfTask(ByVal I As Integer, ByVal T As TaskClass) As String
-        Dim Strng As String, Pcommma, startPos As Integer, bool1, noArenaEquivalent As Boolean
+        Dim Strng As String, Pcommma, startPos As Integer, isLast, noArenaEquivalent As Boolean
         Pcommma = 2
         startPos = 1 : checkTransibityOfTask = "" : T.ArenaFirstLine = ""
 
@@ -351,12 +351,12 @@ Module Check4Arena
                 End If
             Case TaskClass.taskKind.Read, TaskClass.taskKind.Record, TaskClass.taskKind.Write
                 Do
-                    Pcommma = nextComma(T.firstLine, startPos, bool1, False)
+                    Pcommma = nextComma(T.firstLine, startPos, isLast, False)
                     ' Stops when the comma is the last character, when the scan makes no progress,
                     ' or when it has passed the end of the line.
                     If Pcommma = Len(T.firstLine) Or (Pcommma > 0 And startPos >= Pcommma) Or startPos > Len(T.firstLine) Then Exit Do
-                    If bool1 = True Then
-                        ' When bool1 is set, everything from startPos to the end is taken as the
+                    If isLast = True Then
+                        ' When isLast is set, everything from startPos to the end is taken as the
                         ' final item, with no trailing comma.
                         Strng = change2AreaFunc(Mid(T.firstLine, startPos), noArenaEquivalent, False)
                         If noArenaEquivalent Then
