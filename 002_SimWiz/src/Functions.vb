@@ -214,11 +214,11 @@ Module Functions
         Dim X() As Double
         Dim P1() As Double
         Dim eRR As Integer 'requested number to flag errors coming from invF 
-        If Code < 1024 Then
+        If Code < Parser.FuncOffset Then
             EvalFunction = 0
         Else
             EvalFunction = 1
-            Code = Code - 1024
+            Code = Code - Parser.FuncOffset
             Select Case Code
                 Case cAbs
                     Ex.Stack(SP) = System.Math.Abs(Ex.Stack(SP))
