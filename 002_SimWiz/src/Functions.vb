@@ -251,16 +251,16 @@ Module Functions
                     Ex.Stack(SP) = BasicEntityNet.getTime()
                 Case cSerial
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 1)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.SerialNumber)
                 Case cJstep
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 2)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.JobStep)
                 Case cCreatT
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 3)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.TimeCreated)
                 Case cStartT
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 4)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.TimeEntrance)
                 Case cDelay
                     SP = SP + 1
                     Ex.Stack(SP) = BasicEntityNet.getSubType(getRelevantEntity())
@@ -278,10 +278,10 @@ Module Functions
                     End If
                 Case cWaitT
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 5)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.AccWaitT)
                 Case cResT
                     SP = SP + 1
-                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), 6)
+                    Ex.Stack(SP) = BasicEntityNet.getAttribute(getRelevantEntity(), SimulionEngine.sysAttrib.LeftOverT)
                 Case cNQ
                     If Delays(Ex.Stack(SP)).OurQnumber > 0 Then
                         Ex.Stack(SP) = BasicEntityNet.getNumberInQueue(Delays(Ex.Stack(SP)).OurQnumber)
