@@ -539,7 +539,7 @@ Public Class EntryRuleSelect
             toAdd = Rule
             exit_dummy = ""
             ' Adds a Free task that names the selected resource and the number of units to free.
-            Dim TASK As New TaskClass(ifBefore, addTaskOption(6, 0), toFree, toAdd, exit_dummy)
+            Dim TASK As New TaskClass(ifBefore, addTaskOption(TaskClass.taskKind.Free, 0), toFree, toAdd, exit_dummy)
             TASK.kind = TaskClass.taskKind.Free
             presentDelay.AddExistingTask(TASK)
             listadditionals(presentDelay)
