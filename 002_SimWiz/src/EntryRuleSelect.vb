@@ -523,7 +523,7 @@ Public Class EntryRuleSelect
         End If
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim Rule As String = "1", toFree As String, exit_dummy As String, toAdd As String
+        Dim Rule As String = "1", toFree As String
         Dim chosenRule As Integer = ListBox1.SelectedIndex()
         If chosenRule < 0 Then
             CannotProcessMsg(cannitReqs.item) : Exit Sub
@@ -536,10 +536,8 @@ Public Class EntryRuleSelect
                 Exit Sub
             End If
             toFree = ListBox1.Items(chosenRule)
-            toAdd = Rule
-            exit_dummy = ""
             ' Adds a Free task that names the selected resource and the number of units to free.
-            Dim TASK As New TaskClass(ifBefore, addTaskOption(TaskClass.taskKind.Free, 0), toFree, toAdd, exit_dummy)
+            Dim TASK As New TaskClass(ifBefore, addTaskOption(TaskClass.taskKind.Free, 0), toFree, Rule, "")
             TASK.kind = TaskClass.taskKind.Free
             presentDelay.AddExistingTask(TASK)
             listadditionals(presentDelay)
