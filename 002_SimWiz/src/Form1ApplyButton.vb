@@ -363,8 +363,8 @@ Module Form1ApplyButton
             Case 0
                 A = attribClassByName(ListBox1.Items(ListBox1.SelectedIndex), False, True, NameInventory.varKinds.attribute)
                 wasNamedA = nameIndexByName(ListBox1.Items(ListBox1.SelectedIndex), wasVar)
-                ' The name inventory label is updated only if the name was listed before; J is -1
-                ' otherwise.
+                ' The name inventory label is updated only if the name was listed before; wasNamedA
+                ' is -1 otherwise.
                 If wasNamedA >= 0 Then AllNames(0, wasNamedA) = NameInventory.varKindVerbose(NameInventory.varKinds.attribute)
                 A.Ex = Nothing : A.VarNotAttrib = False '07/31/05
                 A.isTimeAveraged = False : A.isTimeFunction = False : A.Scedule = Nothing
