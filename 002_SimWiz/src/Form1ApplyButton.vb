@@ -319,7 +319,7 @@ Module Form1ApplyButton
                 theK = D.delaySelection.getRuleKind(S0) 'what type was chosen before
                 ' Exit rule kinds are numbered from 11, and the list position is the kind minus
                 ' 11, so kind 11 is item 0 and kind 13 is item 2.
-                If theK > 10 Then
+                If theK > RuleClass.Rulekind.outSplit Then
                     MTD.ListBox1.SelectedIndex = theK - RuleClass.Rulekind.outEntity
                 End If
             Else  '07/05/06
