@@ -160,7 +160,7 @@ Module FindCheck
     Public Function make1array(ByVal P() As String) As String()
         'P may be nothing
         'if P contains comma, the function return an array that contains each of the parts as a separate elements
-        Dim dum(), dum3() As String
+        Dim parts(), subParts() As String
         Dim i, n As Integer
 
         n = 0
@@ -168,35 +168,35 @@ Module FindCheck
         ' A missing list becomes the single element "?". An empty array returns Nothing, since the
         ' loop never runs.
         If P Is Nothing Then
-            ReDim dum(0)
-            dum(0) = "?"
-            make1array = dum
+            ReDim parts(0)
+            parts(0) = "?"
+            make1array = parts
             Exit Function
         End If
 
         ' Example: ("1","2,3") becomes ("1","2","3").
         For i = 0 To UBound(P)
             If InStr(P(i), ",") > 0 Then
-                brakeToSubs(P(i), ",", dum3)
+                brakeToSubs(P(i), ",", subParts)
                 If n = 0 Then
-                    dum = dum3
+                    parts = subParts
                 Else
-                    dum = ConCat2arrays(dum, dum3)
+                    parts = ConCat2arrays(parts, subParts)
                 End If
                 ' n is the next free slot; after concatenation it is recomputed from the merged
                 ' length.
-                n = UBound(dum) + 1
+                n = UBound(parts) + 1
             Else
                 If n = 0 Then
-                    ReDim dum(n)
+                    ReDim parts(n)
                 Else
-                    ReDim Preserve dum(n)
+                    ReDim Preserve parts(n)
                 End If
-                dum(n) = P(i)
+                parts(n) = P(i)
                 n = n + 1
             End If
         Next i
-        make1array = dum
+        make1array = parts
     End Function
 
     Public Sub brakeToSubsWithBrackets(ByVal S As String, ByRef Parts() As String)
