@@ -490,7 +490,7 @@ Module FindCheck
         Dim ruleName As String
         Dim x1, y As Single
         Dim b() As Boolean
-        Dim ex As Boolean = False
+        Dim zeroIndexOK As Boolean = False
         Dim at() As Integer
 
         ErrStr = ""
@@ -548,10 +548,10 @@ Module FindCheck
                 'Delay's bound IN Rule (inOrder and inRandom)
             Case RuleClass.Rulekind.outEntity
                 brakeToSubsWithBrackets(R.ExRuleText.Expression, sp)
-                ex = True
-                ' There must be one entry per entity, and zero is allowed here through ex.
+                zeroIndexOK = True
+                ' There must be one entry per entity, and zero is allowed here through zeroIndexOK.
                 If UBound(sp) <> Nentities - 1 Then GoTo NoRef
-                Select Case checkListWithBrackets(sp, b, Nsp, ex)
+                Select Case checkListWithBrackets(sp, b, Nsp, zeroIndexOK)
                     Case ListWBkind.WBnoN
                         GoTo DiffNelements
                     Case ListWBkind.WBnoNum
