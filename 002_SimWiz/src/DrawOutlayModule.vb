@@ -141,7 +141,6 @@ End Sub
 
     Public Sub DrawOutlay(ByVal g As Graphics, ByVal Wid As Integer, ByVal hei As Integer, ByVal is4file As Boolean)
 
-        Dim add As Boolean = True
         Dim indexDelay As Integer, outSize As Size, atprt As Double
         Dim Ex As Integer
         Dim AttribClassPointer As AttribClass, mydisp As String, SizeOfFont As SizeF
@@ -173,7 +172,7 @@ End Sub
             For indexDelay = 0 To Nconnections - 1
                 drawArrow(g, indexDelay)
             Next
-        ElseIf animation <> animationGrade.suspended And animation <> animationGrade.none And animateEntityMove = add Then
+        ElseIf animation <> animationGrade.suspended And animation <> animationGrade.none And animateEntityMove = True Then
 
             drawEntityPass(g)
 
