@@ -17,8 +17,8 @@ Module DrawOutlayModule
 
 #Region "Variables"
 
-    Dim drawFont As New Font("Arial", 8.0!) ' The font used to print identifiers and time
-    Dim timeFont As New Font("Arial", 8.0!) ' The font used to print identifiers and time
+    Dim drawFont As New Font("Arial", 8.0!) ' The font used to print identifiers and values
+    Dim timeFont As New Font("Arial", 8.0!) ' The font used to print the time
 
 
     Dim moveStart As Point
