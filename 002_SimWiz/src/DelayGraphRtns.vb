@@ -110,17 +110,17 @@ Module DelayGraphRtns
         Dim Dadj As AdjacencyClass = CalculateDelayReachable()
 
         'Now index which entities can reach queues
-        Dim i, ip, cny, firstDelayIdx As Integer
+        Dim i, ip, Dpos, firstDelayIdx As Integer
         Dim e As DelayClass
 
-        cny = indexOfDelay(D)
+        Dpos = indexOfDelay(D)
         For i = 0 To Nentities - 1
             e = Entities(i).firstDelay
             ' Any entity without an indexed first delay discards all matches and returns Nothing.
             If e Is Nothing Then Return Nothing
             firstDelayIdx = indexOfDelay(e)
             If firstDelayIdx < 0 Then Return Nothing
-            If Dadj.Reachable(firstDelayIdx, cny) > 0 Then
+            If Dadj.Reachable(firstDelayIdx, Dpos) > 0 Then
                 If ret Is Nothing Then
                     ip = 0
                     ReDim ret(ip)
