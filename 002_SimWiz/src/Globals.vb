@@ -1004,8 +1004,8 @@ Module Globals
                 For k = 0 To Ndelays - 1
                     ListBx.Items.Add(Delays(k).getName)   ' list of delays
                 Next
-                ' The last two rows of addTaskOption are left out. With an upper bound of 7, rows
-                ' 0 to 5 are listed. Only column 0 is shown.
+                ' The last two rows of addTaskOption are left out. With an upper bound of 8, rows
+                ' 0 to 6 are listed. Only column 0 is shown.
                 For kres = 0 To UBound(addTaskOption) - 2
                     listbx2.Items.Add(addTaskOption(kres, 0))
                 Next
