@@ -921,13 +921,13 @@ DoRead:
     End Sub
     ''' <summary>
     ''' Adds a batch task to the delay named before the outPrinTxt(50) marker. The outPrinTxt(56)
-    ''' marker makes the task temporary.
+    ''' marker ("entrance") places the task before the delay; without it the task comes after.
     ''' </summary>
     Private Sub getBatches(ByVal S As String)
         Dim dEL As DelayClass
         Dim i As Integer
         Dim pointer As Integer
-        Dim inTemp = False
+        Dim inBefore = False
 
         i = InStr(S, outPrinTxt(50))
         If i = 0 Then Exit Sub
@@ -939,12 +939,12 @@ DoRead:
         dEL = delayClassByName(DN, True, S)
         If dEL Is Nothing Then Exit Sub
         If InStr(S, outPrinTxt(56)) > 0 Then
-            inTemp = True
+            inBefore = True
         Else
-            inTemp = False
+            inBefore = False
         End If
 
-        dEL.AddNewTask(inTemp, addTaskOption(TaskClass.taskKind.Separate, 0), "", "", "")
+        dEL.AddNewTask(inBefore, addTaskOption(TaskClass.taskKind.Separate, 0), "", "", "")
 
     End Sub
 
@@ -1480,7 +1480,7 @@ DoRead:
         Dim taskK As TaskClass.taskKind
         Dim j As Integer
 
-        Dim temporaryvan As Boolean = False
+        Dim inBefore As Boolean = False
         Dim attribName As String, indexesPart As String, Index1 As String, Index2 As String
         Dim TA As TaskClass
         Dim arguments As Object
@@ -1492,9 +1492,9 @@ DoRead:
         delay = delayClassByName(delayName, True, S)
         If delay Is Nothing Then Exit Sub
         If InStr(S, outPrinTxt(19)) = 0 Then
-            temporaryvan = False
+            inBefore = False
         Else
-            temporaryvan = True
+            inBefore = True
         End If
         For i = 0 To UBound(addTaskOption)
             If InStr(S, addTaskOption(i, 6)) > 0 Then
@@ -1549,7 +1549,7 @@ DoRead:
         End If
 
         arguments = ""
-        TA = New TaskClass(temporaryvan, addTaskOption(CInt(taskK), 0), attribName, indexesPart, arguments)
+        TA = New TaskClass(inBefore, addTaskOption(CInt(taskK), 0), attribName, indexesPart, arguments)
 
         If taskK = TaskClass.taskKind.Plot Then TA.remName = [rem]
         If taskK = TaskClass.taskKind.Assign Then
