@@ -1613,7 +1613,7 @@ DoRead:
 
         Static NamedOut As AttribClass
         Static readFile As Boolean
-        Static stat As ResourceClass
+        Static Re As ResourceClass
         Static MyE As EntityClass
         Static Tabulate As Boolean
         Static sValue() As String
@@ -1630,8 +1630,8 @@ DoRead:
             End If
             ' The name is looked up as a resource first, then as an attribute, then as an entity.
             ' One target is kept and the others are cleared.
-            stat = resourceClassByName(name, False, "")
-            If stat Is Nothing Then
+            Re = resourceClassByName(name, False, "")
+            If Re Is Nothing Then
                 NamedOut = attribClassByName(name, True, False, varKinds.attribute)
                 If NamedOut Is Nothing Then
                     MyE = entityClassByName(name, "")
@@ -1647,13 +1647,13 @@ DoRead:
                         Tabulate = True
                         readFile = False
                         NamedOut = Nothing
-                        stat = Nothing
+                        Re = Nothing
                     End If
                 Else
                     Tabulate = True
                     readFile = False
                     MyE = Nothing
-                    stat = Nothing
+                    Re = Nothing
                 End If
             Else
                 Tabulate = True
@@ -1712,16 +1712,16 @@ DoRead:
                         MyE.Scedule.periodicSchedule = False
                         MyE.Scedule.varAfterSchedule = CSng(name)
                     End If
-                ElseIf Not (stat Is Nothing) Then
+                ElseIf Not (Re Is Nothing) Then
                     If InStr(S, outPrinTxt(24)) = 0 Then
-                        stat.Scedule.periodicSchedule = True
+                        Re.Scedule.periodicSchedule = True
                     Else
                         name = PickSubText(S, 1, outPrinTxt(24), outPrinTxt(25), StringPlus.NotFoundResponse.ReturnEmpty, RETxt(8), pointer, True) ' VARIABLE PERIOD
                         If name = "" Then Exit Sub
                         If Not (IsNumericE(name, PosNeg.nonNegative, "", "")) Then Exit Sub
-                        stat.Scedule.periodicSchedule = False
+                        Re.Scedule.periodicSchedule = False
                         If Not (IsNumericE(name, PosNeg.nonNegative, RETxt(46), S)) Then Exit Sub
-                        stat.Scedule.varAfterSchedule = CSng(name)
+                        Re.Scedule.varAfterSchedule = CSng(name)
                     End If
                 End If
             ElseIf Len(S) > 8 Then
@@ -1743,17 +1743,17 @@ DoRead:
                     End If
                     NamedOut.Scedule.Scedule(0, n) = CSng(S1)
                     NamedOut.Scedule.Scedule(1, n) = CSng(S2)
-                ElseIf Not (stat Is Nothing) Then
-                    If stat.Scedule Is Nothing Then
-                        stat.Scedule = New ScedulClass
-                        ReDim stat.Scedule.Scedule(0 To 1, 0)
+                ElseIf Not (Re Is Nothing) Then
+                    If Re.Scedule Is Nothing Then
+                        Re.Scedule = New ScedulClass
+                        ReDim Re.Scedule.Scedule(0 To 1, 0)
                         n = 0
                     Else
-                        n = UBound(stat.Scedule.Scedule, 2) + 1
-                        ReDim Preserve stat.Scedule.Scedule(0 To 1, 0 To n)
+                        n = UBound(Re.Scedule.Scedule, 2) + 1
+                        ReDim Preserve Re.Scedule.Scedule(0 To 1, 0 To n)
                     End If
-                    stat.Scedule.Scedule(0, n) = CSng(S1)
-                    stat.Scedule.Scedule(1, n) = CSng(S2)
+                    Re.Scedule.Scedule(0, n) = CSng(S1)
+                    Re.Scedule.Scedule(1, n) = CSng(S2)
                 ElseIf Not (MyE Is Nothing) Then
                     If MyE.Scedule Is Nothing Then
                         MyE.Scedule = New ScedulClass
