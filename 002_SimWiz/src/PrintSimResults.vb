@@ -836,7 +836,7 @@ Module PrintSimResults
         Dim E As EntityClass
         Dim eName As String
 
-        Dim J, JJ, S, nin, nout As Integer
+        Dim J, JJ, S, eI, nout As Integer
         Dim flag1, flag2 As Boolean
 
         Dim Mx, Ax As Double
@@ -1006,21 +1006,21 @@ Module PrintSimResults
 
                     ' Column Nentities of EDstats holds the "*batch*" entries, which is why the
                     ' loop is inclusive.
-                    For nin = 0 To Nentities
-                        If nin = Nentities Then
+                    For eI = 0 To Nentities
+                        If eI = Nentities Then
                             eName = "*batch*"
                         Else
-                            eName = Entities(nin).Name
+                            eName = Entities(eI).Name
                         End If
 
-                        If EDstats(JJ, nin).entries + EDstats(JJ, nin).exits > 0 Then
+                        If EDstats(JJ, eI).entries + EDstats(JJ, eI).exits > 0 Then
                             ReportText &= StringPlus.MyFormat(Delays(J).getName(), ColWidthTime, StringPlus.Justify.Left) & _
                                 "  " & StringPlus.MyFormat(eName, ColWidthTime, StringPlus.Justify.Left) & _
-                                "  " & StringPlus.MyFormat(EDstats(JJ, nin).entries, ColWidthTime, 0) & _
-                                "  " & StringPlus.MyFormat(EDstats(JJ, nin).exits, ColWidthTime, 0) & "  "
+                                "  " & StringPlus.MyFormat(EDstats(JJ, eI).entries, ColWidthTime, 0) & _
+                                "  " & StringPlus.MyFormat(EDstats(JJ, eI).exits, ColWidthTime, 0) & "  "
                             ' An average delay exists only for entities that have left the queue.
-                            If EDstats(JJ, nin).exits > 0 Then
-                                aveValue = EDstats(JJ, nin).AccDelay.Average(flag1)
+                            If EDstats(JJ, eI).exits > 0 Then
+                                aveValue = EDstats(JJ, eI).AccDelay.Average(flag1)
                                 If flag1 Then
                                     ReportText &= ReportHead(1) & vbNewLine
                                 Else
