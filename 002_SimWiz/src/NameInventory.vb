@@ -371,7 +371,7 @@ Friend Module NameInventory
         '-------- Looking for the next function in "S" starting from startPos, if one exists of -1 is returned,
         'at the end startPos is set to the end of the function [at the first separator after function name]
         'or it is left untouched of no function is found
-        Dim q As Int32
+        Dim nextW As Int32
         Dim ReturnValue As Integer
         Do
             ' A separator at startPos is stepped over; otherwise a function is tried there and,
@@ -380,7 +380,7 @@ Friend Module NameInventory
             If separatorIndex(S, startPos) < 0 Then
                 ReturnValue = functionIndex(S, startPos)
                 If ReturnValue >= 0 Then Return ReturnValue
-                startPos = nearestSeparator(S, startPos, q)
+                startPos = nearestSeparator(S, startPos, nextW)
                 If startPos > Len(S) Then Exit Do
             End If
         Loop
