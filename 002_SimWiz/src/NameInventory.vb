@@ -603,7 +603,7 @@ Friend Module NameInventory
     'ATTNAME (J) --> PCL( ... ).
     Public Function change2AreaFunc(ByVal S As String, ByRef noArenaEquivalent As Boolean, ByVal disregardIf As Boolean) As String
         Dim cannotChange As Boolean
-        Dim e As DelayClass
+        Dim D As DelayClass
         Dim q As Integer
         Dim newName As String
         Dim funcStarts, dNamePos, a0, a1, q0, q1 As Integer
@@ -650,9 +650,9 @@ Friend Module NameInventory
                                 q1 = InStr(Mid(S, q0), ")") - 1
                                 If q1 > 0 Then
                                     arenaName = Mid(S, q0, q1)
-                                    e = Find.delayClassByName(arenaName, False, "")
-                                    If Not e Is Nothing Then
-                                        If e.getReason = DelayClass.DelayCause.process Then
+                                    D = Find.delayClassByName(arenaName, False, "")
+                                    If Not D Is Nothing Then
+                                        If D.getReason = DelayClass.DelayCause.process Then
                                             funcName = arenaName & ".WIP"
                                         Else
                                             funcName = "NQ(" & arenaName & ".Queue)"
