@@ -283,7 +283,7 @@ Friend Module NameInventory
     ''' </summary>
     Public separator() As String = {"+", "-", "*", "/", "^", "==", "<>", "<=", ">=", "<", ">", "=", _
         " ", ")", "(", ",", ".", "[", "]", "_", "\", ":", "?", """", "|"}
-    '1. Operators (single char ones should precede 2 char, e.g. < after <=, and multy-char operators must 
+    '1. Operators (2 char ones should precede single char, e.g. < after <=, and multy-char operators must 
     'be located before single char operators that are part of them, e.g. ** before *)
     '2. [ and ] are symbols of indexes (like Matrix[x/y/z])
     '---end of Separator definitions
@@ -370,7 +370,7 @@ Friend Module NameInventory
     Private Function fishOutNextFunction(ByVal S As String, ByRef startPos As Integer) As Integer
         '-------- Looking for the next function in "S" starting from startPos, if one exists of -1 is returned,
         'at the end startPos is set to the end of the function [at the first separator after function name]
-        'or it is left untouched of no function is found
+        'or it is moved past the end of S if no function is found
         Dim nextW As Int32
         Dim ReturnValue As Integer
         Do
