@@ -337,7 +337,7 @@ Module Parser
     ''' and myMid("abc", -1, 2) gives "". A length below 1 means the rest of the string.
     ''' </summary>
     Private Function myMid(ByVal S As String, ByVal Start As Integer, Optional ByVal length As Integer = -1) As String
-        ' If length = 1 returns mid(S, Start) but avoinding the 0 start problem of Mid()
+        ' If length < 1 returns mid(S, Start) but avoinding the 0 start problem of Mid()
         If length < 1 Then
             If Start < 1 Then Start = 1
             myMid = Mid(S, Start)
@@ -733,7 +733,7 @@ Module Parser
                             'to the current delay without counting the current/next optional qrank expression. 
                         End If    '**  e1 is the position of first cooma or closing parenthesis after s.
                         If (n = 39 Or n = 40) And pos = 2 Then
-                            'If the function is en4q or pu4q and hits a comma it means the function has an optional argumnet.
+                            'If the function is rankMin or rankMax and hits a comma it means the function has an optional argumnet.
                             'the qrank argument is ALWAYS the 2nd argumet. pos is uzed for argument counter.
                             'Start a new expression form F.
                             ex4q = Globals.Delays(CInt(Immed(UBound(Immed) - 1)))
