@@ -685,12 +685,12 @@ Friend Module ReadWrite
     ''' </summary>
     Private Sub exitConditions(ByVal fn As Integer)
         Dim t, remarkSuffix As String
-        Dim seme As ExitDetail.exitDetailKinds
+        Dim detailKind As ExitDetail.exitDetailKinds
         For j As Integer = 0 To Ndelays - 1
             If Delays(j).exitCondition IsNot Nothing Then
                 t = space1 & Delays(j).properName(encoded) & outPrinTxt(45)
-                seme = Delays(j).exitCondition.exitDetailKind
-                Select Case seme
+                detailKind = Delays(j).exitCondition.exitDetailKind
+                Select Case detailKind
                     Case ExitDetail.exitDetailKinds.batch
                         Dim temp As String
                         If Delays(j).exitCondition.isTemporary Then
