@@ -630,8 +630,8 @@ Friend Module ReadWrite
                             End If
                         Next il
 
-                        ' The footnote outPrinTxt(44) follows a rule only when some entity went
-                        ' through the comma branch.
+                        ' The footnote outPrinTxt(44) follows a rule only when some entity's entry
+                        ' took the Else branch above: one with commas, or a lone "0".
                         If mc Then
                             PrintLineS(fn, outPrinTxt(44))
                             PrintLine(fn, "")
