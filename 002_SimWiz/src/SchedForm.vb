@@ -178,7 +178,7 @@ Public Class SchedForm
         ElseIf Not presentAttribute Is Nothing Then
             ' The attribute branch passes False to String2Nby2matrix, where entity and resource
             ' pass True.
-            Dim bVar As Boolean
+            Dim isErased As Boolean
             Dim AllIndex As Int32
 
             ' An empty list turns the attribute back into a plain variable with a 1 by 1
@@ -203,7 +203,7 @@ Public Class SchedForm
 
             presentAttribute.VarNotAttrib = True
             presentAttribute.isTimeFunction = True
-            AllIndex = nameIndexByName(presentAttribute.name, bVar)
+            AllIndex = nameIndexByName(presentAttribute.name, isErased)
             ' The AllNames entry changes only when the name is found.
             If AllIndex >= 0 Then
                 AllNames(0, AllIndex) = varKindVerbose(varKinds.timeFunc)

@@ -283,8 +283,8 @@ Friend Module Find
     Function SSSattribNoFromName(ByVal attrName As String, _
                 ByRef err As attribErr) As Integer
         ' attrName must be a sys or SSS attrib
-        Dim temp As Boolean
-        Dim indexName As Integer = nameIndexByName(attrName, temp)
+        Dim isErased As Boolean
+        Dim indexName As Integer = nameIndexByName(attrName, isErased)
         Dim indexAvar As Integer, sysAttribNo As Integer
         ' A name that is not declared but is a system attribute gives its system number rather
         ' than an inventory value.
@@ -293,7 +293,7 @@ Friend Module Find
         End If
         ' An erased name still has a column in AllNames, so it is refused here just like an
         ' unknown one.
-        If indexName < 0 Or temp Then
+        If indexName < 0 Or isErased Then
             err = attribErr.noCorrectName
             Return 0
         End If
