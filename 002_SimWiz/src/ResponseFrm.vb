@@ -28,7 +28,7 @@ Public Class ResponseFrm
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         Dim idx As Integer
         Dim lbi As Integer
-        Dim isAssignmentObject As Boolean
+        Dim isErased As Boolean
         Dim isSenceOfMinMax As Boolean
 
         idx = ListBox1.SelectedIndex
@@ -67,16 +67,16 @@ Public Class ResponseFrm
         '
         If Len(Str1) >= 3 AndAlso Mid(Str1, 1, 2) = "  " Then ' it is an ID
             Str1 = Trim(Str1)
-            lbi = Find.nameIndexByName(Str1, isAssignmentObject) ' if this object is a Assignment then needs values to look for
+            lbi = Find.nameIndexByName(Str1, isErased)
 
-            ' Only an object that was found (lbi >= 0) and is not an assignment object can be a
+            ' Only an object that was found (lbi >= 0) and is not erased can be a
             ' response; otherwise the form shows an error and closes.
-            If Not (isAssignmentObject Or lbi < 0) Then
+            If Not (isErased Or lbi < 0) Then
                 ' the root name
                 ResponseRootT = Trim(ListBox1.Items.Item(idx)) ' the variable's name has lost its spaces for simple use in the Program
                 ListBox2.Items.Clear()
 
-                ' Is the response the number it self (isAssignmentObject=false)or
+                ' Is the response the number it self or
                 '  A function of other object(s)?  IsSubSelectOK will deside
                 ' if No function is needed (there is ready answer) (resFuncName= "" and except param...)
                 '       minimize/maximize flag are not needed (isSenceOfMinMax=false)
