@@ -78,10 +78,10 @@ Public Class ResponseFrm
 
                 ' Is the response the number it self or
                 '  A function of other object(s)?  IsSubSelectOK will deside
-                ' if No function is needed (there is ready answer) (resFuncName= "" and except param...)
-                '       minimize/maximize flag are not needed (isSenceOfMinMax=false)
-                ' True even if no more questions (should set: mIsReady2Apply = true)
-                ' True and if more question are needed (should set: mIsReady2Apply = false)
+                ' if No function is needed (there is ready answer) (ResponseFuncT = "" and except param...)
+                '       only the minimize/maximize sense is still needed (isSenceOfMinMax=true)
+                ' True even if no more questions (should set: ready2beApplied = true)
+                ' True and if more question are needed (should set: ready2beApplied = false)
                 ResponseFuncT = ""
                 If Not IsSubSelectOK(lbi, ListBox2, Label2, isSenceOfMinMax) Then
                     GoTo errex
@@ -90,12 +90,12 @@ Public Class ResponseFrm
                 ' When IsSubSelectOK reports only the min/max sense is needed, the response is
                 ' ready; otherwise the user must still pick from ListBox2.
                 If isSenceOfMinMax Then
-                    ' here if: True and if more question are needed (should set: mIsReady2Apply = false)
+                    ' here if: True even if no more questions (should set: ready2beApplied = true)
                     isResponse2MaxT = rbtMax.Checked
                     lblResponse.Text = Resonse4user()
                     ready2beApplied = True
                 Else
-                    ' here if: True even if no more questions (should set: mIsReady2Apply = true)
+                    ' here if: True and if more question are needed (should set: ready2beApplied = false)
                     ready2beApplied = False
                     Label2.Visible = True ' must be here before .Add(.. or error 
                     ' Setting SelectedIndex raises ListBox2_SelectedIndexChanged, which fills
