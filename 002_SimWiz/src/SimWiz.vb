@@ -488,8 +488,7 @@ Friend Module Find
 
     Function AttribIndexByName(ByVal S As String) As Integer
         ' find an attribute
-        Dim i As Integer, result As Integer
-        result = -1
+        Dim i As Integer
         If Nattributes < 1 Then
             Return -1
         End If
