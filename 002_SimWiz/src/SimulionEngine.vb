@@ -157,8 +157,8 @@ Module SimulionEngine
     ''' handling and printing and store one statistic per replication.
     ''' </summary>
     Public Function OurSimualtionOK(Optional is4experiment As Boolean = False, Optional is4ANOVA As Boolean = False) As Int32
-        Dim dummymY As Double
-        Dim trublemTesting As Boolean
+        Dim responseValue As Double
+        Dim isErr As Boolean
         Dim printDRVwhileF As String
         Dim i, infoErr As Integer
         Dim stage As StepKind
@@ -217,13 +217,13 @@ Module SimulionEngine
                     If is4experiment Then
                         ' Each replication stores one value at replicI for the current design and
                         ' advances replicI.
-                        dummymY = fishOutStatistic(trublemTesting)
-                        If trublemTesting Then Return runTooLong
-                        Xpoints(designI, replicI) = dummymY : replicI += 1
+                        responseValue = fishOutStatistic(isErr)
+                        If isErr Then Return runTooLong
+                        Xpoints(designI, replicI) = responseValue : replicI += 1
                     ElseIf is4ANOVA Then
-                        dummymY = fishOutStatistic(trublemTesting)
-                        If trublemTesting Then Return runTooLong
-                        With modelnames(designI) : .result(replicI) = dummymY : End With : replicI += 1
+                        responseValue = fishOutStatistic(isErr)
+                        If isErr Then Return runTooLong
+                        With modelnames(designI) : .result(replicI) = responseValue : End With : replicI += 1
                     ElseIf Nreplications > 1 Then
                         PrintSimResults.addReplicResults(useAntithetic)
                     End If
