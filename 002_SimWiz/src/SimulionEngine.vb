@@ -667,15 +667,15 @@ sorry:
     Private Function procTime(ByVal Process As DelayClass, ByRef isError As Boolean) As Double
         Dim ii As Integer
         Dim ExtCode As Utility.ReadError
-        Dim dummy As Double
+        Dim duration As Double
         isError = False
         ' Non-process delays take no time. On a failed file read the result is 0 and isError is
         ' set.
         If Process.getReason() <> DelayClass.DelayCause.process Then Return 0
         If Process.durationFromFile Then
-            dummy = readNextNumber(Process.OurFileNumber, Process.rewind, ExtCode)
+            duration = readNextNumber(Process.OurFileNumber, Process.rewind, ExtCode)
             If ExtCode = Utility.ReadError.noError Then
-                procTime = dummy
+                procTime = duration
             Else
                 isError = True
             End If
@@ -683,7 +683,7 @@ sorry:
         End If
     End Function
     Private Function delCreateTime(ByVal E As EntityClass, ByRef CreateNoMore As Boolean, ByRef isError As Boolean) As Double
-        Dim dummy As Double
+        Dim gap As Double
         Dim IdTime As Double
         Dim accepted As Boolean
         Dim ReadError As Utility.ReadError
@@ -692,7 +692,7 @@ sorry:
             If E.innerGener Then
                 Return E.ExInterArrival.EvalMe() 'may include   uniform in some models
             Else
-                dummy = readNextNumber(E.OurFileNumber, E.rewind, ReadError)
+                gap = readNextNumber(E.OurFileNumber, E.rewind, ReadError)
                 If ReadError = Utility.ReadError.notNumber Or ReadError = Utility.ReadError.fileError Then
                     twoPartsMsg(38 + ReadError, E.ExInterArrival.Expression, MsgBoxHeadTypes.runErr)
                     isError = True : Return 0
@@ -701,8 +701,8 @@ sorry:
                     CreateNoMore = True : Return 0
                 Else
                     ' A negative interarrival read from the file is clamped to 0.
-                    If dummy < 0 Then dummy = 0
-                    Return dummy
+                    If gap < 0 Then gap = 0
+                    Return gap
                 End If
             End If
         End If
@@ -713,12 +713,12 @@ sorry:
                 ' Thinning: candidate gaps are exponential at the schedule's maximum rate and are
                 ' accumulated until AcceptArrival accepts one. For example, maxRate 4 and a draw
                 ' of 0.5 give a gap of ln2/4, about 0.173.
-                dummy = -Math.Log(E.Scedule.r(1).RandomUniform01(presentAntithetic)) / E.Scedule.maxRate
-            Else : dummy = -Math.Log(commonRand.RandomUniform01(False)) / E.Scedule.maxRate
+                gap = -Math.Log(E.Scedule.r(1).RandomUniform01(presentAntithetic)) / E.Scedule.maxRate
+            Else : gap = -Math.Log(commonRand.RandomUniform01(False)) / E.Scedule.maxRate
             End If
             ' delCreateTime is the total gap from now, so rejected candidates still push the next
             ' arrival later.
-            delCreateTime += dummy
+            delCreateTime += gap
             accepted = E.Scedule.AcceptArrival(IdTime + delCreateTime, CreateNoMore)
             ' A candidate beyond the schedule range stops further creation and the 0 result is not
             ' used.
