@@ -549,16 +549,15 @@ sorry:
     Public Function ReleaseResourcesIn(ByVal D As DelayClass) As Int32
         'we had no possesion yet because of going to enter delay, 
         'busy time has to be computed with respect to number busy
-        Dim Quant As Integer
         Dim LastT As Double = getTime()
         Dim i, err As Integer 'fro resources needed
-        Quant = 0 'release if possible
+        err = 0 'release if possible
         For i = 0 To D.NneededResources - 1
             ' Only needs flagged as released are returned. A failed resource's error code is
             ' passed up and the entity cannot enter yet.
             If D.NeededResources(i).released Then
-                Quant = D.NeededResources(i).Res.updateUponRelease(D.NeededResources(i).Quant)
-                If Quant < failGhost Then Return Quant 'if resource failed, cannot enter yet
+                err = D.NeededResources(i).Res.updateUponRelease(D.NeededResources(i).Quant)
+                If err < failGhost Then Return err 'if resource failed, cannot enter yet
             End If
         Next 'i
         Return NoError

@@ -311,11 +311,11 @@ Public Class TaskClass
             Case taskKind.Free
                 Dim theResClass As ResourceClass = resourceClassByName(firstLine, False, "")
                 If theResClass Is Nothing Then Return False
-                Dim newValue As Integer
+                Dim err As Integer
                 ' secondLine must be numeric; it is the amount released.
                 If IsNumeric(secondLine) Then
-                    newValue = theResClass.updateUponRelease(CDbl(secondLine))
-                    If newValue < failGhost Then Return False
+                    err = theResClass.updateUponRelease(CDbl(secondLine))
+                    If err < failGhost Then Return False
                 Else
                     Return False
                 End If
