@@ -101,31 +101,31 @@ Public Class TaskClass
         Dim indx1, indx2 As Integer
         Dim aVar As attribClass
         Dim index1, index2 As String
-        Dim rem1 As String
-        Dim tmp As String
+        Dim errStr As String
+        Dim varName As String
         Dim ex As ExpressionClass = Nothing
         Dim attribIndex As Integer
-        If areArrayIndecesOK(firstLine, tmp, index1, index2, rem1) Then
-            foundIndex = nameIndexByName(tmp, isErased)
+        If areArrayIndecesOK(firstLine, varName, index1, index2, errStr) Then
+            foundIndex = nameIndexByName(varName, isErased)
             If foundIndex < 0 Then Exit Sub
             Dim whatGroup As String = AllNames(0, foundIndex)
             If whatGroup = "attribute" Then
                 attribIndex = CInt(VarsValue(foundIndex))
                 setAttribute(getCurrentEntity, attribIndex, theValue)
-                aVar = attribClassByName(tmp, False, False, varKinds.attribute)
+                aVar = attribClassByName(varName, False, False, varKinds.attribute)
                 indx1 = 0
                 indx2 = 0
             ElseIf whatGroup = "stochastic" Then
                 ' Read passes False, so values from files never become observations of a
                 ' stochastic.
                 If Not canBeStochastic Then Exit Sub
-                aVar = attribClassByName(tmp, True, False, varKinds.stochastic)
+                aVar = attribClassByName(varName, True, False, varKinds.stochastic)
                 aVar.ourStochastic.addObservation(theValue, tClock)
                 indx1 = 0
                 indx2 = 0
                 If VtraceDo Then aVar.Vtrace.addNewValue(theValue)
             ElseIf whatGroup = "variable" Then
-                aVar = attribClassByName(tmp, True, False, varKinds.variable)
+                aVar = attribClassByName(varName, True, False, varKinds.variable)
                 If index1 = "" And index2 = "" Then 'scalar variables
                     indx1 = 0
                     indx2 = 0
