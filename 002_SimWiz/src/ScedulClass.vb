@@ -29,37 +29,37 @@ Public Class ScedulClass
     ''' rebuilt.
     ''' </summary>
     Function String2Nby2matrix(ByVal I As Integer, ByVal S As String, ByVal SecondNonNeg As Boolean) As Boolean
-        Dim yy As String
+        Dim field As String
 
-        yy = Trim(Mid(S, 1, 7))
-        If Not IsNumeric(yy) Then
+        field = Trim(Mid(S, 1, 7))
+        If Not IsNumeric(field) Then
             MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.ierrAllNum)
             Scedule = Nothing
             String2Nby2matrix = False
             Exit Function
         End If
-        If CSng(yy) <= 0 Then
+        If CSng(field) <= 0 Then
             MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.timeFPos, S, MsgBoxTexts.MsgBoxHeadTypes.inputErr)
             Scedule = Nothing
             String2Nby2matrix = False
             Exit Function
         End If
-        Scedule(0, I) = CSng(yy)
+        Scedule(0, I) = CSng(field)
 
-        yy = Trim(Mid(S, 10))
-        If Not IsNumeric(yy) Then
+        field = Trim(Mid(S, 10))
+        If Not IsNumeric(field) Then
             MsgBoxTexts.OnePartMsg(MsgBoxTexts.OnePartTypes.ierrAllNum)
             Scedule = Nothing
             String2Nby2matrix = False
             Exit Function
         End If
-        If SecondNonNeg And (CSng(yy) < 0) Then
+        If SecondNonNeg And (CSng(field) < 0) Then
             MsgBoxTexts.twoPartsMsg(MsgBoxTexts.twoPartsKind.timeNonNeg, S, MsgBoxTexts.MsgBoxHeadTypes.inputErr)
             Scedule = Nothing
             String2Nby2matrix = False
             Exit Function
         End If
-        Scedule(1, I) = CSng(yy)
+        Scedule(1, I) = CSng(field)
         String2Nby2matrix = True
 
     End Function
