@@ -16,7 +16,7 @@ Public Class SequenceForm
 
         Dim msg As String
         Dim i, j As Integer
-        Dim mess() As String
+        Dim sp() As String
         If Me.OneRB.Checked = True Then
 
             ' Every entity gets the same text before the check, which receives -1 instead of an
@@ -26,7 +26,7 @@ Public Class SequenceForm
             Next
             thisRule.isSingleSequence = True
 
-            If isRuleFaulty(thisRule, -1, mess, msg, Nothing) Then
+            If isRuleFaulty(thisRule, -1, sp, msg, Nothing) Then
                 MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
             Else
                 MyOwner.isApplied = True
@@ -45,7 +45,7 @@ Public Class SequenceForm
             Entities(j).Sequence = Me.SequenceTextBox.Text
             thisRule.isSingleSequence = False
 
-            If isRuleFaulty(thisRule, j, mess, msg, Nothing) Then
+            If isRuleFaulty(thisRule, j, sp, msg, Nothing) Then
                 MsgBox(msg, MsgBoxStyle.Critical, MsgBoxHeads(MsgBoxHeadTypes.inputErr))
                 ' A rejected sequence is blanked so only checked text stays; the form stays open
                 ' for other entities.
