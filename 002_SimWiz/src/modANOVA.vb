@@ -65,8 +65,8 @@ Module modANOVA
         If ExperimentDesign.LQ Is Nothing Then Exit Sub
 
         Dim i As Integer, modelLess As Integer, modelBest As Integer, jBest As Integer, jLatestRemoved As Integer
-        Dim dfMSE As Integer
-        Dim maxMean As Double
+        Dim errorRow As Integer
+        Dim bestMean As Double
 
         jLatestRemoved = UBound(modelnames)
         ReDim ExperimentDesign.Order(jLatestRemoved)
@@ -82,17 +82,17 @@ Module modANOVA
                 If Not isRemoved(modelLess) Then
                     If modelBest = -1 Then
                         modelBest = modelLess
-                        maxMean = modelnames(modelLess).mean
+                        bestMean = modelnames(modelLess).mean
                     Else
                         If isResponse2Max Then
-                            If maxMean < modelnames(modelLess).mean Then
+                            If bestMean < modelnames(modelLess).mean Then
                                 modelBest = modelLess
-                                maxMean = modelnames(modelLess).mean
+                                bestMean = modelnames(modelLess).mean
                             End If
                         Else
-                            If maxMean > modelnames(modelLess).mean Then
+                            If bestMean > modelnames(modelLess).mean Then
                                 modelBest = modelLess
-                                maxMean = modelnames(modelLess).mean
+                                bestMean = modelnames(modelLess).mean
                             End If
                         End If
                     End If
@@ -104,9 +104,8 @@ Module modANOVA
             End If
         Next i
 
-        ' This is the index of the Error row, which analyze always places just before Total; it is
-        ' not a degree of freedom.
-        dfMSE = UBound(ExperimentDesign.LQ) - 1
+        ' The Error row, which analyze always places just before Total.
+        errorRow = UBound(ExperimentDesign.LQ) - 1
 
         'determine yourself which to take to the next round
 
@@ -120,8 +119,8 @@ Module modANOVA
             ' tested with 1 and the error df. Means 10 and 11, MSE 2 and 5 replications each give
             ' F = 1 / (2 * 0.4) = 1.25.
             If pValueF((modelnames(modelLess).mean - modelnames(jBest).mean) ^ 2 / _
-                (ExperimentDesign.LQ(dfMSE).MS * (1 / modelnames(modelLess).repls + 1 / modelnames(jBest).repls)), _
-                1, ExperimentDesign.LQ(dfMSE).df) < pValue Then  'significant
+                (ExperimentDesign.LQ(errorRow).MS * (1 / modelnames(modelLess).repls + 1 / modelnames(jBest).repls)), _
+                1, ExperimentDesign.LQ(errorRow).df) < pValue Then  'significant
                 ' Scanning stops at the first significant difference, so every later variant in
                 ' Order is excluded as well.
                 ExperimentDesign.limitBest = i - 1
