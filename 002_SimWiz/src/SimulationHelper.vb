@@ -400,7 +400,6 @@ Module SimulationHelper
     End Function
     Friend Sub setDisciplines()
         Dim i As Integer ' Disciplines are set if requested. Configuration of the calendar took care of those coded in arena.
-        ' the only exception in the two below (SPT, LPT) which are configured here
         For i = 0 To Ndelays - 1
             ' FIFO queues keep the calendar's default. Only these three disciplines are mapped
             ' here.
