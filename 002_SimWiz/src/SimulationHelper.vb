@@ -220,7 +220,7 @@ Module SimulationHelper
                     Next
                 Case RuleClass.Rulekind.inOrder
                     ChosenQ = 0
-                    brakeToSubs(Proc.queueSelection.ExRuleText.Expression, ",", AQ2) ' Sanity chacks are done in checkProcessGraphics() which is invoked at tasks.vb
+                    brakeToSubs(Proc.queueSelection.ExRuleText.Expression, ",", AQ2)
                     ' The expression is a comma list of 1-based entry numbers in priority order.
                     ' Example: "3,1,2" tries entry index 2 first.
                     JQ = CInt(AQ2(ChosenQ)) - 1
@@ -437,8 +437,6 @@ Module SimulationHelper
         Next
     End Sub
     Private Function AreResourcesAvailable(ByVal inD As DelayClass) As Boolean
-        ' Begining of 2-nd call to NoBlocdelay()
-        ' Also see checkProcessGraphics in tasks.vb
         Dim i As Integer, R As ResourceClass, k As Double
         If inD Is Nothing Then Return True
         If inD.getReason <> DelayClass.DelayCause.process Then Return True
@@ -500,7 +498,6 @@ Module SimulationHelper
         Return Nothing
     End Function
     Friend Function canEnterConcerningResources(ByVal toD As DelayClass) As Boolean
-        ' Called by NoblockDelay only(1-st call) if a resource is freed.
         ' Before accressing resources block if any, the resources are checked to possibly release a resource for
         ' prior process - if needed. This is a simplified method to Arena's seize-request feature.
         ' Also possibly due to Arena's simple request-seize case, Arena enters a process that has a lower priority
@@ -815,10 +812,8 @@ Module SimulationHelper
         Next
     End Sub
     Friend Function isEntryRuleForbidding(ByVal Dfrom As DelayClass, ByVal Dto As DelayClass) As Boolean
-        ' REM FUNCTION ALSO IN SEIZEresources
         ' Potential entries to Dto are eather from a queue or from a process.
         ' Returns True if Dto is NOT entered from Dfrom according to the input Entry rule.
-        ' Called by  processDelayReady and Enter.
         ' nextQenters returns the delay of the queue Propos digested 1-st.
         ' If nextQenters is others than Dfrom than obviously Dfrom is not the winner and false is returned.
         Dim l As Integer, R2 As String
