@@ -147,7 +147,7 @@ Module modANOVA
             AllReplics += modelnames(designI).repls
         Next
 
-        Dim nModelNow As Integer
+        Dim res As Integer
 
         For designI = 0 To UBound(modelnames)
 
@@ -170,15 +170,15 @@ Module modANOVA
             ' make n replications
             'also need to ini ModelLogic.formel before running
             isInitialized = False
-            nModelNow = OurSimualtionOK(False, True)
+            res = OurSimualtionOK(False, True)
             ' Values below -2 abort the remaining variants with a message. A value of -2 or -1
             ' skips initializeSim and moves on to the next variant.
-            If nModelNow < -2 Then
+            If res < -2 Then
                 MsgBox(edErrMasg(3), MsgBoxStyle.Exclamation, edErrMasg(0))
                 Exit Sub
 
 
-            ElseIf nModelNow >= 0 Then
+            ElseIf res >= 0 Then
                 'if it is not a listing 
                 initializeSim()
 
