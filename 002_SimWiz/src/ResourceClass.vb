@@ -117,14 +117,14 @@ Public Class ResourceClass
     ''' Picked entries are set to Nothing so none is placed twice.
     ''' </summary>
     Public Sub sortDelaysUsing()        ' orders by process's priority
-        Dim xrray() As DelayClass
+        Dim sortedDelays() As DelayClass
         Dim maxPriority, maxI, i, j, arsize As Integer
 
         If delalyUsing Is Nothing Then Exit Sub
         ' A single entry is already in order.
         If UBound(delalyUsing) = 0 Then Exit Sub    ' no sorting needed
         arsize = UBound(delalyUsing) + 1
-        ReDim xrray(arsize - 1)
+        ReDim sortedDelays(arsize - 1)
         For i = 0 To UBound(delalyUsing)
             maxPriority = 4
             maxI = -1       ' means NOT found
@@ -137,13 +137,13 @@ Public Class ResourceClass
                 End If
             Next j
             If maxI >= 0 Then
-                xrray(i) = delalyUsing(maxI)
+                sortedDelays(i) = delalyUsing(maxI)
                 delalyUsing(maxI) = Nothing
             End If
         Next i
         ' On post: now sort delalyUsing in proper order:
         For i = 0 To UBound(delalyUsing)
-            delalyUsing(i) = xrray(i)
+            delalyUsing(i) = sortedDelays(i)
         Next i
     End Sub
 
