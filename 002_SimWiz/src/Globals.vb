@@ -297,70 +297,70 @@ Module Globals
             allControls(exConts.Cback).stepVis(ic) = True 'back
         Next
         ' The slot index follows exConts and the second index is the page.
-        allControls(exConts.Tbox).stepVis(1) = True  '2 --entitiesl
-        allControls(exConts.Tbox).stepVis(2) = True  '3 --delay
+        allControls(exConts.Tbox).stepVis(StepKind.EntityDef) = True  '2 --entitiesl
+        allControls(exConts.Tbox).stepVis(StepKind.DeleyDef) = True  '3 --delay
         allControls(exConts.Tbox).stepVis(StepKind.IdentifySymbols) = True  '12 -- picture of delay
-        allControls(exConts.Tbox).stepVis(5) = True  '13 -- resource's run times
+        allControls(exConts.Tbox).stepVis(StepKind.ResourceDef) = True  '13 -- resource's run times
         allControls(exConts.Tbox).stepVis(StepKind.IdentifySymbols) = True  '12 -- picture of resource
-        allControls(exConts.Cbutton).stepVis(1) = True   '2
-        allControls(exConts.Cbutton).stepVis(2) = True   '3
-        allControls(exConts.Cbutton).stepVis(4) = True   '5
-        allControls(exConts.Cbutton).stepVis(5) = True  '6
-        allControls(exConts.Cbutton).stepVis(StepKind.IdentifySymbols) = True    '12
-        allControls(exConts.Cbutton).stepVis(10) = True
-        allControls(exConts.Clist).stepVis(1) = True   '2
-        allControls(exConts.Clist).stepVis(2) = True   '3
-        allControls(exConts.Clist).stepVis(4) = True  '5
-        allControls(exConts.Clist).stepVis(5) = True   '6
-        allControls(exConts.Clist).stepVis(6) = True   '7
-        allControls(exConts.Clist).stepVis(7) = True   '8
-        allControls(exConts.Clist).stepVis(8) = True   '9
-        allControls(exConts.Clist).stepVis(9) = True   '10
-        allControls(exConts.Clist).stepVis(11) = True   '12
-        allControls(exConts.Clist).stepVis(StepKind.IdentifySymbols) = True   '13
-        allControls(exConts.Clist).stepVis(10) = True
-        allControls(exConts.CbuttonDel).stepVis(1) = True   '2
-        allControls(exConts.CbuttonDel).stepVis(2) = True   '3
-        allControls(exConts.CbuttonDel).stepVis(5) = True   '6
-        allControls(exConts.CbuttonDel).stepVis(StepKind.IdentifySymbols) = True   '13
-        allControls(exConts.Clist2).stepVis(4) = True ' was 5 - oor
-        allControls(exConts.Clist2).stepVis(5) = True ' was 6 - oor
-        allControls(exConts.Clist2).stepVis(6) = True ' was 7 - oor
-        allControls(exConts.Clist2).stepVis(7) = True ' was 8 - oor
-        allControls(exConts.Clist2).stepVis(11) = True ' was 12 - oor
-        allControls(exConts.Clist2).stepVis(StepKind.IdentifySymbols) = True ' was 13 - oor
-        allControls(exConts.Clist2).stepVis(13) = True
-        allControls(exConts.Clist2).stepVis(8) = True
-        allControls(exConts.Clist2).stepVis(10) = True ' for all features descr in step 11
-        allControls(exConts.CbuttonApply).stepVis(5) = True     'was 6
-        allControls(exConts.CbuttonApply).stepVis(6) = True     'was 7
-        allControls(exConts.CbuttonApply).stepVis(7) = True     'was 8
-        allControls(exConts.CbuttonApply).stepVis(8) = True     'was 9
-        allControls(exConts.CbuttonApply).stepVis(9) = True     'was 10
-        allControls(exConts.CbuttonApply).stepVis(11) = True    'was 12
-        allControls(exConts.CbuttonApply).stepVis(StepKind.IdentifySymbols) = True    'was 13
-        allControls(exConts.CbuttonApply).stepVis(13) = True
-        allControls(exConts.CbuttonApply).stepVis(10) = True
-        allControls(exConts.CgroupMb).stepVis(3) = True ' was 4 - oor
-        allControls(exConts.CgroupMb).stepVis(9) = True ' was 10 - oor
-        allControls(exConts.DRfor).stepVis(4) = True 'was 5 - oor
-        allControls(exConts.DRis).stepVis(4) = True 'was 5 - oor
-        allControls(exConts.S06rec).stepVis(6) = True
-        allControls(exConts.S06has).stepVis(6) = True
-        allControls(exConts.S06rec).stepVis(7) = True
-        allControls(exConts.S06has).stepVis(7) = True
-        allControls(exConts.S06has).stepVis(8) = True
-        allControls(exConts.CgroupMb).stepVis(7) = True
-        allControls(exConts.S06rec).stepVis(8) = True
-        allControls(exConts.S06rec).stepVis(9) = True
-        allControls(exConts.S06rec).stepVis(7) = True
-        allControls(exConts.S06has).stepVis(7) = True
-        allControls(exConts.CgroupMb).stepVis(7) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.EntityDef) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.DeleyDef) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.DelayReason) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.ResourceDef) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.Cbutton).stepVis(StepKind.Qcharcteristics) = True
+        allControls(exConts.Clist).stepVis(StepKind.EntityDef) = True
+        allControls(exConts.Clist).stepVis(StepKind.DeleyDef) = True
+        allControls(exConts.Clist).stepVis(StepKind.DelayReason) = True
+        allControls(exConts.Clist).stepVis(StepKind.ResourceDef) = True
+        allControls(exConts.Clist).stepVis(StepKind.ResourceData) = True
+        allControls(exConts.Clist).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.Clist).stepVis(StepKind.DelayEntryRule) = True
+        allControls(exConts.Clist).stepVis(StepKind.DelayExitRule) = True
+        allControls(exConts.Clist).stepVis(StepKind.AddionalTasks) = True
+        allControls(exConts.Clist).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.Clist).stepVis(StepKind.Qcharcteristics) = True
+        allControls(exConts.CbuttonDel).stepVis(StepKind.EntityDef) = True
+        allControls(exConts.CbuttonDel).stepVis(StepKind.DeleyDef) = True
+        allControls(exConts.CbuttonDel).stepVis(StepKind.ResourceDef) = True
+        allControls(exConts.CbuttonDel).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.Clist2).stepVis(StepKind.DelayReason) = True
+        allControls(exConts.Clist2).stepVis(StepKind.ResourceDef) = True
+        allControls(exConts.Clist2).stepVis(StepKind.ResourceData) = True
+        allControls(exConts.Clist2).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.Clist2).stepVis(StepKind.AddionalTasks) = True
+        allControls(exConts.Clist2).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.Clist2).stepVis(StepKind.CommonRes) = True
+        allControls(exConts.Clist2).stepVis(StepKind.DelayEntryRule) = True
+        allControls(exConts.Clist2).stepVis(StepKind.Qcharcteristics) = True ' for all features descr in step 11
+        allControls(exConts.CbuttonApply).stepVis(StepKind.ResourceDef) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.ResourceData) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.DelayEntryRule) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.DelayExitRule) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.AddionalTasks) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.IdentifySymbols) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.CommonRes) = True
+        allControls(exConts.CbuttonApply).stepVis(StepKind.Qcharcteristics) = True
+        allControls(exConts.CgroupMb).stepVis(StepKind.DelayChart) = True
+        allControls(exConts.CgroupMb).stepVis(StepKind.DelayExitRule) = True
+        allControls(exConts.DRfor).stepVis(StepKind.DelayReason) = True
+        allControls(exConts.DRis).stepVis(StepKind.DelayReason) = True
+        allControls(exConts.S06rec).stepVis(StepKind.ResourceData) = True
+        allControls(exConts.S06has).stepVis(StepKind.ResourceData) = True
+        allControls(exConts.S06rec).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.S06has).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.S06has).stepVis(StepKind.DelayEntryRule) = True
+        allControls(exConts.CgroupMb).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.S06rec).stepVis(StepKind.DelayEntryRule) = True
+        allControls(exConts.S06rec).stepVis(StepKind.DelayExitRule) = True
+        allControls(exConts.S06rec).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.S06has).stepVis(StepKind.EntitiesData) = True
+        allControls(exConts.CgroupMb).stepVis(StepKind.EntitiesData) = True
         allControls(exConts.S06rec).stepVis(StepKind.IdentifySymbols) = True
         allControls(exConts.S06has).stepVis(StepKind.IdentifySymbols) = True
-        allControls(exConts.S06has).stepVis(13) = True
-        allControls(exConts.S06rec).stepVis(10) = True
-        allControls(exConts.S06has).stepVis(10) = True
+        allControls(exConts.S06has).stepVis(StepKind.CommonRes) = True
+        allControls(exConts.S06rec).stepVis(StepKind.Qcharcteristics) = True
+        allControls(exConts.S06has).stepVis(StepKind.Qcharcteristics) = True
     End Sub
     Public Sub explanPlacing()
         '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
@@ -698,13 +698,13 @@ Module Globals
         ' pages, so each case resets the text, place and size it needs. A page that sets nothing
         ' here keeps whatever the previously shown page left.
         Select Case I
-            Case 2
+            Case StepKind.DeleyDef
                 cancelB.Visible = True
-            Case 1
+            Case StepKind.EntityDef
                 cancelB.Visible = True
-            Case 5
+            Case StepKind.ResourceDef
                 cancelB.Visible = True
-            Case 9
+            Case StepKind.DelayExitRule
                 St06res.Text = additionalContrlTxt(9)
                 St06res.Location = New Point(8, 0)
                 St06res.Size = New Size(112, 16)
@@ -723,7 +723,7 @@ Module Globals
                 delConnR.Checked = True
                 moveR.Visible = False
                 reverseR.Visible = False
-            Case 8
+            Case StepKind.DelayEntryRule
                 St06res.Text = additionalContrlTxt(13)
                 St06res.Location = New Point(8, 0)
                 St06res.Size = New Size(112, 16)
@@ -734,7 +734,7 @@ Module Globals
                 delConnR.Visible = False
                 moveR.Visible = False
                 reverseR.Visible = False
-            Case 11
+            Case StepKind.AddionalTasks
                 St06res.Text = additionalContrlTxt(17)
                 St06res.Location = New Point(8, 0)
                 St06res.Size = New Size(112, 16)
@@ -759,7 +759,7 @@ Module Globals
                 GroupMove.Location = New Point(8, 136)
                 GroupMove.Size = New Size(304, 40)
                 GroupMove.Visible = True
-            Case 12
+            Case StepKind.IdentifySymbols
                 St06res.Text = additionalContrlTxt(22)
                 St06res.Location = New Point(8, 56)
                 St06res.Size = New Size(88, 16)
@@ -767,18 +767,18 @@ Module Globals
                 St06has.Location = New Point(120, 56)
                 St06has.Size = New Size(104, 16)
                 cancelB.Visible = True
-            Case 13
+            Case StepKind.CommonRes
                 St06has.Text = additionalContrlTxt(24)
                 St06has.Location = New Point(8, 0)
                 St06has.Size = New Size(192, 16)
-            Case 10
+            Case StepKind.Qcharcteristics
                 St06res.Text = additionalContrlTxt(25)
                 St06res.Location = New Point(8, 0)
                 St06res.Size = New Size(144, 16)
                 St06has.Text = additionalContrlTxt(26)
                 St06has.Location = New Point(168, 0)
                 St06has.Size = New Size(152, 32)
-            Case 7
+            Case StepKind.EntitiesData
                 St06res.Text = additionalContrlTxt(27)
                 St06has.Text = additionalContrlTxt(28)
                 St06res.Location = New Point(8, 0)
@@ -805,7 +805,7 @@ Module Globals
                 GroupMove.Visible = True
             ' Restores the layout that additionalControls first gave the radio buttons and the
             ' group box, because pages 7, 9 and 11 move and resize them.
-            Case 3
+            Case StepKind.DelayChart
                 moveR.Text = additionalContrlTxt(33)
                 connectR.Text = additionalContrlTxt(34)
                 delConnR.Text = additionalContrlTxt(35)
@@ -827,7 +827,7 @@ Module Globals
                 moveR.Visible = True
                 moveR.Checked = True
                 GroupMove.Visible = True
-            Case 6
+            Case StepKind.ResourceData
                 St06res.Text = additionalContrlTxt(38)
                 St06has.Text = additionalContrlTxt(39)
                 St06res.Location = New Point(8, 0)
@@ -910,17 +910,17 @@ Module Globals
         KeywordIndexString = ""  'may be changed if key word index exists
         '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
         Select Case I
-            Case 1
+            Case StepKind.EntityDef
                 For k = 0 To Nentities - 1
                     ListBx.Items.Add(Entities(k).Name)  ' list of entities
                 Next
                 KeywordIndexString = "Entity List"
-            Case 2
+            Case StepKind.DeleyDef
                 For k = 0 To Ndelays - 1
                     ListBx.Items.Add(Delays(k).getName)  ' list of delays
                 Next
                 KeywordIndexString = "Delay List"
-            Case 3
+            Case StepKind.DelayChart
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 If Not DisplayF Is Nothing Then
                     DisplayF.Invalidate()
@@ -930,7 +930,7 @@ Module Globals
                 DisplayF.Show()
                 DisplayF.WindowState = FormWindowState.Normal
                 KeywordIndexString = "Outline Step"
-            Case 4
+            Case StepKind.DelayReason
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 For k = 0 To UBound(reasonString)
                     ListBx.Items.Add(reasonString(k))  ' list of entities. If we canot go out from this, all queing reasons ar villed
@@ -944,7 +944,7 @@ Module Globals
                 Next
                 listbx2.SelectedIndex = 0
                 KeywordIndexString = "Causes Step"
-            Case 5
+            Case StepKind.ResourceDef
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 ListBx.SelectionMode = SelectionMode.MultiSimple    'the dropped list enable seecting of more than one item
                 For k = 0 To Ndelays - 1
@@ -957,7 +957,7 @@ Module Globals
                     ListBx.Items.Add(Resources(k).Name)   'listof resources --- user empty
                 Next
                 KeywordIndexString = "Times and Resources Step"
-            Case 6
+            Case StepKind.ResourceData
                 ' Starts at 1 to leave out Resources(0), the "No resource needed" entry that
                 ' setUpConstants places first. Page 5 starts at 0 and does list it.
                 For k = 1 To Nresources - 1
@@ -966,7 +966,7 @@ Module Globals
                 listbx2.Items.Add(additionalContrlTxt(40))
                 listbx2.Items.Add(additionalContrlTxt(41))
                 KeywordIndexString = "Data of Resources Step"
-            Case 7
+            Case StepKind.EntitiesData
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 For k = 0 To Nentities - 1
                     ListBx.Items.Add(Entities(k).Name)  'list of titles
@@ -975,7 +975,7 @@ Module Globals
                     listbx2.Items.Add(Delays(k).getName)
                 Next
                 KeywordIndexString = "Data of Entities Step"
-            Case 8
+            Case StepKind.DelayEntryRule
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 Dim graphDelays() As DelayClass = Nothing
                 Dim manyEntryDelays() As DelayClass = Nothing
@@ -990,7 +990,7 @@ Module Globals
                     listbx2.Items.Add(queueuSelectRule(kres))
                 Next
                 KeywordIndexString = ""
-            Case 9
+            Case StepKind.DelayExitRule
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 Dim graphDelays() As DelayClass = Nothing
                 Dim manyExitDelays() As DelayClass = Nothing
@@ -1000,7 +1000,7 @@ Module Globals
                     ListBx.Items.Add(manyExitDelays(k).getName)   's
                 Next
                 KeywordIndexString = "Rules of Leaving Step"
-            Case 11
+            Case StepKind.AddionalTasks
                 For k = 0 To Ndelays - 1
                     ListBx.Items.Add(Delays(k).getName)   ' list of delays
                 Next
@@ -1010,7 +1010,7 @@ Module Globals
                     listbx2.Items.Add(addTaskOption(kres, 0))
                 Next
                 KeywordIndexString = "Additional Tasks Step"
-            Case 12
+            Case StepKind.IdentifySymbols
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 If Not AllNames Is Nothing Then
                     For k = 0 To UBound(AllNames, 2)
@@ -1026,7 +1026,7 @@ Module Globals
                     listbx2.Items.Add(attribType(kres))
                 Next
                 KeywordIndexString = "Symbols Step"
-            Case 13
+            Case StepKind.CommonRes
                 For I = 1 To Nresources - 1
                     If Not Resources(I).delalyUsing Is Nothing Then                         'the rersoiurce is user sp[ecific
                         ' A resource is listed only when delalyUsing holds at least two entries,
@@ -1037,7 +1037,7 @@ Module Globals
                     End If
                 Next
                 KeywordIndexString = ""
-            Case 10
+            Case StepKind.Qcharcteristics
                 '0xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx1xxxxxxxx1xxxxxxxx2xxxxxxxx3xxxxxxxx4xxxxxxxx5xxxxxxxx6xxxxxxxx7xxxxxxxx8xxxxxxxx9xxx2x
                 'next statement: any delay after can be spacified as dslayed reprresenting quueue
                 For I = 0 To Ndelays - 1
