@@ -17,22 +17,30 @@ Public Class RuleTests
     End Sub
 
     ''' <summary>
-    ''' Two lines feed Checkout; its entry rule "by decreasing preference" is applied on its page:
-    ''' a repeated or out-of-range order is refused with its message, a permutation is kept.
+    ''' Writes and opens a model where two lines feed Checkout, and selects Checkout and "by
+    ''' decreasing preference" on its entry rule page.
     ''' </summary>
-    <Fact>
-    Public Sub QueueOrderMustBeAPermutationOfTheQueues()
-        Dim model = Path.Combine(Path.GetTempPath(), "TwoLines.swm")
+    Private Shared Sub OpenTwoLines(ByVal f As Form1, ByVal name As String)
+        Dim model = Path.Combine(Path.GetTempPath(), name & ".swm")
         File.WriteAllText(model, "Entity Types that Pass Through the System" & vbCrLf & " Customer" & vbCrLf & vbCrLf &
             "Delays where Entities Wait" & vbCrLf & " Line1 waits for resource to become free" & vbCrLf &
             " Line2 waits for resource to become free" & vbCrLf & " Checkout waits for process (=activity) to end" & vbCrLf & vbCrLf &
             "Entity Entries to Delays" & vbCrLf & " Customer arrives at Line1" & vbCrLf & vbCrLf &
             "Possible Moves between Connected Delays" & vbCrLf & " from Line1 to Checkout" & vbCrLf & " from Line2 to Checkout" & vbCrLf)
+        LoadModel(model, False)
+        goToStageNo(StepKind.DelayEntryRule)
+        f.ListBox1.SelectedIndex = 0
+        f.ListBox2.SelectedIndex = 2
+    End Sub
+
+    ''' <summary>
+    ''' Two lines feed Checkout; its entry rule "by decreasing preference" is applied on its page:
+    ''' a repeated or out-of-range order is refused with its message, a permutation is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub QueueOrderMustBeAPermutationOfTheQueues()
         WithMainWindow(Sub(f)
-                           LoadModel(model, False)
-                           goToStageNo(StepKind.DelayEntryRule)
-                           f.ListBox1.SelectedIndex = 0
-                           f.ListBox2.SelectedIndex = 2
+                           OpenTwoLines(f, "TwoLines")
                            Dim seen = Answering(Sub() f.ButtonApply.PerformClick(),
                                Sub(d As Form)
                                    Dim q = TryCast(d, queueOrderForm)
@@ -55,17 +63,8 @@ Public Class RuleTests
     ''' </summary>
     <Fact>
     Public Sub ClosingTheNewRulesDialogKeepsTheOldRule()
-        Dim model = Path.Combine(Path.GetTempPath(), "TwoLinesKept.swm")
-        File.WriteAllText(model, "Entity Types that Pass Through the System" & vbCrLf & " Customer" & vbCrLf & vbCrLf &
-            "Delays where Entities Wait" & vbCrLf & " Line1 waits for resource to become free" & vbCrLf &
-            " Line2 waits for resource to become free" & vbCrLf & " Checkout waits for process (=activity) to end" & vbCrLf & vbCrLf &
-            "Entity Entries to Delays" & vbCrLf & " Customer arrives at Line1" & vbCrLf & vbCrLf &
-            "Possible Moves between Connected Delays" & vbCrLf & " from Line1 to Checkout" & vbCrLf & " from Line2 to Checkout" & vbCrLf)
         WithMainWindow(Sub(f)
-                           LoadModel(model, False)
-                           goToStageNo(StepKind.DelayEntryRule)
-                           f.ListBox1.SelectedIndex = 0
-                           f.ListBox2.SelectedIndex = 2
+                           OpenTwoLines(f, "TwoLinesKept")
                            Answering(Sub() f.ButtonApply.PerformClick(), Sub(d)
                                                                               CType(d, queueOrderForm).TextBox1.Text = "2, 1"
                                                                               Click(d, "Apply")
