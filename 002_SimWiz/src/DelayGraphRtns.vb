@@ -422,14 +422,16 @@ Module DelayGraphRtns
         Dim Tree As New AdjacencyClass(Ndelays + UBound(Ghost) + 2) 'data for building the delay-graph spanning tree
         Dim rootpos As Integer = findRoot()
         Dim i, newcon, newDel As Integer
-        ' A root of 0 is treated as an error. Each ghost is then placed on its own delay.
-        If rootpos = 0 Then
+        ' A root below 1 (findRoot's -1, or 0 when no ghost comes first) is an error. Each ghost
+        ' is then placed on its own delay.
+        If rootpos < 1 Then
             OnePartMsg(OnePartTypes.AerrErrage)
             'error
             For i = 0 To UBound(Ghost)
                 Ghost(i).ArenaX = Ghost(i).relativeDelay.ArenaX
                 Ghost(i).ArenaY = Ghost(i).relativeDelay.ArenaY
             Next
+            Exit Sub
         End If
 
         'complete connections with ghost delays
