@@ -707,7 +707,7 @@ Module Form1ApplyButton
             If (D.getReason() = DelayClass.DelayCause.resource Or D.getReason() = DelayClass.DelayCause.conveyor Or D.getReason() = DelayClass.DelayCause.transporter) And delConnR.Checked Then
                 OnePartMsg(MsgBoxTexts.OnePartTypes.ierrCombi) : Exit Sub  'or does not makse sense
             End If
-            If kind = (3 Or kind = TaskClass.taskKind.Free) And moveR.Checked Then OnePartMsg(MsgBoxTexts.OnePartTypes.ierrCombi) : Exit Sub  'not defined yet ...00H
+            If (kind = TaskClass.taskKind.Separate Or kind = TaskClass.taskKind.Free) And moveR.Checked Then OnePartMsg(MsgBoxTexts.OnePartTypes.ierrCombi) : Exit Sub  'not defined yet ...00H
             If kind = TaskClass.taskKind.Remove Then
                 ' A Remove placed in front is allowed only for a delay with at most one entry.
                 If moveR.Checked And D.allEntries > 1 Then

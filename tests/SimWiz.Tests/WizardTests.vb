@@ -281,6 +281,29 @@ Public Class WizardTests
                        End Sub)
     End Sub
 
+    ''' <summary>Freeing resources in front of a delay is refused with its message; after the delay it opens its dialog.</summary>
+    <Fact>
+    Public Sub FreeInFrontIsRefusedAndAfterTheDelayOpensItsDialog()
+        WithNewModel(Sub(f)
+                           Open(f, "Free")
+                           goToStageNo(StepKind.AddionalTasks)
+                           For Each r In {moveR, delConnR}
+                               r.Checked = True
+                               Pick(f, f.ListBox1.Items.IndexOf("Checkout"), TaskClass.taskKind.Free)
+                               Dim seen As New List(Of Type)
+                               Dim shown = Answering(Sub() f.ButtonApply.PerformClick(), Sub(d)
+                                                                                            seen.Add(d.GetType())
+                                                                                            If Not Click(d, "OK") Then d.Close()
+                                                                                        End Sub)
+                               If r Is moveR Then
+                                   Assert.Equal({OnePart(OnePartTypes.ierrCombi)}, shown)
+                               Else
+                                   Assert.Equal({GetType(EntryRuleSelect)}, seen)
+                               End If
+                           Next
+                       End Sub)
+    End Sub
+
     ''' <summary>Cancel in the save reminder of File > Exit or of closing the window keeps the program open.</summary>
     <Fact>
     Public Sub ExitAndCloseAreCancelledInTheSaveReminder()
