@@ -153,10 +153,11 @@ Public Class AdvEntity
         Npics = 24
         Dim F As ArenaPics = New ArenaPics
         F.Location = location4corner(F.Size, FourCorners.SE)
-        ' pictureString carries the current name into ArenaPics and the chosen name back out.
-        pictureString = lblArenaName.Text
+        ' pictureString carries the current file name into ArenaPics and the chosen one back out.
+        pictureString = thePic
         F.ShowDialog()
-        lblArenaName.Text = pictureString
+        thePic = pictureString
+        lblArenaName.Text = ArenaPics.nameArena(thePic)
 
     End Sub
 

@@ -59,7 +59,6 @@ Public Class ArenaPics
         ' With nothing selected, pictureString is left unchanged but the dialog still closes.
         If nPic >= 0 Then
             PicName = Anames(nPic)
-            PicName = nameArena(PicName)
             pictureString = PicName
         End If
         Close()

@@ -128,11 +128,12 @@ Partial Public Class InterArrFile
         Npics = 24
         Dim pics As New ArenaPics
         pics.Location = location4corner(pics.Size, FourCorners.SE)
-        pictureString = lblArenaName.Text
-        ' pictureString passes the current name into the picture dialog and carries the chosen
-        ' name back.
+        pictureString = thePic
+        ' pictureString passes the current file name into the picture dialog and carries the
+        ' chosen one back.
         pics.ShowDialog()
-        lblArenaName.Text = pictureString
+        thePic = pictureString
+        lblArenaName.Text = ArenaPics.nameArena(thePic)
 
     End Sub 'btnPicture_Click
 

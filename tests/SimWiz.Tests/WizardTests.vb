@@ -281,6 +281,34 @@ Public Class WizardTests
                        End Sub)
     End Sub
 
+    ''' <summary>A picture chosen for an entity, generated or read from a file, is the one Apply saves.</summary>
+    <Fact>
+    Public Sub ChosenEntityPictureIsSaved()
+        WithNewModel(Sub(f)
+                           Open(f, "Picture")
+                           goToStageNo(StepKind.EntitiesData)
+                           For Each r In {moveR, delConnR}
+                               r.Checked = True
+                               Pick(f, 0, 0)
+                               Dim pic = If(r Is moveR, "blue ball", "truck")
+                               Answering(Sub() f.ButtonApply.PerformClick(),
+                                         Sub(d)
+                                             If TypeOf d Is ArenaPics Then
+                                                 CType(d, ArenaPics).ListBox1.SelectedItem = pic : Click(d, "Select")
+                                             ElseIf TypeOf d Is AdvEntity Or TypeOf d Is InterArrFile Then
+                                                 d.BeginInvoke(Sub()
+                                                                   Click(d, "picture")
+                                                                   Click(d, "Apply")
+                                                               End Sub)
+                                             Else
+                                                 Click(d, "OK")
+                                             End If
+                                         End Sub)
+                               Assert.Equal("A" & pic.Replace(" ", "") & ".gif", Entities(0).picName)
+                           Next
+                       End Sub)
+    End Sub
+
     ''' <summary>Freeing resources in front of a delay is refused with its message; after the delay it opens its dialog.</summary>
     <Fact>
     Public Sub FreeInFrontIsRefusedAndAfterTheDelayOpensItsDialog()
