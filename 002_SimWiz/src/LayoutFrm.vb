@@ -62,7 +62,7 @@ Partial Public Class LayoutFrm
         chosenTasks = chosenDelay(X, Y)
         ' A click well inside a node, more than 3 pixels from either side edge, means the node
         ' itself and not its task list.
-        If Not chosenTasks Is Nothing AndAlso X > chosenTasks.getX() + 3 And X < chosenTasks.getX() + chosenTasks.getW * chosenTasks.WidthFactor - 3 Then Return Nothing
+        If Not chosenTasks Is Nothing AndAlso X > chosenTasks.getX() + 3 AndAlso X < chosenTasks.getX() + chosenTasks.getW * chosenTasks.WidthFactor - 3 Then Return Nothing
         ' Looking 5 pixels left finds a node whose right edge is under the click, which selects
         ' its post-tasks. Looking 5 pixels right finds a left edge, which selects its pre-tasks.
         chosenTasks = chosenDelay(X - 5, Y)

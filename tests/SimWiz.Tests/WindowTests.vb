@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports SimWiz
 
 ''' <summary>Windows as Mono shows them: the licence link, and buttons placed from the window's size.</summary>
@@ -45,6 +46,27 @@ Public Class WindowTests
                         Dim plot = Application.OpenForms.OfType(Of frmPlot)().Single()
                         Assert.True(plot.ClientRectangle.Contains(plot.Button1.Bounds), plot.Button1.Bounds.ToString())
                         plot.Close()
+                        DisplayF.Close()
+                        DisplayF = Nothing
+                    End Sub)
+    End Sub
+
+    ''' <summary>Hands the outline window a mouse event (OnMouseDown, OnDoubleClick...) as the form raises it.</summary>
+    Private Shared Sub Raise(ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(DisplayF, {e})
+    End Sub
+
+    ''' <summary>A double-click on the empty area of View > Outline of Delays opens nothing and fails nowhere.</summary>
+    <Fact>
+    Public Sub DoubleClickOffEveryNodeDoesNothing()
+        Within(120, Sub(f)
+                        DisplayF = Nothing
+                        f.MenuItem10.PerformClick()
+                        Application.DoEvents()
+                        Dim corner = DisplayF.ClientSize
+                        Raise("OnMouseDown", New MouseEventArgs(MouseButtons.Left, 2, corner.Width - 3, corner.Height - 3, 0))
+                        Raise("OnDoubleClick", EventArgs.Empty)
+                        Assert.Empty(Application.OpenForms.OfType(Of frmInfo)())
                         DisplayF.Close()
                         DisplayF = Nothing
                     End Sub)
