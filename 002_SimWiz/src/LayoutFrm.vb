@@ -187,12 +187,15 @@ Partial Public Class LayoutFrm
             ' the target.
             Dim reserveD As DelayClass = Connections(j).getFromNode
             aConnection = Connections(j)
-            ' The old target becomes the source, so its exit cache is cleared. The old source
-            ' becomes the target, so its entry cache is cleared.
+            ' Both ends change their exits and their entries, so both caches are cleared on each.
             aConnection.getToNode.delaySelection = Nothing
             aConnection.getToNode.delayExitDelays = Nothing
             aConnection.getFromNode.queueSelection = Nothing
             aConnection.getFromNode.queueEntryDelays = Nothing
+            aConnection.getFromNode.delaySelection = Nothing
+            aConnection.getFromNode.delayExitDelays = Nothing
+            aConnection.getToNode.queueSelection = Nothing
+            aConnection.getToNode.queueEntryDelays = Nothing
             Connections(j).setFromNode(Connections(j).getToNode)
             Connections(j).setToNode(reserveD)
             connectivityChange = True

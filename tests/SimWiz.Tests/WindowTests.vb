@@ -71,4 +71,38 @@ Public Class WindowTests
                         DisplayF = Nothing
                     End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Split leaves randomly to Left or Right, and Right goes on to Left. On the delay chart page,
+    ''' in reverse mode, a press on the link Split-Left turns it: Split keeps one exit, and Run >
+    ''' Check Model no longer holds Split to its old rule for two exits.
+    ''' </summary>
+    <Fact>
+    Public Sub ReversingALinkDropsTheOldExitRule()
+        Dim model = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "window" & Guid.NewGuid().ToString("N"))).FullName, "Reverse.swm")
+        File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", "", "Delays where Entities Wait",
+            " Split waits for nothing - waits 0 time", " Left waits for nothing - waits 0 time", " Right waits for nothing - waits 0 time", "",
+            "Entity Entries to Delays", " Customer arrives at Split", "",
+            "Possible Moves between Connected Delays", " from Split to Left", " from Split to Right", " from Right to Left", "",
+            "Rules for Exiting Delays", " Split:randomly", "  Left with probability 0.5", "  Right with probability 0.5", "",
+            "Graphical Representation - Location of Delays", " Split: X=20, Y=40 F=1", " Left: X=300, Y=40 F=1", " Right: X=160, Y=200 F=1", ""}))
+        Within(120, Sub(f)
+                        DisplayF = Nothing
+                        LoadModel(model, False)
+                        Assert.Equal("randomly", Delays(0).delaySelection.Description)
+                        goToStageNo(StepKind.DelayChart)
+                        reverseR.Checked = True
+                        DisplayF.Refresh()
+                        Dim a = Delays(0).getCenterPoint, b = Delays(1).getCenterPoint
+                        Raise("OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, (a.X + b.X) \ 2, a.Y, 0))
+                        Assert.Same(Delays(1), Connections(0).getFromNode)
+                        Dim seen = Answering(Sub() f.MenuItem19.PerformClick(), Sub(d) If Not Click(d, "OK") Then Click(d, "No"))
+                        Assert.Equal({OnePart(OnePartTypes.DoneNoErr)}, seen)
+                        moveR.Checked = True
+                        stageIndex = StepKind.Introduction
+                        DisplayF.Close()
+                        DisplayF = Nothing
+                    End Sub)
+    End Sub
 End Class
