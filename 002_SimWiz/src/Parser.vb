@@ -680,7 +680,7 @@ Module Parser
             Return
         End If
         If myMid(F, B, 1) = "-" Then
-            If CompletelyEnclosed(F, B, E) Then
+            If CompletelyEnclosed(F, B + 1, E) Then
                 compileSubstr(F, B + 2, E - 1, ByteCode, ByteCodeSize, Immed, ImmedSize, StackSize, StackPtr)
                 AddCompiledByte(cNeg, ByteCode, ByteCodeSize)
                 Return

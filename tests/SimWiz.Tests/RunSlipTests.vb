@@ -172,4 +172,25 @@ Public Class RunSlipTests
                            Assert.True(f.MenuItem19.Enabled And f.nextBtn.Enabled)
                        End Sub)
     End Sub
+
+    ''' <summary>Run > Simulate with Service writing negated formulas on files at each exit: each file holds the formula's value.</summary>
+    <Fact>
+    Public Sub NegatedFormulasKeepTheirOperand()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "neg" & Guid.NewGuid().ToString("N"))).FullName
+        Dim formulas = {"-(2+3)"}
+        Dim model = Path.Combine(dir, "Neg.swm")
+        Dim writes = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
+        System.IO.File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
+            "Entity Entries to Delays", " Customer arrives at Service", "",
+            "Data of Entities", " Customer: interarrival time is 1", "",
+            "Data of Delays", " Service: duration is 0.5", "",
+            "Miscellaneous Operations"}.Concat(writes).Concat({"",
+            "Simulate model up to:", " 3.8 time units 1 times and warm-up 0", ""})))
+        Within(60, Sub(f) RunTests.Run(f, model, Sub() f.MenuItem20.PerformClick(), Path.Combine(dir, "Results.txt")))
+        ' Each line is "time,value"; the exits are at 0.5, 1.5, 2.5 and 3.5.
+        Dim values = Function(i As Integer) System.IO.File.ReadAllLines(Path.Combine(dir, i & ".txt")).Select(Function(l) CDbl(l.Split(","c)(1)))
+        Assert.Equal({-5.0, -5, -5, -5}, values(0))
+    End Sub
 End Class
