@@ -837,11 +837,11 @@ Module Parser
             'an error saying "open paranthesis expected" is returned ithe begining of the code.
             'First check if is it a variable adressed through indexes
             ' NOTE: comparison should be done after full name of  function or variable is extracted.
-            p = dimensOfVar(Mid(F, B), attNameIndex, nameIndex)
+            p = dimensOfVar(Mid(F, f1), attNameIndex, nameIndex)
             If p > 0 And attNameIndex >= 0 Then        '***   variable might be attirbute, resource or delay
                 ' ByteCode will hold this as a VarAttr, regardless of its true type.
                 'parse f and replace actual names by their index number in the in the corresponding array
-                e1 = B + Len(Attributes(attNameIndex).name)          'B is index of first character of a syntaxicaly correct 
+                e1 = f1 + Len(Attributes(attNameIndex).name)          'f1 is index of first character of a syntaxicaly correct 
                 'full name of function or attribute
                 f1 = e1 + 1                     ' f1 is the index of the character after the openning braces
                 If CompletelyEnclosed(F, e1, E) Then      ' there is an expression in indexing parentheses.
@@ -859,15 +859,17 @@ Module Parser
                     ' nameIndex + 128 must stay below FuncOffset, so AllNames indexes above 895
                     ' would read back as function opcodes.
                     AddCompiledByte((nameIndex + 128), ByteCode, ByteCodeSize)
+                    If C = "-" Then AddCompiledByte(cNeg, ByteCode, ByteCodeSize)
                     Return
                 End If              '   CompletelyEnclosed(F, e1, E). End of case " () are before the end of F
             Else            ' p = 0 or -1 or p>2  The case p > 0 && attNameIndex<0 should not happen.
                 If p = 0 Then
                     AddCompiledByte((nameIndex + 128), ByteCode, ByteCodeSize)
+                    If C = "-" Then AddCompiledByte(cNeg, ByteCode, ByteCodeSize)
                     Return      '  Return in all non error cases. Errors should have been dealt with before compile.
                 End If       ' p = 0
                 ' Because otherwise F should start with a function name without parentheses
-                n = MathFunctionNumber(Mid(F, B))       ' It is a name of a function without parentheses
+                n = MathFunctionNumber(Mid(F, f1))       ' It is a name of a function without parentheses
                 ' A name of a zero-argument function, without parentheses, compiles to its
                 ' function opcode alone.
                 If n >= 0 AndAlso CInt(AllFunctions(n, 4)) = 0 Then '

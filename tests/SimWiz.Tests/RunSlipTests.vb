@@ -177,12 +177,13 @@ Public Class RunSlipTests
     <Fact>
     Public Sub NegatedFormulasKeepTheirOperand()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "neg" & Guid.NewGuid().ToString("N"))).FullName
-        Dim formulas = {"-(2+3)"}
+        Dim formulas = {"-(2+3)", "-x+3", "2*-x"}
         Dim model = Path.Combine(dir, "Neg.swm")
         Dim writes = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
         System.IO.File.WriteAllText(model, String.Join(vbCrLf, {
             "Entity Types that Pass Through the System", " Customer", "",
             "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
+            "Expressions", " x = 2", "",
             "Entity Entries to Delays", " Customer arrives at Service", "",
             "Data of Entities", " Customer: interarrival time is 1", "",
             "Data of Delays", " Service: duration is 0.5", "",
@@ -192,5 +193,7 @@ Public Class RunSlipTests
         ' Each line is "time,value"; the exits are at 0.5, 1.5, 2.5 and 3.5.
         Dim values = Function(i As Integer) System.IO.File.ReadAllLines(Path.Combine(dir, i & ".txt")).Select(Function(l) CDbl(l.Split(","c)(1)))
         Assert.Equal({-5.0, -5, -5, -5}, values(0))
+        Assert.Equal({1.0, 1, 1, 1}, values(1))
+        Assert.Equal({-4.0, -4, -4, -4}, values(2))
     End Sub
 End Class
