@@ -177,7 +177,7 @@ Public Class RunSlipTests
     <Fact>
     Public Sub NegatedFormulasKeepTheirOperand()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "neg" & Guid.NewGuid().ToString("N"))).FullName
-        Dim formulas = {"-(2+3)", "-x+3", "2*-x"}
+        Dim formulas = {"-(2+3)", "-x+3", "2*-x", "-TNOW+1"}
         Dim model = Path.Combine(dir, "Neg.swm")
         Dim writes = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
         System.IO.File.WriteAllText(model, String.Join(vbCrLf, {
@@ -195,5 +195,6 @@ Public Class RunSlipTests
         Assert.Equal({-5.0, -5, -5, -5}, values(0))
         Assert.Equal({1.0, 1, 1, 1}, values(1))
         Assert.Equal({-4.0, -4, -4, -4}, values(2))
+        Assert.Equal({0.5, -0.5, -1.5, -2.5}, values(3))
     End Sub
 End Class
