@@ -942,8 +942,9 @@ Module Parser
                     iOpCode += 1
                     Continue Do
                 Case 2
-                    If EvalErrorType > 2 And EvalErrorType < 5 Then     ' NOTE math 3 5 arg error 
-                        If ToStopOnArgErr(Ex.Expression, EvalErrorType - 1) Then Return 0.0
+                    ' evalErrMsg has rows for LN (1) and for an unknown function (2), which SQRT shares.
+                    If EvalErrorType >= evalErrnum.ln And EvalErrorType <= evalErrnum.unknown Then
+                        If ToStopOnArgErr(Ex.Expression, If(EvalErrorType = evalErrnum.ln, 1, 2)) Then Return 0.0
                     End If
             End Select
 
