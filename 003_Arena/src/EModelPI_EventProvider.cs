@@ -101,7 +101,7 @@ namespace Arena
                 // count is read before any removal, so in the 1 < count test below it still holds
                 // the size before removal. A value of 1 there means the helper just removed was
                 // the last one for any event.
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -189,7 +189,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -262,7 +262,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -335,7 +335,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -408,7 +408,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -481,7 +481,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -554,7 +554,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -627,7 +627,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -699,7 +699,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -772,7 +772,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -844,7 +844,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -916,7 +916,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -988,7 +988,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1060,7 +1060,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1131,7 +1131,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1203,7 +1203,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1274,7 +1274,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1346,7 +1346,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1418,7 +1418,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1489,7 +1489,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1560,7 +1560,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1632,7 +1632,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1704,7 +1704,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1777,7 +1777,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1849,7 +1849,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1920,7 +1920,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -1991,7 +1991,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -2063,7 +2063,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {
@@ -2135,7 +2135,7 @@ namespace Arena
             try
             {
                 Monitor.Enter(this, ref lockTaken);
-                int count = this.m_aEventSinkHelpers.Count;
+                int count = this.m_aEventSinkHelpers == null ? 0 : this.m_aEventSinkHelpers.Count;
                 int index = 0;
                 if (0 < count)
                 {

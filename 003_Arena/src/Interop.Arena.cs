@@ -260,7 +260,7 @@ namespace Arena
 				Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < count)
 					{
@@ -408,7 +408,7 @@ namespace Arena
 				Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < count)
 					{
@@ -543,7 +543,7 @@ namespace Arena
 				Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < count)
 					{
@@ -670,7 +670,7 @@ namespace Arena
 				Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < count)
 					{
@@ -730,7 +730,7 @@ namespace Arena
 				Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					int index = 0;
 					if (0 < count)
 					{

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports SimWiz
 
@@ -114,5 +115,13 @@ Simulate model up to:
         Dim decide = Regex.Match(text, "(Module \d+): BasicProcess Decide").Groups(1).Value
         Dim links = Regex.Matches(text, "Connection: " & decide & " """" \[(Next Label \w+)\]").Cast(Of Match).Select(Function(m) m.Groups(1).Value)
         Assert.Equal({"Next Label No", "Next Label Yes"}, links)
+    End Sub
+
+    ''' <summary>Removing a handler from an Arena model's event provider before any was added changes nothing.</summary>
+    <Fact>
+    Public Sub RemovingAnArenaModelHandlerNeverAddedDoesNothing()
+        Dim kind = GetType(Global.Arena.EModelPI_DocumentOpenEventHandler).Assembly.GetType("Arena.EModelPI_EventProvider", True)
+        Dim provider = Activator.CreateInstance(kind, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, New Object() {Nothing}, Nothing)
+        kind.GetMethod("remove_DocumentOpen").Invoke(provider, {New Global.Arena.EModelPI_DocumentOpenEventHandler(Sub() Return)})
     End Sub
 End Class
