@@ -391,8 +391,12 @@ L1:
         thisModel = DropExtension(thisModel)
         ' Later saves and refreshes write back to this same path.
         wasModel = fName
-        readAModel(1, False)
-        theForm.Text = thisModel & " - " & stepTitle(stageIndex)
-        FileClose(1) 'signal m in program that end of file
+        Try
+            readAModel(1, False)
+            theForm.Text = thisModel & " - " & stepTitle(stageIndex)
+        Finally
+            ' Closed also when reading fails, so later opens on number 1 still work.
+            FileClose(1) 'signal m in program that end of file
+        End Try
     End Sub
 End Module

@@ -38,4 +38,21 @@ Public Class StartTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>A model whose reading fails (an entity colour that is no number) leaves no file open: a good model loads after it.</summary>
+    <Fact>
+    Public Sub AModelThatFailsToReadLetsTheNextOneLoad()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "start" & Guid.NewGuid().ToString("N"))).FullName
+        Dim good = Path.Combine(dir, "Good.swm"), bad = Path.Combine(dir, "Bad.swm")
+        File.Copy(Path.Combine(ExeFolder, "Examples", "Super00.swm"), good)
+        File.WriteAllText(bad, File.ReadAllText(good).Replace("Entity color: -16776961", "Entity color: blue"))
+        WithMainWindow(Sub(f)
+                           Assert.ThrowsAny(Of InvalidCastException)(Sub() LoadModel(bad, False))
+                           LoadModel(good, False)
+                           Assert.Equal({"Line", "Checkout"}, {Delays(0).Name, Delays(1).Name})
+                           Assert.StartsWith("Good - ", f.Text)
+                           DisplayF.Close()
+                           DisplayF = Nothing
+                       End Sub)
+    End Sub
 End Class
