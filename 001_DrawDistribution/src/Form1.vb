@@ -187,8 +187,12 @@ Public Class Form1
                 [step] = (xEnd - xStart) / 20.0 + (xEnd - xStart) * 1E-10
                 For iter = 0 To 20
                     t = xStart + iter * [step]
-                    ' Gamma shares this branch, so CInt rounds its shape to a whole number here.
-                    temp = erlangPDF(CSng(p1), CInt(p2), CSng(t), errorCode)
+                    ' Erlang's stages are a whole number; Gamma's shape may be any positive number.
+                    If selectedDist = 3 Then
+                        temp = gammaPDF(CSng(p1), CSng(p2), CSng(t), errorCode)
+                    Else
+                        temp = erlangPDF(CSng(p1), CInt(p2), CSng(t), errorCode)
+                    End If
                     If errorCode <> PDFmodule.errorKind.OK Then
                         Label1.Visible = True
                         Label1.Text = pdfErrString(0) & pdfErrString(CInt(errorCode))

@@ -89,6 +89,19 @@ Public Class DrawDistributionTests
         Assert.Equal(PDFmodule.errorKind.wrongParams, err)
     End Sub
 
+    ''' <summary>Gamma with a shape that is not a whole number draws the gamma density of that very shape.</summary>
+    <Fact>
+    Public Sub GammaDrawsItsShapeAsGiven()
+        WithForm(Sub(f)
+                     Draw(f, 3, "1", "2.5")
+                     Assert.False(f.Label1.Visible, f.Label1.Text)
+                     Dim xy = Points(f), err As PDFmodule.errorKind
+                     For i = 1 To 20
+                         Assert.Equal(gammaPDF(1, 2.5F, CSng(xy(i, 0)), err), xy(i, 1), 5)
+                     Next
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub MyFormatRoundsPadsAndMarksOverflow()
         Assert.Equal("  -1.3", Utility.MyFormat(-1.25, 6, 1))
