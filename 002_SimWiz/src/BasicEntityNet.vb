@@ -836,7 +836,7 @@ Module BasicEntityNet
 
         EndSimulation = enter2Q(Hndl, 1, atTime)
     End Function
-    Public Function getEventTime(ByVal Hndl As Integer) As Integer
+    Public Function getEventTime(ByVal Hndl As Integer) As Double
         If (maxQueues < 2) Then
             getEventTime = -5
             Exit Function
@@ -850,9 +850,7 @@ Module BasicEntityNet
             getEventTime = -14
             Exit Function
         End If
-        ' CInt rounds the event time to the nearest integer, half to even: 3.5 gives 4 and 2.5
-        ' gives 2.
-        getEventTime = CInt(Priorities(Hndl))
+        getEventTime = Priorities(Hndl)
     End Function
 
     Public Function getTime() As Double

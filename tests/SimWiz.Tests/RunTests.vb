@@ -188,4 +188,30 @@ Public Class RunTests
                            Assert.True(Number(text, "One +([\d.]+)") > Number(text, "Fast +([\d.]+)"), "slower service, longer wait")
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' A VIP at Desk every 7 puts the customer in service (2.5 of every 10) back in Line; a Write task
+    ''' at Service's entry shows its ResidualT: 1.5 at 21, 0.5 at 42.
+    ''' </summary>
+    <Fact>
+    Public Sub RemovedEntityKeepsItsFractionalResidualTime()
+        Dim temp = Path.Combine(Path.GetTempPath(), "vip" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(temp)
+        Dim model = Path.Combine(temp, "Vip.swm"), written = Path.Combine(temp, "residual.txt")
+        System.IO.File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", " VIP", "",
+            "Delays where Entities Wait", " Line waits for resource to become free", " Service waits for process (=activity) to end",
+            " Desk waits for nothing - waits 0 time", "", "Resources for Processes", " Clerk", "",
+            "Entity Entries to Delays", " Customer arrives at Line", " VIP arrives at Desk", "",
+            "Possible Moves between Connected Delays", " from Line to Service", "",
+            "Replacing An Entity when Another Entity Passes over", " Desk: at entrance replace from Service to Line the first entity", "",
+            "Resources for Process Delays", " Service needs 1 units of Clerk", "",
+            "Data of Entities", " Customer: interarrival time is 10", " VIP: interarrival time is 7", "",
+            "Data of Delays", " Service: duration is 2.5", "", "Data of Resources", " Clerk: number of available units is 1", "",
+            "Miscellaneous Operations", " Service: at entry write value of (ResidualT) on file " & written, "",
+            "Simulate model up to:", " 50 time units 1 times and warm-up 0", ""}))
+        WithMainWindow(Sub(f) Run(f, model, Sub() f.MenuItem20.PerformClick(), Path.Combine(temp, "VipResults.txt")))
+        Dim values = System.IO.File.ReadAllLines(written).Select(Function(l) CDbl(l.Split(","c)(1)))
+        Assert.Equal({0, 0, 0, 1.5, 0, 0, 0.5, 0}, values)
+    End Sub
 End Class
