@@ -7,6 +7,7 @@ Public Class ExcelReaderClass
     Public Range(,) As String
     Public getOK As Boolean = False
     Dim MyXL
+    Dim bNewExcel As Boolean
 
     Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As Long) As Long
 
@@ -23,7 +24,6 @@ Public Class ExcelReaderClass
     End Sub
     Private Sub GetExcel(ByVal ExcelFileName As String)
         getOK = False
-        Dim bNewExcel As Boolean
         ' Errors below are suppressed, so getOK ends True whether or not the file opened.
         On Error Resume Next
 
@@ -93,7 +93,8 @@ Public Class ExcelReaderClass
                 Range(Q, P) = XL.Cells(R + Q, C + P).Value
             Next
         Next
-        XL.Quit()
+        ' Only an Excel started here is closed; one the user had running stays open.
+        If bNewExcel Then XL.Quit()
 
         XL = Nothing : Rang = Nothing : WS = Nothing
     End Sub
