@@ -24,7 +24,8 @@ Public Class ExcelReaderClass
     End Sub
     Private Sub GetExcel(ByVal ExcelFileName As String)
         getOK = False
-        ' Errors below are suppressed, so getOK ends True whether or not the file opened.
+        ' Errors are suppressed while a running Excel is looked for; one in opening the file
+        ' reaches the caller.
         On Error Resume Next
 
         ' start a new instance of Excel if none is running
@@ -34,6 +35,7 @@ Public Class ExcelReaderClass
         Err.Clear()
 
         DetectExcel()
+        On Error GoTo 0
         MyXL = GetObject(ExcelFileName) ' this tells Excel to open the file.
         MyXL.Application.Visible = True
         MyXL.Parent.Windows(1).Visible = True

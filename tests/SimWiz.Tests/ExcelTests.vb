@@ -47,4 +47,39 @@ Public Class ExcelTests
         Dim values = File.ReadAllLines(outFile).Select(Function(l) CDbl(l.Split(","c)(1)))
         Assert.Equal({2.5, 7, 4.25, 2.5, 7, 4.25, 2.5, 7}, values)
     End Sub
+
+    ''' <summary>A Read task on an .xls that is plain text: Run > Simulate stops with the error of opening the file, and no range picker opens.</summary>
+    <Fact>
+    Public Sub ReadTaskOnAFileThatIsNoWorkbookStopsWithItsError()
+        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "xl" & Guid.NewGuid().ToString("N"))).FullName
+        Dim xls As String = Path.Combine(dir, "notes.xls"), model As String = Path.Combine(dir, "m.swm")
+        File.WriteAllText(xls, "2.5" & vbCrLf & "7" & vbCrLf)
+        File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
+            "Expressions", " Amount = 0", "",
+            "Entity Entries to Delays", " Customer arrives at Service", "",
+            "Data of Entities", " Customer: interarrival time is 1", "",
+            "Data of Delays", " Service: duration is 0.5", "",
+            "Miscellaneous Operations", " Service: at entry read value of Amount from file " & xls, "",
+            "Simulate model up to:", " 7.8 time units 1 times and warm-up 0", ""}))
+        Dim pickers As Integer = 0, failure As Exception = Nothing
+        WithMainWindow(Sub(f)
+                           LoadModel(model, False)
+                           ' A range picker that opens is counted and answered, so the run goes on.
+                           Dim tmr As New Timer With {.Interval = 200}
+                           AddHandler tmr.Tick, Sub()
+                                                    For Each t In Application.OpenForms.OfType(Of ToDoFrm).Where(Function(x) x.Visible).ToList()
+                                                        pickers += 1 : t.Button1.PerformClick()
+                                                    Next
+                                                End Sub
+                           tmr.Start()
+                           failure = Record.Exception(Sub() Answering(Sub() f.MenuItem20.PerformClick(), Sub(d) If Not Click(d, "Cancel") Then d.Close()))
+                           tmr.Dispose()
+                       End Sub)
+        Assert.Equal(0, pickers)
+        Dim opening = Assert.ThrowsAny(Of Exception)(Function() New Microsoft.Office.Interop.Excel.Workbook(xls))
+        Assert.IsType(opening.GetType(), failure)
+        Assert.Equal(opening.Message, failure.Message)
+    End Sub
 End Class
