@@ -9,17 +9,17 @@ Public Class ExcelReaderClass
     Dim MyXL
     Dim bNewExcel As Boolean
 
-    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As Long) As Long
+    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As IntPtr) As IntPtr
 
-    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
 
     Private Sub DetectExcel()
-        Dim hWnd As Long, sClassName As String
+        Dim hWnd As IntPtr, sClassName As String
         Const WM_USER = 1024
         sClassName = "XLMAIN"
-        hWnd = FindWindow(sClassName, 0)
-        If hWnd = 0 Then Exit Sub
-        SendMessage(hWnd, WM_USER + 18, 0, 0)
+        hWnd = FindWindow(sClassName, IntPtr.Zero)
+        If hWnd = IntPtr.Zero Then Exit Sub
+        SendMessage(hWnd, WM_USER + 18, IntPtr.Zero, IntPtr.Zero)
 
     End Sub
     Private Sub GetExcel(ByVal ExcelFileName As String)
