@@ -1017,7 +1017,7 @@ Module ExperimentDesign
                 Return myRes.OurTimeUsed.TimeAverage(LastTime, isErr)
             End If
             If useAntithetic Then
-                Return myRes.calculateAntiMeans(Resources(ind).OurNumberOfUses, Statistic.collectKind.neutral)
+                Return myRes.calculateAntiMeans(myRes.OurUnitsConsumed, Statistic.collectKind.neutral)
             End If
             Return myRes.OurUnitsConsumed
         ElseIf kind = varKindVerbose(varKinds.stochastic) Then
