@@ -553,7 +553,7 @@ Module ExperimentDesign
             Next
         Next
         For i As Integer = 0 To maxI
-            bv(i) = QuadReg.Beta(i + 1)
+            bv(i) = sign * QuadReg.Beta(i + 1)
             ' The search starts from the best-ranked design point, in coded units.
             xstar(i) = (Xpoints(Order(1), i + 1) - controlV(i).TrueMidl) / _
                             (controlV(i).Hi - controlV(i).TrueMidl)

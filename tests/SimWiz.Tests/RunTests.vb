@@ -214,4 +214,43 @@ Public Class RunTests
         Dim values = System.IO.File.ReadAllLines(written).Select(Function(l) CDbl(l.Split(","c)(1)))
         Assert.Equal({0, 0, 0, 1.5, 0, 0, 0.5, 0}, values)
     End Sub
+
+    ''' <summary>
+    ''' A design on x (0, 2, 4) maximizing Gain, recorded as -(x-3)^2 plus noise: the printed optimum
+    ''' is where the printed fitted surface a + b x + c x^2 (x coded -1 to 1) is largest, near x = 3.
+    ''' </summary>
+    <Fact>
+    Public Sub MaximizedQuadraticDesignPrintsTheSurfaceMaximum()
+        Dim id = "Gain" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = Model(id, "1", "0.5", runLength:=50)
+        System.IO.File.WriteAllText(swm, System.IO.File.ReadAllText(swm) _
+            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 1" & vbCrLf & vbCrLf & "Routing Entities") _
+            .Replace("Graphical", "Miscellaneous Operations" & vbCrLf & " Service: at exit record statistic about (UNIF(-1,1)-(x-3)*(x-3)) at Gain" & vbCrLf & vbCrLf & "Graphical"))
+        WithMainWindow(Sub(f)
+                           Run(f, swm, Sub()
+                                             f.MenuItem23.PerformClick() : f.MenuItem24.PerformClick() : f.MenuItem25.PerformClick()
+                                         End Sub, design, Function(d)
+                                                              If TypeOf d Is ResponseFrm Then
+                                                                  Dim r = CType(d, ResponseFrm)
+                                                                  r.rbtMax.Checked = True
+                                                                  r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Gain")
+                                                                  Click(d, "Apply")
+                                                              ElseIf TypeOf d Is ControlsFrm Then
+                                                                  ' Controls of an earlier design stay selected.
+                                                                  With CType(d, ControlsFrm).ListBox1 : .ClearSelected() : .SelectedItem = "x" : End With
+                                                                  d.BeginInvoke(Sub() Click(d, "Apply"))
+                                                              ElseIf TypeOf d Is ControlLevelsFrm Then
+                                                                  Dim l = CType(d, ControlLevelsFrm)
+                                                                  l.txtLo0.Text = "0" : l.txtHi0.Text = "4" : l.chbx0.Checked = True
+                                                                  Click(d, "Apply")
+                                                              Else
+                                                                  Return False
+                                                              End If
+                                                              Return True
+                                                          End Function)
+                       End Sub)
+        Dim text = System.IO.File.ReadAllText(design), surface = text.Replace("+ ", "").Replace("- ", "-")
+        Dim b = Number(surface, "Gain = \S+ (\S+) x "), c = Number(surface, "Gain = \S+ \S+ x (\S+) x\^2")
+        Assert.True(c < 0, "a surface with a maximum")
+        Assert.Equal(2 - b / c, Number(text, "fitted surface:\s+x\s+([\d.]+)"), 1)
+    End Sub
 End Class
