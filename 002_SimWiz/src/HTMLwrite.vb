@@ -216,7 +216,7 @@ Module HTMLwrite
             End If
 
         ElseIf InStr(S, SymblTypeStr(3)) > 0 Then
-            A = Find.attribClassByName(S, True, False, NameInventory.varKinds.timeFunc)
+            A = Find.attribClassByName(Trim(Mid(S, 1, InStr(S, SymblTypeStr(3)) - 1)), True, False, NameInventory.varKinds.timeFunc)
             If A IsNot Nothing Then
                 Return InfoTimeFunction(A.Scedule, False, False, Stage)
             Else

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports SimWiz
 Imports SimWiz.Tests.RunTests
 
@@ -48,6 +49,22 @@ Public Class ReportTests
                                                                                             f.MenuItem20.PerformClick()
                                                                                         End Sub, html & "|" & results)
                            Assert.Contains("</html>", File.ReadAllText(html))
+                       End Sub)
+    End Sub
+
+    ''' <summary>A time function's row in the object table links to its details: the schedule's durations and values.</summary>
+    <Fact>
+    Public Sub TimeFunctionRowLinksToItsSchedule()
+        Dim m = Model("TimeFunc", "EXPO(4)", "UNIF(1, 3)"), html = Path.Combine(Dir, "TimeFunc.htm")
+        File.WriteAllText(m, File.ReadAllText(m).Replace("Resources for Processes", "Expressions" & vbCrLf & " Light time-dependent - see tabular data below" & vbCrLf & vbCrLf & "Resources for Processes") _
+                              .Replace("Graphical Representation", String.Join(vbCrLf, {"Tabular Data", " Schedule for Light", "        1                   1", "      0.5                   0", "  When at end repeat from beginning", "", "Graphical Representation"})))
+        WithMainWindow(Sub(f)
+                           File.Delete(html)
+                           Run(f, m, Sub() f.MenuItem6.PerformClick(), html)
+                           Dim text = File.ReadAllText(html)
+                           Dim link = Regex.Match(text, "<a href=""#(L\d+)"">Light \(time function\)</a>")
+                           Assert.True(link.Success, "the time function's row has no link")
+                           Assert.Matches("<a name=""" & link.Groups(1).Value & """>Light \(time function\)</a></U>\s*<table border=2><tr><td>Duration</td><td>Value</td></tr><tr><td>1</td><td>1</td></tr><tr><td>0.5</td><td>0</td></tr>", text)
                        End Sub)
     End Sub
 End Class
