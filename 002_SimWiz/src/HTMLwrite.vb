@@ -538,15 +538,16 @@ Module HTMLwrite
             If str = "variable" Then
                 ERDslot = ERDslot + 1
                 If ERDslot > UBound(ret, 2) Then ReDim Preserve ret(3, ERDslot)
-                If Attributes(ERDslot).maxColN = 0 And Attributes(ERDslot).maxRowN = 0 Then
+                ' ERDslot counts the rows of column 2, so the variable is found by its name.
+                A = Attributes(Find.AttribIndexByName(AllNames(1, i)))
+                If A.maxColN = 0 And A.maxRowN = 0 Then
                     ' A scalar is listed as name = expression with no place. infoA matches no
                     ' decoration for this text, so it is printed as a plain cell without a link.
                     ' The same happens for attribute, stochastic and similar entries.
-                    ret(2, ERDslot).name = AllNames(1, i) & " = " & Attributes(ERDslot).Ex(0, 0).Expression
+                    ret(2, ERDslot).name = AllNames(1, i) & " = " & A.Ex(0, 0).Expression
                     ret(2, ERDslot).place = Nothing
                 Else
                     ret(2, ERDslot).name = AllNames(1, i) & SymblTypeStr(0)
-                    A = Attributes(Find.AttribIndexByName(AllNames(1, i)))
                     ReDim ret(2, ERDslot).place(0)
                     ret(2, ERDslot).place(0).at = placeKind.attrib
                     ret(2, ERDslot).place(0).ERDobj = A.Ex

@@ -52,6 +52,23 @@ Public Class ReportTests
                        End Sub)
     End Sub
 
+    ''' <summary>An attribute before a variable is deleted on the symbols page: the report's row of the variable still shows its own expression.</summary>
+    <Fact>
+    Public Sub VariableRowAfterADeletedAttributeShowsItsExpression()
+        Dim m = Model("VarAfterAttr", "EXPO(4)", "UNIF(1, 3)"), html = Path.Combine(Dir, "VarAfterAttr.htm")
+        File.WriteAllText(m, File.ReadAllText(m).Replace("Resources for Processes", String.Join(vbCrLf, {"Attributes of Entities", " Weight", "", "Expressions", " Limit = 7", "", "Resources for Processes"})))
+        WithMainWindow(Sub(f)
+                           File.Delete(html)
+                           Run(f, m, Sub()
+                                         goToStageNo(StepKind.IdentifySymbols)
+                                         f.ListBox1.SelectedIndex = f.ListBox1.Items.IndexOf("Weight")
+                                         f.DeleteBtn.PerformClick()
+                                         f.MenuItem6.PerformClick()
+                                     End Sub, html)
+                           Assert.Contains("<td>Limit = 7</td>", File.ReadAllText(html))
+                       End Sub)
+    End Sub
+
     ''' <summary>A time function's row in the object table links to its details: the schedule's durations and values.</summary>
     <Fact>
     Public Sub TimeFunctionRowLinksToItsSchedule()
