@@ -788,7 +788,7 @@ Friend Module NameInventory
                 Return False
             End If
         Else
-            NofOKvars(expression, True, True)
+            Return NofOKvars(expression, True, True)
         End If
     End Function
 End Module
