@@ -1053,7 +1053,7 @@ Module ExperimentDesign
             If isPre Then
                 If useAntithetic Then
                     interI = Delays(ind).PreTasks(taskI).MyInterTaskIndex
-                    Return intTasks(interI).OurComStatistic.mean(0)
+                    Return intTasks(interI).OurStatistic.mean(0)
                 End If
                 interI = Delays(ind).PreTasks(taskI).MyInterTaskIndex
                 Return intTasks(interI).OurStatistic.Average(isErr)
