@@ -935,8 +935,8 @@ Module Parser
                 p = -Ex.ByteCode(iOpCode) - FuncOffset  'p = numbe of arguments for variable function or number of commas
                 iOpCode += 1
             End If
-            ' A result of 1 means EvalFunction handled the opcode fully, so the Select below is
-            ' skipped.
+            ' A result of 1, or 2 for an error with 0 in place of the result, means EvalFunction
+            ' handled the opcode, so the Select below is skipped.
             Select Case EvalFunction(Ex.ByteCode(iOpCode), Sptr, p, iOpCode, Ex)
                 Case 1
                     iOpCode += 1
@@ -946,6 +946,8 @@ Module Parser
                     If EvalErrorType >= evalErrnum.ln And EvalErrorType <= evalErrnum.unknown Then
                         If ToStopOnArgErr(Ex.Expression, If(EvalErrorType = evalErrnum.ln, 1, 2)) Then Return 0.0
                     End If
+                    iOpCode += 1
+                    Continue Do
             End Select
 
             Select Case Ex.ByteCode(iOpCode)

@@ -197,17 +197,22 @@ Public Class RunSlipTests
         Assert.Equal({-4.0, -4, -4, -4}, values(2))
         Assert.Equal({0.5, -0.5, -1.5, -2.5}, values(3))
     End Sub
-    ''' <summary>Run > Simulate with a service of LN(0): after the Log message the run asks, under Argument Error with LN's text, whether to go on (answered No).</summary>
+
+    ''' <summary>
+    ''' Run > Simulate with a service of LN(0): after the Log message the run asks, under Argument Error
+    ''' with LN's text, whether to go on; Yes goes on to the next customer, who asks again (answered No).
+    ''' </summary>
     <Fact>
     Public Sub LnOfZeroAsksWhetherToGoOn()
-        Dim question As String = Nothing
+        Dim questions As New List(Of String)
         Dim name = "LnZero" & Guid.NewGuid().ToString("N")
         Within(60, Sub(f) RunTests.Run(f, RunTests.Model(name, "4", "LN(0)", runLength:=10), Sub() f.MenuItem20.PerformClick(), Path.Combine(RunTests.Dir, name & "Results.txt"),
                                        Function(d)
                                            If d.Text <> "Argument Error" Then Return False
-                                           question = DialogText(d)
-                                           Return Click(d, "No")
+                                           questions.Add(DialogText(d))
+                                           Return Click(d, If(questions.Count = 1, "Yes", "No"))
                                        End Function))
-        Assert.Equal("In expression LN(0)the argument of LN is not positive. The simulation may continue when the the result of LN is replaced by 0, or the simulation may be aborted. To continue the simulation? (Answer No aborts.)", question)
+        Assert.Equal(2, questions.Count)
+        Assert.Equal("In expression LN(0)the argument of LN is not positive. The simulation may continue when the the result of LN is replaced by 0, or the simulation may be aborted. To continue the simulation? (Answer No aborts.)", questions(1))
     End Sub
 End Class
