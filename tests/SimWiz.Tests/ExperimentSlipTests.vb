@@ -53,33 +53,6 @@ Public Class ExperimentSlipTests
     ''' <summary>Antithetic runs, a statistic of x recorded at a delay's entry as response, x (0 or 4) as control: x is significant.</summary>
     <Fact>
     Public Sub AntitheticDesignReadsAStatisticAtEntry()
-        Dim id = "Entry" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = Model(id, "1", "0.5", runLength:=50)
-        File.WriteAllText(swm, File.ReadAllText(swm).Replace("Routing Entities", "Expressions" & vbCrLf & " x = 1" & vbCrLf & vbCrLf & "Routing Entities") _
-            .Replace("Graphical", "Miscellaneous Operations" & vbCrLf & " Service: at entry record statistic about (x+UNIF(-1,1)) at Gain" & vbCrLf & vbCrLf & "Graphical"))
-        Dim was = useAntithetic
-        Try
-            WithMainWindow(Sub(f) Run(f, swm, Sub()
-                                                   useAntithetic = True
-                                                   f.MenuItem23.PerformClick() : f.MenuItem24.PerformClick() : f.MenuItem25.PerformClick()
-                                               End Sub, design, Function(d)
-                                                                    If TypeOf d Is ResponseFrm Then
-                                                                        Dim r = CType(d, ResponseFrm)
-                                                                        r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Gain") : Click(d, "Apply")
-                                                                    ElseIf TypeOf d Is ControlsFrm Then
-                                                                        ' Controls of an earlier design stay selected.
-                                                                        With CType(d, ControlsFrm).ListBox1 : .ClearSelected() : .SelectedItem = "x" : End With
-                                                                        d.BeginInvoke(Sub() Click(d, "Apply"))
-                                                                    ElseIf TypeOf d Is ControlLevelsFrm Then
-                                                                        Dim l = CType(d, ControlLevelsFrm)
-                                                                        l.txtLo0.Text = "0" : l.txtHi0.Text = "4" : Click(d, "Apply")
-                                                                    Else
-                                                                        Return False
-                                                                    End If
-                                                                    Return True
-                                                                End Function))
-        Finally
-            useAntithetic = was
-        End Try
-        Assert.Matches("(?m)^x +\S+ +\S+ +\S+ +0\.0[0-4]", File.ReadAllText(design))
+        Assert.Matches("(?m)^x +\S+ +\S+ +\S+ +0\.0[0-4]", DesignOnX("at entry record statistic about (x+UNIF(-1,1))", False, False, antithetic:=True))
     End Sub
 End Class

@@ -140,26 +140,58 @@ Public Class RunTests
                        End Sub)
     End Sub
 
-    ''' <summary>Answers the response, controls and levels forms of the Experiment menu.</summary>
+    ''' <summary>Answers the response, controls and levels forms of the Experiment menu: waiting time, clerks 1 or 2.</summary>
     Friend Shared Function Experiment(ByVal d As Form) As Boolean
+        Return Experiment(d, "  Customer", "Waiting Time", "Clerk", "1", "2", True)
+    End Function
+
+    ''' <summary>
+    ''' Answers the Experiment menu's forms: response (with its statistic, if any; maximized if asked),
+    ''' one control, cleared of an earlier design's, and its levels lo to hi (discrete if asked).
+    ''' </summary>
+    Friend Shared Function Experiment(ByVal d As Form, ByVal response As String, ByVal statistic As String, ByVal control As String,
+                                      ByVal lo As String, ByVal hi As String, ByVal discrete As Boolean, Optional ByVal maximize As Boolean = False) As Boolean
         If TypeOf d Is ResponseFrm Then
             Dim r = CType(d, ResponseFrm)
-            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Customer")
-            r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf("Waiting Time")
+            r.rbtMax.Checked = maximize : r.rbtMin.Checked = Not maximize
+            r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf(response)
+            If statistic IsNot Nothing Then r.ListBox2.SelectedIndex = r.ListBox2.Items.IndexOf(statistic)
             Click(d, "Apply")
         ElseIf TypeOf d Is ControlsFrm Then
-            Dim c = CType(d, ControlsFrm)
-            c.ListBox1.SelectedIndex = c.ListBox1.Items.IndexOf("Clerk")
+            ' Controls of an earlier design stay selected.
+            With CType(d, ControlsFrm).ListBox1 : .ClearSelected() : .SelectedIndex = .Items.IndexOf(control) : End With
             ' Apply opens the levels form, whose modal loop must not run inside the answering timer.
             d.BeginInvoke(Sub() Click(d, "Apply"))
         ElseIf TypeOf d Is ControlLevelsFrm Then
             Dim l = CType(d, ControlLevelsFrm)
-            l.txtLo0.Text = "1" : l.txtHi0.Text = "2" : l.chbx0.Checked = True
+            l.txtLo0.Text = lo : l.txtHi0.Text = hi : l.chbx0.Checked = discrete
             Click(d, "Apply")
         Else
             Return False
         End If
         Return True
+    End Function
+
+    ''' <summary>
+    ''' The one-server model with x = 1, Service recording Gain by task ("at exit record statistic about
+    ''' (...)"), and Experiment's Design and Run on it: Gain the response, x (0 to 4) the control, with
+    ''' antithetic runs if asked. Returns the design file.
+    ''' </summary>
+    Friend Shared Function DesignOnX(ByVal task As String, ByVal discrete As Boolean, ByVal maximize As Boolean, Optional ByVal antithetic As Boolean = False) As String
+        Dim id = "Gain" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = Model(id, "1", "0.5", runLength:=50)
+        System.IO.File.WriteAllText(swm, System.IO.File.ReadAllText(swm) _
+            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 1" & vbCrLf & vbCrLf & "Routing Entities") _
+            .Replace("Graphical", "Miscellaneous Operations" & vbCrLf & " Service: " & task & " at Gain" & vbCrLf & vbCrLf & "Graphical"))
+        Dim was = useAntithetic
+        Try
+            WithMainWindow(Sub(f) Run(f, swm, Sub()
+                                                   useAntithetic = antithetic
+                                                   f.MenuItem23.PerformClick() : f.MenuItem24.PerformClick() : f.MenuItem25.PerformClick()
+                                               End Sub, design, Function(d) Experiment(d, "  Gain", Nothing, "x", "0", "4", discrete, maximize)))
+        Finally
+            useAntithetic = was
+        End Try
+        Return System.IO.File.ReadAllText(design)
     End Function
 
     ''' <summary>
@@ -221,34 +253,8 @@ Public Class RunTests
     ''' </summary>
     <Fact>
     Public Sub MaximizedQuadraticDesignPrintsTheSurfaceMaximum()
-        Dim id = "Gain" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = Model(id, "1", "0.5", runLength:=50)
-        System.IO.File.WriteAllText(swm, System.IO.File.ReadAllText(swm) _
-            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 1" & vbCrLf & vbCrLf & "Routing Entities") _
-            .Replace("Graphical", "Miscellaneous Operations" & vbCrLf & " Service: at exit record statistic about (UNIF(-1,1)-(x-3)*(x-3)) at Gain" & vbCrLf & vbCrLf & "Graphical"))
-        WithMainWindow(Sub(f)
-                           Run(f, swm, Sub()
-                                             f.MenuItem23.PerformClick() : f.MenuItem24.PerformClick() : f.MenuItem25.PerformClick()
-                                         End Sub, design, Function(d)
-                                                              If TypeOf d Is ResponseFrm Then
-                                                                  Dim r = CType(d, ResponseFrm)
-                                                                  r.rbtMax.Checked = True
-                                                                  r.ListBox1.SelectedIndex = r.ListBox1.Items.IndexOf("  Gain")
-                                                                  Click(d, "Apply")
-                                                              ElseIf TypeOf d Is ControlsFrm Then
-                                                                  ' Controls of an earlier design stay selected.
-                                                                  With CType(d, ControlsFrm).ListBox1 : .ClearSelected() : .SelectedItem = "x" : End With
-                                                                  d.BeginInvoke(Sub() Click(d, "Apply"))
-                                                              ElseIf TypeOf d Is ControlLevelsFrm Then
-                                                                  Dim l = CType(d, ControlLevelsFrm)
-                                                                  l.txtLo0.Text = "0" : l.txtHi0.Text = "4" : l.chbx0.Checked = True
-                                                                  Click(d, "Apply")
-                                                              Else
-                                                                  Return False
-                                                              End If
-                                                              Return True
-                                                          End Function)
-                       End Sub)
-        Dim text = System.IO.File.ReadAllText(design), surface = text.Replace("+ ", "").Replace("- ", "-")
+        Dim text = DesignOnX("at exit record statistic about (UNIF(-1,1)-(x-3)*(x-3))", True, True)
+        Dim surface = text.Replace("+ ", "").Replace("- ", "-")
         Dim b = Number(surface, "Gain = \S+ (\S+) x "), c = Number(surface, "Gain = \S+ \S+ x (\S+) x\^2")
         Assert.True(c < 0, "a surface with a maximum")
         Assert.Equal(2 - b / c, Number(text, "fitted surface:\s+x\s+([\d.]+)"), 1)
