@@ -3,6 +3,24 @@ Imports SimWiz
 
 Public Class ExcelTests
     ''' <summary>
+    ''' Writes m.swm beside xls: a Customer every 1 served 0.5 in Service, which reads Amount from
+    ''' xls at entry and then does the given tasks, up to 7.8.
+    ''' </summary>
+    Private Shared Function ReadingModel(ByVal xls As String, ByVal ParamArray tasks() As String) As String
+        Dim model As String = Path.Combine(Path.GetDirectoryName(xls), "m.swm")
+        File.WriteAllText(model, String.Join(vbCrLf, {
+            "Entity Types that Pass Through the System", " Customer", "",
+            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
+            "Expressions", " Amount = 0", "",
+            "Entity Entries to Delays", " Customer arrives at Service", "",
+            "Data of Entities", " Customer: interarrival time is 1", "",
+            "Data of Delays", " Service: duration is 0.5", "",
+            "Miscellaneous Operations", " Service: at entry read value of Amount from file " & xls}.Concat(tasks).Concat({"",
+            "Simulate model up to:", " 7.8 time units 1 times and warm-up 0", ""})))
+        Return model
+    End Function
+
+    ''' <summary>
     ''' A Read task on nums.xls (2.5, 7, 4.25 in A1:A3) feeds a Write task, one value an entity:
     ''' in order, then again from the top.
     ''' </summary>
@@ -12,18 +30,7 @@ Public Class ExcelTests
         Directory.CreateDirectory(dir)
         Dim xls As String = Path.Combine(dir, "nums.xls"), outFile As String = Path.Combine(dir, "out.txt")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "nums.xls"), xls)
-        Dim model As String = Path.Combine(dir, "m.swm")
-        File.WriteAllText(model, String.Join(vbCrLf, {
-            "Entity Types that Pass Through the System", " Customer", "",
-            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
-            "Expressions", " Amount = 0", "",
-            "Entity Entries to Delays", " Customer arrives at Service", "",
-            "Data of Entities", " Customer: interarrival time is 1", "",
-            "Data of Delays", " Service: duration is 0.5", "",
-            "Miscellaneous Operations",
-            " Service: at entry read value of Amount from file " & xls,
-            " Service: at exit write value of (Amount) on file " & outFile, "",
-            "Simulate model up to:", " 7.8 time units 1 times and warm-up 0", ""}))
+        Dim model As String = ReadingModel(xls, " Service: at exit write value of (Amount) on file " & outFile)
         Dim clicks As Integer = 0, ticks As Integer = 0, reader As ExcelReaderClass = Nothing
         WithMainWindow(Sub(f)
                            LoadModel(model, False)
@@ -52,17 +59,9 @@ Public Class ExcelTests
     <Fact>
     Public Sub ReadTaskOnAFileThatIsNoWorkbookStopsWithItsError()
         Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "xl" & Guid.NewGuid().ToString("N"))).FullName
-        Dim xls As String = Path.Combine(dir, "notes.xls"), model As String = Path.Combine(dir, "m.swm")
+        Dim xls As String = Path.Combine(dir, "notes.xls")
         File.WriteAllText(xls, "2.5" & vbCrLf & "7" & vbCrLf)
-        File.WriteAllText(model, String.Join(vbCrLf, {
-            "Entity Types that Pass Through the System", " Customer", "",
-            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
-            "Expressions", " Amount = 0", "",
-            "Entity Entries to Delays", " Customer arrives at Service", "",
-            "Data of Entities", " Customer: interarrival time is 1", "",
-            "Data of Delays", " Service: duration is 0.5", "",
-            "Miscellaneous Operations", " Service: at entry read value of Amount from file " & xls, "",
-            "Simulate model up to:", " 7.8 time units 1 times and warm-up 0", ""}))
+        Dim model As String = ReadingModel(xls)
         Dim pickers As Integer = 0, failure As Exception = Nothing
         WithMainWindow(Sub(f)
                            LoadModel(model, False)
