@@ -680,11 +680,12 @@ Module Parser
             Return
         End If
         If myMid(F, B, 1) = "-" Then
+            n = MathFunctionNumber(Mid(F, B + 1))
             If CompletelyEnclosed(F, B + 1, E) Then
                 compileSubstr(F, B + 2, E - 1, ByteCode, ByteCodeSize, Immed, ImmedSize, StackSize, StackPtr)
                 AddCompiledByte(cNeg, ByteCode, ByteCodeSize)
                 Return
-            ElseIf MathFunctionNumber(Mid(F, B + 1)) >= 0 AndAlso CInt(AllFunctions(MathFunctionNumber(Mid(F, B + 1)), 4)) <> 0 AndAlso _
+            ElseIf n >= 0 AndAlso CInt(AllFunctions(n, 4)) <> 0 AndAlso _
                     FindEndOfFunction(F, B + 1) = E Then        ' sin(-x) minus in front of a function with arguments
                 compileSubstr(F, B + 1, E, ByteCode, ByteCodeSize, Immed, ImmedSize, StackSize, StackPtr)
                 AddCompiledByte(cNeg, ByteCode, ByteCodeSize)
