@@ -752,7 +752,7 @@ Module Parser
 
                             'Replace F with the segment of F before the expression, nextExQpos, and the segment after the end of expression.
                             F = Mid(F, 1, s - 1) & Trim(CStr(nextExQpos)) & Mid(F, e1 + 1)
-                            e1 = s + (1 + Len(Trim(CStr(nextExQpos))))     'new e1, needed for code two lines below
+                            e1 = s + Len(Trim(CStr(nextExQpos))) - 1     'new e1, the last digit of the number, needed for code two lines below
                         End If
                         compileSubstr(F, s, e1, ByteCode, ByteCodeSize, Immed, ImmedSize, StackSize, StackPtr)
                         s = e1 + 2   'next iteration of loop starts after e1 index of cooma or last parenth.

@@ -176,27 +176,39 @@ Public Class RunSlipTests
     ''' <summary>Run > Simulate with Service writing negated formulas on files at each exit: each file holds the formula's value.</summary>
     <Fact>
     Public Sub NegatedFormulasKeepTheirOperand()
-        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "neg" & Guid.NewGuid().ToString("N"))).FullName
-        Dim formulas = {"-(2+3)", "-x+3", "2*-x", "-TNOW+1"}
-        Dim model = Path.Combine(dir, "Neg.swm")
-        Dim writes = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
-        System.IO.File.WriteAllText(model, String.Join(vbCrLf, {
-            "Entity Types that Pass Through the System", " Customer", "",
-            "Delays where Entities Wait", " Service waits for process (=activity) to end", "",
-            "Expressions", " x = 2", "",
-            "Entity Entries to Delays", " Customer arrives at Service", "",
-            "Data of Entities", " Customer: interarrival time is 1", "",
-            "Data of Delays", " Service: duration is 0.5", "",
-            "Miscellaneous Operations"}.Concat(writes).Concat({"",
-            "Simulate model up to:", " 3.8 time units 1 times and warm-up 0", ""})))
-        Within(60, Sub(f) RunTests.Run(f, model, Sub() f.MenuItem20.PerformClick(), Path.Combine(dir, "Results.txt")))
-        ' Each line is "time,value"; the exits are at 0.5, 1.5, 2.5 and 3.5.
-        Dim values = Function(i As Integer) System.IO.File.ReadAllLines(Path.Combine(dir, i & ".txt")).Select(Function(l) CDbl(l.Split(","c)(1)))
+        Dim values = Written({"-(2+3)", "-x+3", "2*-x", "-TNOW+1"}, "0.5")
+        ' The exits are at 0.5, 1.5, 2.5 and 3.5.
         Assert.Equal({-5.0, -5, -5, -5}, values(0))
         Assert.Equal({1.0, 1, 1, 1}, values(1))
         Assert.Equal({-4.0, -4, -4, -4}, values(2))
         Assert.Equal({0.5, -0.5, -1.5, -2.5}, values(3))
     End Sub
+
+    ''' <summary>
+    ''' Run > Simulate with a service of 2.5, so two customers wait in Line at the first exit: the rank
+    ''' of the queue's first customer plus 5 gives 6.
+    ''' </summary>
+    <Fact>
+    Public Sub ZeroDivisorAndQueueRankGiveTheirValues()
+        Dim values = Written({"rankMin(Line,1)+5"}, "2.5")
+        Assert.Equal({6.0}, values(0))
+    End Sub
+
+    ''' <summary>
+    ''' Runs Run > Simulate on the one-server model with x = 2, a customer every 1 and the service given,
+    ''' up to 4, Service writing each formula on its own file at exit; returns the values on each file.
+    ''' </summary>
+    Private Shared Function Written(ByVal formulas As String(), ByVal service As String) As Double()()
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "written" & Guid.NewGuid().ToString("N"))).FullName
+        Dim model = RunTests.Model(Path.GetFileName(dir), "1", service, runLength:=4)
+        Dim tasks = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
+        System.IO.File.WriteAllText(model, System.IO.File.ReadAllText(model) _
+            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 2" & vbCrLf & vbCrLf & "Routing Entities") _
+            .Replace("Graphical", String.Join(vbCrLf, {"Miscellaneous Operations"}.Concat(tasks)) & vbCrLf & vbCrLf & "Graphical"))
+        Within(60, Sub(f) RunTests.Run(f, model, Sub() f.MenuItem20.PerformClick(), Path.Combine(dir, "Results.txt")))
+        ' Each line is "time,value".
+        Return formulas.Select(Function(x, i) System.IO.File.ReadAllLines(Path.Combine(dir, i & ".txt")).Select(Function(l) CDbl(l.Split(","c)(1))).ToArray()).ToArray()
+    End Function
 
     ''' <summary>
     ''' Run > Simulate with a service of LN(0): after the Log message the run asks, under Argument Error
