@@ -990,8 +990,9 @@ Module Parser
                     Ex.Stack(Sptr - 1) = Ex.Stack(Sptr - 1) * Ex.Stack(Sptr) : Sptr = Sptr - 1
                 Case cDiv
                     If Ex.Stack(Sptr) = 0 Then      ' Divide by 0
-                        ' Answering No sets abortSimulation and returns 0 at once.
+                        ' Answering No sets abortSimulation and returns 0 at once; Yes replaces the quotient by 0.
                         If ToStopOnArgErr(Ex.Expression, 0) Then Return 0.0
+                        Ex.Stack(Sptr - 1) = 0 : Ex.Stack(Sptr) = 1     ' so the line below gives 0 / 1
                     End If
                     Ex.Stack(Sptr - 1) = Ex.Stack(Sptr - 1) / Ex.Stack(Sptr) : Sptr = Sptr - 1
                 Case cPow

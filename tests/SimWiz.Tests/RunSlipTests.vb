@@ -185,13 +185,14 @@ Public Class RunSlipTests
     End Sub
 
     ''' <summary>
-    ''' Run > Simulate with a service of 2.5, so two customers wait in Line at the first exit: the rank
-    ''' of the queue's first customer plus 5 gives 6.
+    ''' Run > Simulate with a service of 2.5, so two customers wait in Line at the first exit: a zero
+    ''' divisor, answered Yes, gives 0, and the rank of the queue's first customer plus 5 gives 6.
     ''' </summary>
     <Fact>
     Public Sub ZeroDivisorAndQueueRankGiveTheirValues()
-        Dim values = Written({"rankMin(Line,1)+5"}, "2.5")
-        Assert.Equal({6.0}, values(0))
+        Dim values = Written({"1/0", "rankMin(Line,1)+5"}, "2.5")
+        Assert.Equal({0.0}, values(0))
+        Assert.Equal({6.0}, values(1))
     End Sub
 
     ''' <summary>
