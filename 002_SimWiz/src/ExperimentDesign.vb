@@ -429,13 +429,13 @@ Module ExperimentDesign
         ' quadratic part is not significant. Otherwise it comes from the quadratic residual.
         If LQ Is Nothing Then
             If LinReg Is Nothing Then Exit Sub
-            tStar = LinReg.ANOVA(1).MS * Math.Sqrt(2 / second)
+            tStar = Math.Sqrt(LinReg.ANOVA(1).MS * 2 / second)
             errorDf = LinReg.ANOVA(1).df
         ElseIf LQ(1).pValue > pValue Then
-            tStar = LinReg.ANOVA(1).MS * Math.Sqrt(2 / second)
+            tStar = Math.Sqrt(LinReg.ANOVA(1).MS * 2 / second)
             errorDf = LinReg.ANOVA(1).df
         Else
-            tStar = LQ(2).MS * Math.Sqrt(2 / second)
+            tStar = Math.Sqrt(LQ(2).MS * 2 / second)
             errorDf = LQ(2).df
         End If
         ' Walks down the ranking and stops at the first point whose standardized distance from the

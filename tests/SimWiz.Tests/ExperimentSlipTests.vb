@@ -55,4 +55,13 @@ Public Class ExperimentSlipTests
     Public Sub AntitheticDesignReadsAStatisticAtEntry()
         Assert.Matches("(?m)^x +\S+ +\S+ +\S+ +0\.0[0-4]", DesignOnX("at entry record statistic about (x+UNIF(-1,1))", False, False, antithetic:=True))
     End Sub
+
+    ''' <summary>
+    ''' Designs on x (0, 2, 4; the middle level runs twice) minimizing Gain: the points whose mean Gain is
+    ''' not significantly above the best are listed as best, 0 and 2 where 4 is far off.
+    ''' </summary>
+    <Fact>
+    Public Sub DesignListsAsBestThePointsThatDoNotDiffer()
+        Assert.Matches("experiment:\s+x\s+0\s+2\s+2\s+A quadratic", DesignOnX("at exit record statistic about (UNIF(-1,1)+0.125*(x-0.9)*(x-0.9))", True, False))
+    End Sub
 End Class
