@@ -440,7 +440,8 @@ Module ExperimentDesign
         End If
         ' Walks down the ranking and stops at the first point whose standardized distance from the
         ' best is significant at pValue on an F(1, errorDf) test. limitBest is the count of points
-        ' before it; if none differs, limitBest keeps its previous value.
+        ' before it; if none differs, every point counts as best.
+        limitBest = maxI
         For i = 2 To maxI
             j = Order(i)
             If pValueF(((Xpoints(j, 0) - Xpoints(Order(1), 0)) / stdevY) ^ 2 / tStar ^ 2, 1, errorDf) < _

@@ -58,10 +58,12 @@ Public Class ExperimentSlipTests
 
     ''' <summary>
     ''' Designs on x (0, 2, 4; the middle level runs twice) minimizing Gain: the points whose mean Gain is
-    ''' not significantly above the best are listed as best, 0 and 2 where 4 is far off.
+    ''' not significantly above the best are listed as best, 0 and 2 where 4 is far off, and every point
+    ''' where none differs.
     ''' </summary>
     <Fact>
     Public Sub DesignListsAsBestThePointsThatDoNotDiffer()
         Assert.Matches("experiment:\s+x\s+0\s+2\s+2\s+A quadratic", DesignOnX("at exit record statistic about (UNIF(-1,1)+0.125*(x-0.9)*(x-0.9))", True, False))
+        Assert.Matches("experiment:\s+x\s+0\s+2\s+2\s+4\s+Quadratic", DesignOnX("at exit record statistic about (UNIF(-1,1)+0.005*x*x)", True, False))
     End Sub
 End Class
