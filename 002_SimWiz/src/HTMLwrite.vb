@@ -614,7 +614,7 @@ Module HTMLwrite
                 ERDslot = ERDslot + 1
                 If ERDslot > UBound(ret, 2) Then ReDim Preserve ret(3, ERDslot)
                 ret(3, ERDslot).name = FileNameRoutines.ExtractFileTitle(AllNames(1, i)) & SymblTypeStr(7)
-                o2 = Find.ObjectsUsingFileByName(AllNames(1, i))
+                o2 = Find.ObjectsUsingFileByName(FileNameRoutines.ExtractFileTitle(AllNames(1, i)))
                 If o2 IsNot Nothing Then
                     If ret(3, ERDslot).place Is Nothing Then
                         ret(3, ERDslot).place = o2
@@ -629,7 +629,7 @@ Module HTMLwrite
                 ERDslot = ERDslot + 1
                 If ERDslot > UBound(ret, 2) Then ReDim Preserve ret(3, ERDslot)
                 ret(3, ERDslot).name = FileNameRoutines.ExtractFileTitle(AllNames(1, i)) & SymblTypeStr(8)
-                o2 = Find.ObjectsUsingFileByName(AllNames(1, i))
+                o2 = Find.ObjectsUsingFileByName(FileNameRoutines.ExtractFileTitle(AllNames(1, i)))
                 If o2 IsNot Nothing Then
                     If ret(3, ERDslot).place Is Nothing Then
                         ret(3, ERDslot).place = o2
