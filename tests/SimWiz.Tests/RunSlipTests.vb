@@ -201,11 +201,7 @@ Public Class RunSlipTests
     ''' </summary>
     Private Shared Function Written(ByVal formulas As String(), ByVal service As String) As Double()()
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "written" & Guid.NewGuid().ToString("N"))).FullName
-        Dim model = RunTests.Model(Path.GetFileName(dir), "1", service, runLength:=4)
-        Dim tasks = formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt"))
-        System.IO.File.WriteAllText(model, System.IO.File.ReadAllText(model) _
-            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 2" & vbCrLf & vbCrLf & "Routing Entities") _
-            .Replace("Graphical", String.Join(vbCrLf, {"Miscellaneous Operations"}.Concat(tasks)) & vbCrLf & vbCrLf & "Graphical"))
+        Dim model = RunTests.ModelOnX(Path.GetFileName(dir), service, 4, "2", formulas.Select(Function(x, i) " Service: at exit write value of (" & x & ") on file " & Path.Combine(dir, i & ".txt")))
         Within(60, Sub(f) RunTests.Run(f, model, Sub() f.MenuItem20.PerformClick(), Path.Combine(dir, "Results.txt")))
         ' Each line is "time,value".
         Return formulas.Select(Function(x, i) System.IO.File.ReadAllLines(Path.Combine(dir, i & ".txt")).Select(Function(l) CDbl(l.Split(","c)(1))).ToArray()).ToArray()

@@ -172,16 +172,22 @@ Public Class RunTests
         Return True
     End Function
 
+    ''' <summary>The one-server model with a customer every 1, the expression x = x and Service's tasks (lines of Miscellaneous Operations).</summary>
+    Friend Shared Function ModelOnX(ByVal name As String, ByVal service As String, ByVal runLength As Integer, ByVal x As String, ByVal tasks As IEnumerable(Of String)) As String
+        Dim swm = Model(name, "1", service, runLength:=runLength)
+        System.IO.File.WriteAllText(swm, System.IO.File.ReadAllText(swm) _
+            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = " & x & vbCrLf & vbCrLf & "Routing Entities") _
+            .Replace("Graphical", String.Join(vbCrLf, {"Miscellaneous Operations"}.Concat(tasks)) & vbCrLf & vbCrLf & "Graphical"))
+        Return swm
+    End Function
+
     ''' <summary>
     ''' The one-server model with x = 1, Service recording Gain by task ("at exit record statistic about
     ''' (...)"), and Experiment's Design and Run on it: Gain the response, x (0 to 4) the control, with
     ''' antithetic runs if asked. Returns the design file.
     ''' </summary>
     Friend Shared Function DesignOnX(ByVal task As String, ByVal discrete As Boolean, ByVal maximize As Boolean, Optional ByVal antithetic As Boolean = False) As String
-        Dim id = "Gain" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = Model(id, "1", "0.5", runLength:=50)
-        System.IO.File.WriteAllText(swm, System.IO.File.ReadAllText(swm) _
-            .Replace("Routing Entities", "Expressions" & vbCrLf & " x = 1" & vbCrLf & vbCrLf & "Routing Entities") _
-            .Replace("Graphical", "Miscellaneous Operations" & vbCrLf & " Service: " & task & " at Gain" & vbCrLf & vbCrLf & "Graphical"))
+        Dim id = "Gain" & Guid.NewGuid().ToString("N"), design = Path.Combine(Dir, id & "Design.txt"), swm = ModelOnX(id, "0.5", 50, "1", {" Service: " & task & " at Gain"})
         Dim was = useAntithetic
         Try
             WithMainWindow(Sub(f) Run(f, swm, Sub()
